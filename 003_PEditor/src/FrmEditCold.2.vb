@@ -1,0 +1,228 @@
+Imports System.IO
+
+Partial Public Class FrmEditCold
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Swaps the byte order of a 32-bit value whatever the host byte order is. Applying it twice
+    ''' gives the value back.
+    ''' </summary>
+    Private Function ntohl(ByVal val As Integer) As Integer
+
+        Dim b() As Byte = BitConverter.GetBytes(val)
+        Array.Reverse(b)
+        Return BitConverter.ToInt32(b, 0)
+
+    End Function
+
+    ''' <summary>
+    ''' Returns 0 or 1 rather than a Boolean. For bit 31 the mask is negative, and the test still
+    ''' works.
+    ''' </summary>
+    Private Function IsBitOn(ByVal val As Integer, ByVal bit As Integer) As Integer
+
+        Dim i As Integer
+        i = CInt(IIf((val And (1 << bit)) = 0, 0, 1))
+        Return i
+
+    End Function
+
+    ''' <summary>
+    ''' Changes the caller's variable in place. Only bits 0 to 31 are meaningful, because the shift
+    ''' count is masked to its low five bits.
+    ''' </summary>
+    Private Function BitOn(ByRef val As Integer, ByVal bit As Integer)
+
+        val = val Or (1 << bit)
+
+        Return True
+
+    End Function
+
+    Private Function BitOff(ByRef val As Integer, ByVal bit As Integer)
+
+        val = val And (Not (1 << bit))
+
+        Return True
+
+    End Function
+
+    ''' <summary>
+    ''' Sets the bit as counted in the byte-swapped layout. On a little-endian host, bit 0 gives the
+    ''' mask 16777216 (bit 24), and bit 8 gives bit 16.
+    ''' </summary>
+    Private Function BitOnL(ByRef val As Integer, ByVal bit As Integer)
+
+        val = val Or ntohl(1 << bit)
+
+        Return True
+
+    End Function
+
+    ''' <summary>
+    ''' Clears the bit in the byte-swapped layout. On a little-endian host, bit 0 clears bit 24 and
+    ''' leaves the other 31 bits unchanged.
+    ''' </summary>
+    Private Function BitOffL(ByRef val As Integer, ByVal bit As Integer)
+
+        val = val And ntohl((Not (1 << bit)))
+
+        Return True
+
+    End Function
+
+    Private IsSetUpgmValue As Boolean = False
+    Private strTaitol As String = String.Empty
+
+    Private _UpgmFile As New UpgmFile    '初期低温冷却系ﾌｧｲﾙ用
+
+    Private _FrmInitCold As New FrmInitCold
+    '------------------------------------------------------
+
+    Public Sub New()
+
+        ' Set before InitializeComponent, so it is already True while the designer code runs.
+        IsSetUpgmValue = True
+        InitializeComponent()
+
+    End Sub
+
+    Public Overloads Sub Show(ByVal owner As System.Windows.Forms.IWin32Window, ByVal fileName As String)
+
+        ' Assigned before MyBase.Show, because the Shown handler reads it when the file is loaded.
+        Me._fileName = fileName
+        MyBase.Show(owner)
+
+        '最前面フラグを落とす。
+        Me.TopMost = False
+
+    End Sub
+
+    Private Sub FrmEditCold_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+
+        ' The menu item for the current language is disabled. Any other value leaves both items as
+        ' the designer set them.
+        If g_PrgInit.PrgInit.lngLang = 0 Then
+
+            TSM_Language_J.Enabled = False
+            TSM_Language_E.Enabled = True
+
+        ElseIf g_PrgInit.PrgInit.lngLang = 1 Then
+
+            TSM_Language_J.Enabled = True
+            TSM_Language_E.Enabled = False
+
+        End If
+
+        Me.btnDummy.Focus()
+
+    End Sub
+
+    Private Sub LoadLabelText()
+
+        ' The base title is kept on the first call only, so repeated calls do not stack file
+        ' names.
+        If strTaitol = String.Empty Then strTaitol = Me.Text
+        Me.Text = strTaitol & " - " & IO.Path.GetFileName(Me._fileName)
+
+        Dim bmpImage As Object
+
+        bmpImage = New Bitmap(My.Resources.Print)
+        bmpImage.MakeTransparent(ColorTranslator.FromOle(RGB(255, 255, 153)))
+        Me.cmd_Print.Image = bmpImage
+        bmpImage = New Bitmap(My.Resources.Save)
+        bmpImage.MakeTransparent(ColorTranslator.FromOle(RGB(255, 255, 153)))
+        Me.cmd_Save.Image = bmpImage
+
+    End Sub
+
+    Private Sub FrmEditCold_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+
+        Select Case g_PrgInit.PrgInit.lngLang
+            Case 0
+                Me.TSM_Language_J.Enabled = False
+                Me.TSM_Language_E.Enabled = True
+            Case 1
+                Me.TSM_Language_J.Enabled = True
+                Me.TSM_Language_E.Enabled = False
+        End Select
+
+        ' The form stays hidden while the file is read and checked, so an invalid file never shows
+        ' an empty editor.
+        Me.Visible = False
+
+        If False = _UpgmFile.ReadFile(_fileName) Then GoTo _End
+        If False = _UpgmFile.Check() Then GoTo _End
+
+        IsSetFrmInitCold = True
+        FrmInitColdShow()
+        Me.Visible = True
+        Exit Sub
+
+_End:
+
+        ' The count includes this form. With no other editor open and the navigator hidden,
+        ' nothing is left to return to, so the application exits.
+        If Application.OpenForms.Count > 2 Then
+            frm_FileNavi.Visible = True
+        Else
+            If frm_FileNavi.Visible = False Then
+                FrmStart.Close()
+                Application.Exit()
+            End If
+        End If
+        Me.Close()
+
+    End Sub
+
+    ''' <summary>
+    ''' TSAとTSD間の形式チェンジが行われたか？
+    ''' </summary>
+    ''' <param name="_from">変換後の方式を調べる対象タイプ</param>
+    ''' <param name="_to">変換後の方式</param>
+    Private Function IsTSxToTSxChanged(ByVal _from As String, ByVal _to As String) As Boolean
+        ' This is true only when the header's pattern type matches the code for _from (TSA 0, TSD
+        ' 1, TSE 2, TSB 3) and the dialog button for _to is checked. Unknown names give False.
+        ' Passing the same type twice is true when nothing changed.
+        Dim h As UpgmFile._UPGM_FILE_HEAD = _UpgmFile.r.header
+        Dim from As Integer
+
+        Select Case _from
+            Case "TSA"
+                from = 0
+            Case "TSD"
+                from = 1
+            Case "TSE"
+                from = 2
+            Case "TSB"
+                from = 3
+            Case Else
+                Return False
+        End Select
+        Select Case _to
+            Case "TSA"
+                Return (from = h.d_pattern_type AndAlso _FrmInitCold.rdb_TSA.Checked)
+            Case "TSD"
+                Return (from = h.d_pattern_type AndAlso _FrmInitCold.rdb_TSD.Checked)
+            Case "TSE"
+                Return (from = h.d_pattern_type AndAlso _FrmInitCold.rdb_TSE.Checked)
+            Case "TSB"
+                Return (from = h.d_pattern_type AndAlso _FrmInitCold.rdb_TSB.Checked)
+            Case Else
+                Return False
+        End Select
+
+    End Function
+
+    ''' <summary>
+    ''' TSAとTSD間の形式チェンジが行われたか？
+    ''' </summary>
+    ''' <param name="_t1">変換対象</param>
+    ''' <param name="_t2">変換対象</param>
+    ''' <returns>変更されたか</returns>
+    Private Function IsTSx_TSxChanged(ByVal _t1 As String, ByVal _t2 As String) As Boolean
+        ' Both directions are tested, so the order of the arguments does not matter.
+        Return IsTSxToTSxChanged(_t1, _t2) OrElse IsTSxToTSxChanged(_t2, _t1)
+    End Function
+
+End Class

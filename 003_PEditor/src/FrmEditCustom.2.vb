@@ -1,0 +1,82 @@
+Imports System.Math
+
+Partial Public Class FrmEditCustom
+    Inherits Form
+
+    '表示項目制限
+    Dim intGraphTopStep As Integer = 0 'グラフ表示先頭
+    ''' <summary>
+    ''' Seven matches the seven slots in the step control arrays below.
+    ''' </summary>
+    Dim intGraphStepCount As Integer = 7 'グラフ表示項目数
+    Dim intSimTopStep As Integer = 0 'SIM表示先頭
+    Dim intSimStepCount As Integer = 10 'SIM表示項目数
+    Dim intSimPrintCount As Integer = 4 '印刷数
+
+    'SIMコントロール配列
+    Dim Lab_Hd(20) As Label
+
+    '遷移コントロール配列
+    Dim cmd_Step(6) As Button
+    ''' <summary>
+    ''' Each (6) bound is an upper index, so these arrays hold 7 controls (0 to 6), one per visible
+    ''' step.
+    ''' </summary>
+    Dim txt_Temp(6) As TextBox
+    Dim txt_Humi(6) As TextBox
+    Dim txt_Press(6) As TextBox
+    Dim txt_WallTemp(6) As TextBox
+    Dim txt_TimeH(6) As TextBox
+    Dim txt_TimeM(6) As TextBox
+    Dim cmb_Temp(6) As ComboBox
+    Dim cmb_Humi(6) As ComboBox
+    Dim cmb_Press(6) As ComboBox
+    Dim cmb_WallTemp(6) As ComboBox
+    Dim txt_Ref(6) As TextBox
+    Dim cmb_Soak(6) As ComboBox
+    Dim cmb_Sample(6) As ComboBox
+    Dim txt_DevMax(6) As TextBox
+    Dim txt_DevMin(6) As TextBox
+    Dim cmb_Pause(6) As ComboBox
+    Dim cmb_Wind(6) As ComboBox
+    Dim txt_TSON(6) As TextBox
+    ''' <summary>
+    ''' Upper bound 28 gives 29 slots, indices 0 to 28.
+    ''' </summary>
+    Dim str_CopyData(28) As String
+
+    Dim Cmd_GS(8) As Button
+
+    Dim bleListSelect As Boolean = False
+    Dim BleNUDChanged As Boolean = False
+    Dim BleLoadChanged As Boolean = False
+    Dim BleGraph As Boolean = False
+    Dim BleChagePrg As Boolean = False
+    Dim BleInit As Boolean = False
+    Dim bleListEndTab As Boolean = False
+
+    ''' <summary>
+    ''' RGB puts red in the low byte, so this equals &amp;H99FFFF.
+    ''' </summary>
+    Dim intTransparentRGB As Integer = RGB(&HFF, &HFF, &H99)
+
+    '印刷
+    Dim PrintPageCnt As Single = 0                      '改変 09/11/11
+    Dim PrintPageMax As Single = 0                      '改変 09/11/11
+    Dim PrintPageNum As Single = 0                      '改変 09/11/11
+    Dim PrintMode As enmPrintMode = enmPrintMode.PRINT_LIST '改変 09/11/11
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        ' Components are released only on an explicit Dispose, not during finalization.
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+End Class

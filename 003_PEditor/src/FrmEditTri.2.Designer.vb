@@ -1,0 +1,4 @@
+Partial Class FrmEditTri
+    Inherits System.Windows.Forms.Form
+
+End Class
