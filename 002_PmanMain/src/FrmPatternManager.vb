@@ -221,7 +221,7 @@ Public Class FrmPatternManager
         ) Handles showTimer_P.Tick
 
         'P_Editorプロセス確認
-        If Process.GetProcessesByName("P-Editor").Length = 0 Then
+        If GetProcessesByName("P-Editor").Length = 0 Then
             ' Any running process with this name keeps the form minimized, including copies not
             ' started from here.
             showTimer_P.Enabled = False
@@ -247,7 +247,7 @@ Public Class FrmPatternManager
         ) Handles showTimer_L.Tick
 
         'P_Viewerプロセス確認
-        If Process.GetProcessesByName("P-Viewer").Length = 0 Then
+        If GetProcessesByName("P-Viewer").Length = 0 Then
             showTimer_L.Enabled = False
             Me.WindowState = FormWindowState.Normal
             Me.TopMost = True
@@ -269,7 +269,7 @@ Public Class FrmPatternManager
         ) Handles showTimer_PM.Tick
 
         'binJsonプロセス確認
-        If Process.GetProcessesByName("binJson").Length = 0 Then
+        If GetProcessesByName("binJson").Length = 0 Then
             ' This timer is shared by the Monitor, Setting and converter launches, so starting
             ' another of them before it stops just restarts the same one-second poll.
             showTimer_PM.Enabled = False
@@ -415,6 +415,8 @@ Public Class FrmPatternManager
 
         'フォント設定
         Me.Font = New System.Drawing.Font(rm.getString("FONT_DEF").ToString(), 9)
+        ' The menu takes the same 9-point font, so that all four menus fit the window (Mono's menu font is 11 points).
+        MenuStrip1.Font = Me.Font
 
     End Sub
 
@@ -557,7 +559,7 @@ Public Class FrmPatternManager
                     Dim ary() As Process
                     ' Every process named Pman is ended, including ones that were not started from
                     ' this menu.
-                    ary = Process.GetProcessesByName("Pman")
+                    ary = GetProcessesByName("Pman")
                     Dim i As Integer
                     For i = 0 To ary.Length - 1
                         ary(i).Kill()
@@ -590,7 +592,7 @@ Public Class FrmPatternManager
             app.StartInfo.Arguments = g_PrgInit.PrgInit.lngLang.ToString
 
             '起動するアプリケーションの設定
-            app.StartInfo.FileName = System.Windows.Forms.Application.StartupPath & "\BinJson.exe"
+            app.StartInfo.FileName = System.Windows.Forms.Application.StartupPath & "\binJson.exe"
 
             '起動を試みる
             If System.IO.File.Exists(app.StartInfo.FileName) Then

@@ -1,27 +1,11 @@
 Public Class InitFile
+    Inherits Win32Api
     ''' <summary>
     ''' Holds the settings in use; the constructor overwrites only the language and leaves the rest
     ''' as built here.
     ''' </summary>
     Private objPRGinit As New PRG_Init(New String(25) {})
     Private strFileName As String
-    Public Declare Auto Function GetPrivateProfileString Lib "KERNEL32.DLL" (ByVal lpAppName As String, _
-                                                                     ByVal lpKeyName As String, _
-                                                                     ByVal lpDefault As String, _
-                                                                     ByVal lpReturnedString As System.Text.StringBuilder, _
-                                                                     ByVal nSize As Integer, _
-                                                                     ByVal lpFileName As String) As Integer
-
-    Public Declare Function WritePrivateProfileString Lib "KERNEL32.DLL" (ByVal lpAppName As String, _
-                                                                                             ByVal lpKeyName As String, ByVal lpString As String, _
-                                                                                             ByVal lpFileName As String) As Integer
-    Public Declare Function AttachThreadInput Lib "user32.dll" (ByVal idAttach As Integer, _
-                                                                     ByVal idAttachTo As Integer, _
-                                                                     ByVal fAttach As Boolean) As Boolean
-    Public Declare Function GetForegroundWindow Lib "user32.dll" () As IntPtr
-    Public Declare Function GetWindowThreadProcessId Lib "user32.dll" (ByVal hwnd As IntPtr, _
-                                                                     ByRef lpdwProcessId As Integer) _
-                                                                     As Integer
 
     ''' <summary>
     ''' Reads LanguageInf/Language from the given settings file. With an empty file name nothing is

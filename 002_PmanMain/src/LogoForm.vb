@@ -55,6 +55,8 @@ Public Class LogoForm
     ''' </summary>
     Private Sub SetVisiblePrivate(ByVal sender As Object, ByVal e As EventArgs)
         Me.Visible = CType(sender, Boolean)
+        ' Mono shows the splash on the main thread, which Startup then blocks: paint it now.
+        Application.DoEvents()
     End Sub
 #End Region
 

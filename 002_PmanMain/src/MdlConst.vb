@@ -48,4 +48,22 @@ Module MdlConst
     Public g_AppPath As String = IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
     Public gc_Path As String = Application.StartupPath
 
+    ''' <summary>
+    ''' The running processes of a program, by its name without ".exe". Under Mono a managed program
+    ''' runs as mono (or mono-sgen), so such a process is matched by the program file it runs.
+    ''' </summary>
+    Public Function GetProcessesByName(ByVal name As String) As Process()
+        Dim found As New List(Of Process)
+        For Each p As Process In Process.GetProcesses()
+            Try
+                Dim args As String() = {p.ProcessName}
+                If p.ProcessName.StartsWith("mono") Then args = IO.File.ReadAllText("/proc/" & p.Id & "/cmdline").Replace("\", "/").Split(ChrW(0))
+                If args.Any(Function(a) String.Equals(IO.Path.GetFileNameWithoutExtension(a), name, StringComparison.OrdinalIgnoreCase)) Then found.Add(p)
+            Catch ex As Exception
+                ' The process ended while it was looked at.
+            End Try
+        Next
+        Return found.ToArray()
+    End Function
+
 End Module

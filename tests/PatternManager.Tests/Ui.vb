@@ -1,0 +1,84 @@
+Imports System.Collections.Concurrent
+Imports System.Reflection
+Imports System.Threading
+
+<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Test helpers: every test body runs on one UI thread (the programs' default forms and settings are
+''' shared), message boxes are answered as a user would, and settings files sit in the startup folder.
+''' </summary>
+Public Module Ui
+    Private ReadOnly work As New BlockingCollection(Of Action)
+    Private uiThread As Thread
+
+    ''' <summary>Runs body on the UI thread and rethrows what it throws.</summary>
+    Public Sub Run(ByVal body As Action)
+        If uiThread Is Nothing Then
+            uiThread = New Thread(Sub()
+                                      For Each a As Action In work.GetConsumingEnumerable()
+                                          a()
+                                      Next
+                                  End Sub) With {.IsBackground = True}
+            uiThread.SetApartmentState(ApartmentState.STA)
+            uiThread.Start()
+        End If
+        Dim failure As Exception = Nothing
+        Using done As New ManualResetEventSlim()
+            work.Add(Sub()
+                         Try
+                             body()
+                         Catch ex As Exception
+                             failure = ex
+                         Finally
+                             done.Set()
+                         End Try
+                     End Sub)
+            done.Wait()
+        End Using
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    ''' <summary>Runs action; each message box it opens is answered with result. Returns the texts shown.</summary>
+    Public Function Answering(ByVal result As DialogResult, ByVal action As Action) As List(Of String)
+        Dim texts As New List(Of String)
+        Dim seen As New HashSet(Of Form)
+        Dim t As New Windows.Forms.Timer With {.Interval = 20}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   If f.GetType().Name = "MessageBoxForm" AndAlso seen.Add(f) Then
+                                       texts.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                                       f.DialogResult = result
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Stop()
+            t.Dispose()
+        End Try
+        Return texts
+    End Function
+
+    ''' <summary>Lets queued window messages and timers run for the given time.</summary>
+    Public Sub Pump(ByVal milliseconds As Integer)
+        Dim until As Date = Now.AddMilliseconds(milliseconds)
+        Do
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop While Now < until
+    End Sub
+
+    ''' <summary>The INIT folder beside the programs, as their Startup creates it.</summary>
+    Public Function InitFolder() As String
+        Dim folder As String = IO.Path.Combine(Application.StartupPath, "INIT")
+        IO.Directory.CreateDirectory(folder)
+        Return folder
+    End Function
+
+    Public Function CallPrivate(ByVal target As Object, ByVal name As String, ParamArray args As Object()) As Object
+        Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
+    End Function
+End Module
