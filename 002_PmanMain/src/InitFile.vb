@@ -1,8 +1,8 @@
-Public Class InitFile
+Partial Public Class InitFile
     Inherits Win32Api
     ''' <summary>
-    ''' Holds the settings in use; the constructor overwrites only the language and leaves the rest
-    ''' as built here.
+    ''' Holds the settings in use; the constructor overwrites the language (and, where a part
+    ''' loads them, its other settings) and leaves the rest as built here.
     ''' </summary>
     Private objPRGinit As New PRG_Init(New String(25) {})
     Private strFileName As String
@@ -25,8 +25,12 @@ Public Class InitFile
             Else
                 objPRGinit.lngLang = CLng(0)
             End If
-
+            LoadSettings(strFile)
         End If
+    End Sub
+
+    ''' <summary>Reads the rest of the settings where the part holds them (the editor's values).</summary>
+    Partial Private Sub LoadSettings(ByVal strFile As String)
     End Sub
 
     Public Property PrgInit() As PRG_Init
@@ -75,7 +79,7 @@ Public Class InitFile
             Case Else
                 LangDst = "." & MdlConst.asm.GetName.Name.ToString 'siryo
         End Select
-        MdlConst.rm = New Resources.ResourceManager(MdlConst.asm.GetName.Name + LangDst, _
+        MdlConst.rm = New Resources.ResourceManager(MdlConst.asm.GetName.Name.Replace("-", "_") + LangDst, _
                                       MdlConst.asm)
     End Sub
 
@@ -85,7 +89,8 @@ Public Class InitFile
     ''' is briefly attached to the foreground window's thread so Activate takes effect, then
     ''' detached.
     ''' </summary>
-    Public Sub ActivateForm()
+    Public Sub ActivateForm(Optional ByVal frm As Form = Nothing)
+        If frm Is Nothing Then frm = FrmPatternManager
         Dim hwnd As IntPtr
         Dim PidA, PidB As Integer
         hwnd = GetForegroundWindow()
@@ -94,12 +99,12 @@ Public Class InitFile
         ' The return values are thread ids; the process id written into PidB is not used.
         PidA = GetWindowThreadProcessId(hwnd, PidB)
 
-        hwnd = FrmPatternManager.Handle
+        hwnd = frm.Handle
         PidB = 0
         Dim frmPid As Integer = GetWindowThreadProcessId(hwnd, PidB)
 
         AttachThreadInput(frmPid, PidA, True)
-        FrmPatternManager.Activate()
+        frm.Activate()
         AttachThreadInput(frmPid, PidA, False)
     End Sub
 #End Region

@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 
+Namespace EditCustom
 Partial Public Class FrmEditCustom
     Inherits System.Windows.Forms.Form
 
@@ -87,3 +88,4 @@ Partial Public Class FrmEditCustom
     End Sub
 
 End Class
+End Namespace

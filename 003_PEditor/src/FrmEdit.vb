@@ -105,10 +105,6 @@ Partial Public Class FrmEdit
     Dim PrintPageCnt As Single      '現在印刷中のページ番号
     Dim PrintPageMax As Single      '印刷対象の最大ページ数
     Dim PrintPageNum As Single      '1ページ内の行数
-    ''' <summary>
-    ''' A class-level Dim is Private. Until it is assigned, PrintMode holds 0, which is
-    ''' Enum_gmPrintModeGraph, so reading it before any assignment selects graph printing.
-    ''' </summary>
     Dim PrintMode As enmPrintMode   '印刷する内容
 
 
@@ -117,14 +113,6 @@ Partial Public Class FrmEdit
     '   定数宣言
     '　機能：印刷要求の内容
     '////////////////////////////////////////////////////////////////////////////////////////////
-    Enum enmPrintMode
-        ''' <summary>
-        ''' These explicit values matter because an unassigned enmPrintMode field holds 0.
-        ''' Renumbering would change which mode an unset PrintMode selects.
-        ''' </summary>
-        Enum_gmPrintModeGraph = 0                   'グラフ印刷
-        Enum_gmSimulation = 1                       ' シミュレーション印刷
-    End Enum
 
     '////////////////////////////////////////////////////////////////////////////////////////////
     '   定数宣言

@@ -1,6 +1,7 @@
 Option Explicit On
 
 
+Namespace EditCustom
 Partial Public Class FrmEditCustom
     Inherits System.Windows.Forms.Form
 
@@ -298,3 +299,4 @@ Partial Public Class FrmEditCustom
     End Sub
 
 End Class
+End Namespace

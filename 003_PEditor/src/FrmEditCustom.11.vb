@@ -1,3 +1,4 @@
+Namespace EditCustom
 Partial Public Class FrmEditCustom
     Inherits System.Windows.Forms.Form
 
@@ -289,3 +290,4 @@ Partial Public Class FrmEditCustom
     End Sub
 
 End Class
+End Namespace

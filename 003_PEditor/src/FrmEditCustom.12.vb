@@ -1,5 +1,6 @@
 Imports System.ComponentModel
 
+Namespace EditCustom
 Partial Public Class FrmEditCustom
     Inherits Form
 
@@ -893,3 +894,4 @@ FOCUS:
     End Sub
 
 End Class
+End Namespace

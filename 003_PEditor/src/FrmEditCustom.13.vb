@@ -1,6 +1,7 @@
 Imports Microsoft.VisualBasic.FileSystem
 Imports System.IO.Ports
 
+Namespace EditCustom
 Partial Public Class FrmEditCustom
 	Inherits System.Windows.Forms.Form
 
@@ -365,3 +366,4 @@ Partial Public Class FrmEditCustom
     End Sub
 
 End Class
+End Namespace

@@ -1,5 +1,6 @@
 Imports System.Drawing.Drawing2D
 
+Namespace EditCustom
 Partial Public Class FrmEditCustom
     Inherits System.Windows.Forms.Form
 
@@ -492,3 +493,4 @@ Partial Public Class FrmEditCustom
     End Sub
 
 End Class
+End Namespace

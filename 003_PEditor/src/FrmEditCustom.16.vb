@@ -1,3 +1,4 @@
+Namespace EditCustom
 Partial Public Class FrmEditCustom
     Inherits System.Windows.Forms.Form
 
@@ -544,3 +545,4 @@ Partial Public Class FrmEditCustom
   End Function
 
 End Class
+End Namespace

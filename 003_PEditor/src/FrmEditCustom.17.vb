@@ -3,6 +3,7 @@ Imports System.Drawing.Printing
 Imports System.Timers
 Imports Microsoft.VisualBasic.ApplicationServices
 
+Namespace EditCustom
 Partial Public Class FrmEditCustom
     Inherits System.Windows.Forms.Form
 
@@ -446,3 +447,4 @@ Partial Public Class FrmEditCustom
 
 
 End Class
+End Namespace

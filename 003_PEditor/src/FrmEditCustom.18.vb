@@ -7,6 +7,7 @@ Imports Microsoft.VisualBasic
 Imports Microsoft.Win32
 Imports System.Text.Encoding
 #End Region
+Namespace EditCustom
 
 Partial Public Class FrmEditCustom
     Inherits System.Windows.Forms.Form
@@ -428,3 +429,4 @@ Partial Public Class FrmEditCustom
     End Sub
 
 End Class
+End Namespace

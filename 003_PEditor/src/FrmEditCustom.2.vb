@@ -1,5 +1,6 @@
 Imports System.Math
 
+Namespace EditCustom
 Partial Public Class FrmEditCustom
     Inherits Form
 
@@ -80,3 +81,4 @@ Partial Public Class FrmEditCustom
     End Sub
 
 End Class
+End Namespace

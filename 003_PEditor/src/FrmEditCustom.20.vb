@@ -1,5 +1,6 @@
 Imports System.Resources
 
+Namespace EditCustom
 Partial Public Class FrmEditCustom
     Inherits System.Windows.Forms.Form
 
@@ -104,3 +105,4 @@ Partial Public Class FrmEditCustom
 
 
 End Class
+End Namespace

@@ -3,6 +3,7 @@ Option Explicit On
 
 Imports System.Drawing.Drawing2D
 
+Namespace EditCustom
 Partial Public Class FrmEditCustom
 	Inherits System.Windows.Forms.Form
 	
@@ -794,3 +795,4 @@ Partial Public Class FrmEditCustom
 
 		
 End Class
+End Namespace

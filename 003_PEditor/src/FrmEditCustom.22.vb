@@ -1,5 +1,6 @@
 Imports System.IO
 
+Namespace EditCustom
 Partial Public Class FrmEditCustom
     Inherits System.Windows.Forms.Form
 
@@ -486,3 +487,4 @@ Partial Public Class FrmEditCustom
 #End Region
 
 End Class
+End Namespace

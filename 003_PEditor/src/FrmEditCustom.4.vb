@@ -1,5 +1,6 @@
 Imports System.IO
 
+Namespace EditCustom
 Partial Public Class FrmEditCustom
     Inherits System.Windows.Forms.Form
 
@@ -80,3 +81,4 @@ Partial Public Class FrmEditCustom
     End Function
 
 End Class
+End Namespace

@@ -5,6 +5,7 @@ Imports P_Editor.Module1
 Imports P_Editor.Const_address
 Imports P_Editor.Define_address
 
+Namespace EditCustom
 Partial Public Class FrmEditCustom
     Inherits System.Windows.Forms.Form
 
@@ -408,3 +409,4 @@ Partial Public Class FrmEditCustom
     End Function
 
 End Class
+End Namespace

@@ -1,4 +1,5 @@
 Imports System.IO
+Namespace EditCustom
 Partial Public Class FrmEditCustom
     Inherits System.Windows.Forms.Form
 
@@ -402,3 +403,4 @@ Partial Public Class FrmEditCustom
         End If
     End Sub
 End Class
+End Namespace

@@ -1,5 +1,6 @@
 Option Strict Off
 Option Explicit On
+Namespace EditCustom
 Partial Public Class FrmEditCustom
     Inherits System.Windows.Forms.Form
 
@@ -1008,3 +1009,4 @@ Partial Public Class FrmEditCustom
     End Function
 
 End Class
+End Namespace

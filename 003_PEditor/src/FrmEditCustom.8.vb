@@ -1,3 +1,4 @@
+Namespace EditCustom
 Partial Public Class FrmEditCustom
     Inherits System.Windows.Forms.Form
 
@@ -165,3 +166,4 @@ Partial Public Class FrmEditCustom
 #End Region
 
 End Class
+End Namespace

@@ -1,5 +1,6 @@
 Option Explicit On
 
+Namespace EditCustom
 Partial Public Class FrmEditCustom
     Inherits System.Windows.Forms.Form
 
@@ -362,3 +363,4 @@ Partial Public Class FrmEditCustom
 
 
 End Class
+End Namespace

@@ -1,3 +1,4 @@
+Namespace EditCustom
 Partial Class FrmEditCustom
     Inherits System.Windows.Forms.Form
 
@@ -64,3 +65,4 @@ Partial Class FrmEditCustom
     Friend WithEvents NUD_WarnDevWallTempMin As System.Windows.Forms.NumericUpDown
     Friend WithEvents grb_WarnDevPress As System.Windows.Forms.GroupBox
 End Class
+End Namespace

@@ -4,6 +4,7 @@ Imports System.Drawing.Printing
 Imports System.ComponentModel
 
 
+Namespace EditCustom
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class FrmEditCustom
     Inherits System.Windows.Forms.Form
@@ -218,3 +219,4 @@ Partial Public Class FrmEditCustom
     ''' </summary>
     Private ListMoveCancel As Boolean
 End Class
+End Namespace

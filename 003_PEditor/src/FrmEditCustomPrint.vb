@@ -1,6 +1,7 @@
 Option Explicit On
 Imports System.Drawing.Printing
 
+Namespace EditCustom
 Partial Public Class FrmEditCustom
     Inherits System.Windows.Forms.Form
 
@@ -254,3 +255,4 @@ Partial Public Class FrmEditCustom
 
 #End Region
 End Class
+End Namespace

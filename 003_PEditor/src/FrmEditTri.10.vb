@@ -4,6 +4,7 @@ Option Explicit On
 Imports System.Windows.Forms
 Imports VB = Microsoft.VisualBasic
 
+Namespace EditTri
 Partial Public Class FrmEditTri
 	Inherits System.Windows.Forms.Form
 	
@@ -472,3 +473,4 @@ Partial Public Class FrmEditTri
 
     End Sub
 End Class
+End Namespace

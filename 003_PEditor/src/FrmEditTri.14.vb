@@ -1,4 +1,5 @@
 Imports P_Editor.Mdl_GraphEditTri
+Namespace EditTri
 Partial Public Class FrmEditTri
     Inherits System.Windows.Forms.Form
 
@@ -480,3 +481,4 @@ Partial Public Class FrmEditTri
     End Sub
 
 End Class
+End Namespace

@@ -1,5 +1,6 @@
 Imports P_Editor.Module1
 
+Namespace EditTri
 Partial Public Class FrmEditTri
     Inherits System.Windows.Forms.Form
 
@@ -541,3 +542,4 @@ Partial Public Class FrmEditTri
 
 #End Region
 End Class
+End Namespace

@@ -1,3 +1,4 @@
+Namespace EditTri
 Partial Public Class FrmEditTri
     Inherits System.Windows.Forms.Form
 
@@ -438,3 +439,4 @@ Partial Public Class FrmEditTri
 
 #End Region
 End Class
+End Namespace

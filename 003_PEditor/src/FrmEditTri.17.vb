@@ -1,3 +1,4 @@
+Namespace EditTri
 Partial Public Class FrmEditTri
     Inherits System.Windows.Forms.Form
 
@@ -507,3 +508,4 @@ Partial Public Class FrmEditTri
 
 
 End Class
+End Namespace

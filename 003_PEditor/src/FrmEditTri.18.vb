@@ -3,6 +3,7 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 
 
+Namespace EditTri
 Partial Public Class FrmEditTri
     Inherits System.Windows.Forms.Form
 
@@ -158,3 +159,4 @@ Partial Public Class FrmEditTri
 
     End Function
 End Class
+End Namespace

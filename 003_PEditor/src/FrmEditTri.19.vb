@@ -4,6 +4,7 @@ Option Explicit On
 Imports System.IO
 Imports System.Text
 Imports System.Drawing.Printing
+Namespace EditTri
 Partial Public Class FrmEditTri
     Inherits System.Windows.Forms.Form
 
@@ -218,3 +219,4 @@ Partial Public Class FrmEditTri
     End Sub
 #End Region
 End Class
+End Namespace

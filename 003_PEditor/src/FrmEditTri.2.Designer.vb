@@ -1,4 +1,6 @@
+Namespace EditTri
 Partial Class FrmEditTri
     Inherits System.Windows.Forms.Form
 
 End Class
+End Namespace

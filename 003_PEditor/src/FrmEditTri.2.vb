@@ -1,3 +1,4 @@
+Namespace EditTri
 Partial Public Class FrmEditTri
     Inherits System.Windows.Forms.Form
 
@@ -1247,3 +1248,4 @@ Partial Public Class FrmEditTri
 #End Region
 
 End Class
+End Namespace

@@ -3,6 +3,7 @@ Imports P_Common.Graph
 Imports P_Common.PrnStr
 Imports P_Eclipse.ClsEclipse
 
+Namespace EditTri
 Partial Public Class FrmEditTri
     Inherits System.Windows.Forms.Form
 
@@ -354,3 +355,4 @@ Partial Public Class FrmEditTri
     End Sub
 
 End Class
+End Namespace

@@ -16,6 +16,7 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Imports System.IO
 Imports System.Drawing.Printing
+Namespace EditTri
 Partial Public Class FrmEditTri
     Inherits System.Windows.Forms.Form
 
@@ -374,3 +375,4 @@ Partial Public Class FrmEditTri
 
 
 End Class
+End Namespace

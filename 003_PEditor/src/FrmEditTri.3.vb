@@ -1,5 +1,6 @@
 Imports System.IO
 
+Namespace EditTri
 Partial Public Class FrmEditTri
     Inherits System.Windows.Forms.Form
 
@@ -92,3 +93,4 @@ Partial Public Class FrmEditTri
 
 
 End Class
+End Namespace

@@ -1,3 +1,4 @@
+Namespace EditTri
 Partial Public Class FrmEditTri
     Inherits System.Windows.Forms.Form
 
@@ -458,3 +459,4 @@ Partial Public Class FrmEditTri
     End Function
 
 End Class
+End Namespace

@@ -1,5 +1,6 @@
 Imports System.IO
 
+Namespace EditTri
 Partial Public Class FrmEditTri
     Inherits System.Windows.Forms.Form
 
@@ -236,3 +237,4 @@ Partial Public Class FrmEditTri
     End Sub
 
 End Class
+End Namespace

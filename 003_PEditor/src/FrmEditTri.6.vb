@@ -1,3 +1,4 @@
+Namespace EditTri
 Partial Public Class FrmEditTri
     Inherits System.Windows.Forms.Form
 
@@ -829,3 +830,4 @@ AddStartPress:
 #End Region
 
 End Class
+End Namespace

@@ -1,3 +1,4 @@
+Namespace EditTri
 Partial Public Class FrmEditTri
     Inherits System.Windows.Forms.Form
 
@@ -336,3 +337,4 @@ Partial Public Class FrmEditTri
     End Sub
 
 End Class
+End Namespace

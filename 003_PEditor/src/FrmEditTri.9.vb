@@ -1,3 +1,4 @@
+Namespace EditTri
 Partial Public Class FrmEditTri
     Inherits System.Windows.Forms.Form
 
@@ -290,3 +291,4 @@ Partial Public Class FrmEditTri
     End Sub
 
 End Class
+End Namespace

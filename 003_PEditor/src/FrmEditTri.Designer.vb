@@ -1,3 +1,4 @@
+Namespace EditTri
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FrmEditTri
     Inherits System.Windows.Forms.Form
@@ -219,3 +220,4 @@ Partial Class FrmEditTri
     Private Const c_MaxPixel As Integer = 1024
     Private ListMoveCancel As Boolean
 End Class
+End Namespace

@@ -2,11 +2,6 @@ Option Strict Off
 Option Explicit On
 
 Partial Module Mdl_GraphEdit
-    ''グラフEditデータ
-    Public Const gc_sngGA_Top       As Single = 20.0#           'グラフ描画エリア左上位置
-    Public Const gc_sngGA_Left      As Single = 50.0#
-    Public Const gc_sngGA_Height    As Single = 300.0#          'グラフ描画エリア長さ
-    Public Const gc_sngGA_Width     As Single = 750.0#
 
     ''' <summary>
     ''' グラフ時間取得

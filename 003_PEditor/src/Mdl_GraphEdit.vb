@@ -12,51 +12,15 @@ Partial Module Mdl_GraphEdit
     Public Const gc_intDrawStringHeigh As Integer = 13
     Public Const gc_HumiNothingSize As Integer = 10
 
-#Region "コントロール選択状態種別(integer)"
-    '曲線選択状態種別
-    Public Enum enmKind
-        kindTemp = 1    '温度曲線選択
-        kindHumi        '湿度曲線選択
-        kindPress       '気圧曲線選択
-    End Enum
-#End Region
 
-#Region "編集モード種別(integer)"
-    '編集モード種別
-    Public Enum enmMode
-        ModeNoSel = 0        '選択モードなし
-        ModeSelectPoint1     '開始点選択モード
-        ModeSelectPoint2     '終了点選択モード
-        ModeEditing          '編集中モード
-    End Enum
-#End Region
 
 #Region "ゲラフ情報構造体"
     'ゲラフ設定値および選択状態ワークエリア
-    Structure g_GraphEditInit
-        Public int_SelStep As Integer
-        '制御曲線選択状態
-        Public int_Kind As enmKind
-        '制御曲線編集状態
-        Public int_Mode As enmMode
-        Public GJTemp As g_GraphJiku       'グラフ温度軸
-        Public GJHumi As g_GraphJiku       'グラフ湿度軸
-        Public GJPress As g_GraphJiku      'グラフ気圧軸
-        Public GJTime As g_GraphJiku       'グラフ時間軸
-    End Structure
     Public g_GEI As g_GraphEditInit '制御選択状態、（非）選択modeワークエリア
 #End Region
 
 #Region "グラフデータ（各100行分/温度、湿度、気圧）"
     'グラフデータワークエリア（各100行分）
-    Structure g_GraphDate
-        ''' <summary>
-        ''' Index of the last used point, -1 when nothing is loaded. Point 0 is a seed copied from
-        ''' point 1.
-        ''' </summary>
-        Public intCnt As Integer                         'データカウント
-        Public GDI() As g_GraphDateItem 'ゲラフ内容
-    End Structure
     ''' <summary>
     ''' Index 0 is temperature, 1 humidity and 2 pressure. Column i + 1 of each program row feeds
     ''' curve i.
@@ -67,29 +31,6 @@ Partial Module Mdl_GraphEdit
 
 #Region "グラフ呼出し内容（1行分）"
     'グラフデータ（１行内容）
-    Structure g_GraphDateItem
-        Public sngTime As Single             '開始時間（秒）
-        Public bleIncl As Boolean            '開始点を含むフラグ
-        Public bleNot As Boolean             '制御なしフラグ
-        Public sngData As Single             '制御数値
-        Public strRef As String              '制御基準（OFF時）
-        Public intSoak As Integer            '保湿制御(0:OFF 1:ON)
-        Public intSample As Integer          '除湿外調サンプリング時間
-        Public sngDevMax As Single           '除湿外調および除霜指令値範囲MAX
-        Public sngDevMin As Single           '除湿外調および除霜指令値範囲MIN
-        Public intPause As Integer           '自動停止制御(0:OFF 1:ON)
-        Public intWind As Integer            '風量
-        Public intHeater As Integer          '外調機再加熱制御
-        Public intDehu As Integer            '除湿器出力規定値制御
-        Public intSubHu As Integer           '外調機出力規定値制御
-        Public intAutoDrain As Integer       '自動ドレン排出制御
-        Public intTS() As Integer            '温度制限(0:設定なし 1:曲線無効 2:曲線有効)
-        Public intPressCtrl As Integer       '気圧制御
-        Public intVent As Integer            '換気(0:OFF 1:ON)
-        Public intInertCnt As Integer        '保圧圧力分解能
-        Public intInertMax As Single         '保圧圧力最大
-        Public intInertMin As Single         '保圧圧力最小
-    End Structure
 #End Region
 
 #Region "処理中グラフデータ"

@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 
+Namespace EditCustom
 Partial Module Mdl_GraphEditCustom
 #Region "グラフからTEXTデータへの変換 用構造体/定数"
 
@@ -104,3 +105,4 @@ Partial Module Mdl_GraphEditCustom
     End Function
 
 End Module
+End Namespace

@@ -4,6 +4,7 @@ Option Explicit On
 Imports System.Drawing.Drawing2D
 Imports VB = Microsoft.VisualBasic
 
+Namespace EditCustom
 Partial Module Mdl_GraphEditCustom
 
     ''' <summary>
@@ -699,3 +700,4 @@ Partial Module Mdl_GraphEditCustom
     End Sub
 
 End Module
+End Namespace

@@ -1,5 +1,6 @@
 Imports System.Drawing.Drawing2D
 
+Namespace EditCustom
 Partial Module Mdl_GraphEditCustom
 
     Public Const gc_intDrawStringHeigh As Integer = 13
@@ -547,3 +548,4 @@ MakeLineExit:
     End Function
 
 End Module
+End Namespace

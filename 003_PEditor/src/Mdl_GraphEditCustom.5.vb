@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 
+Namespace EditCustom
 Partial Module Mdl_GraphEditCustom
 
     '外部変数
@@ -1010,3 +1011,4 @@ Partial Module Mdl_GraphEditCustom
     End Function
 
 End Module
+End Namespace

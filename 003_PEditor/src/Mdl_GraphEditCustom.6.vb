@@ -1,3 +1,4 @@
+Namespace EditCustom
 Partial Module Mdl_GraphEditCustom
 
     '移動イベント
@@ -381,3 +382,4 @@ Partial Module Mdl_GraphEditCustom
     End Function
 
 End Module
+End Namespace

@@ -4,6 +4,7 @@ Option Explicit On
 Imports System.Runtime.Serialization.Formatters.Binary
 Imports System.Text
 
+Namespace EditCustom
 Partial Module Mdl_GraphEditCustom
 
 
@@ -252,3 +253,4 @@ Partial Module Mdl_GraphEditCustom
     End Function
 
 End Module
+End Namespace

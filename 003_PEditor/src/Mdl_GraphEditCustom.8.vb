@@ -4,6 +4,7 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Imports System.Runtime.InteropServices
 Imports System.Text
+Namespace EditCustom
 Partial Module Mdl_GraphEditCustom
 
     '構造体定義
@@ -374,3 +375,4 @@ Partial Module Mdl_GraphEditCustom
     End Sub
 
 End Module
+End Namespace

@@ -3,6 +3,7 @@ Option Explicit On
 Imports System.Math
 
 
+Namespace EditCustom
 Partial Module Mdl_GraphEditCustom
 
 
@@ -599,3 +600,4 @@ Partial Module Mdl_GraphEditCustom
 	End Function
 
 End Module
+End Namespace

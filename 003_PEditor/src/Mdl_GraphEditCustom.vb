@@ -1,3 +1,4 @@
+Namespace EditCustom
 Partial Module Mdl_GraphEditCustom
 
 
@@ -643,3 +644,4 @@ Public g_bleCntAreaPaintFlag As Boolean = True
     End Function
 
 End Module
+End Namespace

@@ -3,14 +3,8 @@ Option Explicit On
 
 Imports System
 
+Namespace EditTri
 Partial Module Mdl_GraphEditTri
-    ''' <summary>
-    ''' The graph area spans x from 50 to 800 and y from 20 to 320 in pixels.
-    ''' </summary>
-    Public Const gc_sngGA_Top As Single = 20
-    Public Const gc_sngGA_Left As Single = 50
-    Public Const gc_sngGA_Height As Single = 300
-    Public Const gc_sngGA_Width As Single = 750
 
 
     '------------------------------------------------------------------------------------------------
@@ -195,3 +189,4 @@ Partial Module Mdl_GraphEditTri
     End Function
 
 End Module
+End Namespace

@@ -1,5 +1,6 @@
 Imports System.Drawing.Drawing2D
 
+Namespace EditTri
 Partial Module Mdl_GraphEditTri
     ''' <summary>
     ''' 恒温槽編集画面-グラフの書き込み
@@ -583,3 +584,4 @@ WORK_NEXT4:
     End Sub
 
 End Module
+End Namespace

@@ -1,10 +1,5 @@
+Namespace EditTri
 Partial Module Mdl_GraphEditTri
-    ''' <summary>
-    ''' Top and left edges of the plot area in pixels. EditLIne uses 800 as the right edge and 320
-    ''' as the bottom.
-    ''' </summary>
-    Public Const gc_sngGA_Top As Single = 20
-    Public Const gc_sngGA_Left As Single = 50
 #Region "表示"
     ''' <summary>
     ''' Legend entries are drawn left to right from x = 50, 110 pixels apart. Sample, compact and
@@ -700,3 +695,4 @@ Partial Module Mdl_GraphEditTri
     End Function
 
 End Module
+End Namespace

@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 Imports System.Math
+Namespace EditTri
 Partial Module Mdl_GraphEditTri
     '===============================================================================
     '   外部変数
@@ -772,3 +773,4 @@ ExitFunction:
     End Function
     
 End Module
+End Namespace

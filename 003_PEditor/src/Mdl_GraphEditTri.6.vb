@@ -2,6 +2,7 @@ Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic
 
+Namespace EditTri
 Partial Module Mdl_GraphEditTri
 
     '******************************************************************************
@@ -321,3 +322,4 @@ Partial Module Mdl_GraphEditTri
 
     End Function
 End Module
+End Namespace

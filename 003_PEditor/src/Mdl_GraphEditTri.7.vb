@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 
+Namespace EditTri
 Partial Module Mdl_GraphEditTri
     '次の行の時刻とデータ値
     Public Sub NowTimeInfoDsp(ByVal objFrm As FrmEditTri, ByVal sngTime As Single, _
@@ -413,3 +414,4 @@ Partial Module Mdl_GraphEditTri
     End Sub
 
 End Module
+End Namespace

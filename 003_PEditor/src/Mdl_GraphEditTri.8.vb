@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic
+Namespace EditTri
 Partial Module Mdl_GraphEditTri
 
 #Region "GraphトPrg"
@@ -567,3 +568,4 @@ Partial Module Mdl_GraphEditTri
     End Function
 
 End Module
+End Namespace

@@ -3,6 +3,7 @@ Imports System.Resources
 Imports VB = Microsoft.VisualBasic
 Imports System.Runtime.Serialization.Formatters.Binary
 
+Namespace EditTri
 Partial Module Mdl_GraphEditTri
 
     '編集用構造体
@@ -199,3 +200,4 @@ Partial Module Mdl_GraphEditTri
         End Try
     End Sub
 End Module
+End Namespace

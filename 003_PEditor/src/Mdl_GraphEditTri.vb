@@ -2,6 +2,7 @@ Option Explicit On
 
 Imports System.Math
 Imports System.Drawing.Imaging
+Namespace EditTri
 Partial Module Mdl_GraphEditTri
 
     Public Const mc_intMaxUndo As Integer = 10
@@ -450,3 +451,4 @@ Partial Module Mdl_GraphEditTri
         Return intIndex
     End Function
 End Module
+End Namespace

@@ -17,10 +17,6 @@ Partial Public Module Module1
 
     '' プログラムの名称最大値（Byte）
 
-    ''' <summary>
-    ''' 99, the highest step index checked when finding the last used step.
-    ''' </summary>
-    Public Const gc_lngInertCntMax As Long = (&H64 - 1)
 
 
     ''

@@ -1,12 +1,4 @@
 Public Module Module1
-    'クラス生成
-    Public rm As Object
-
-    ''' <summary>
-    ''' Only GetPressMax and GetWarnPressMax check this for Nothing. Every other routine here
-    ''' dereferences it directly.
-    ''' </summary>
-    Public g_PrgInit As InitFile
 #Region "定数宣言"
 
 #Region "温度"

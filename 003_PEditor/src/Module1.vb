@@ -403,6 +403,8 @@ Partial Public Module Module1
     ''' then the unchanged assembly name. For example, "P-Editor" gives "P_Editor.P-Editor".
     ''' </summary>
     Public rm = New ResourceManager(asm.GetName.Name.ToString.Replace("-", "_") & "." & asm.GetName.Name.ToString, asm)
+    ''' <summary>Resource key of the editor's title, shown by the version dialog.</summary>
+    Public g_Title As String = "TAITL"
 
 #End Region
 

@@ -1,4 +1,5 @@
 Imports VB = Microsoft.VisualBasic
+Namespace EditTri
 Partial Public Class FrmEditTri
     Inherits System.Windows.Forms.Form
 
@@ -491,3 +492,4 @@ Partial Public Class FrmEditTri
     End Sub
 
 End Class
+End Namespace

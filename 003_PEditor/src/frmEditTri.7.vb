@@ -1,3 +1,4 @@
+Namespace EditTri
 Partial Public Class FrmEditTri
     Inherits System.Windows.Forms.Form
 
@@ -135,3 +136,4 @@ Partial Public Class FrmEditTri
     End Sub
 #End Region
 End Class
+End Namespace

@@ -1,3 +1,4 @@
+Namespace EditCustom
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmPgmGraphDataCustom
     Inherits System.Windows.Forms.Form
@@ -505,3 +506,4 @@ Partial Class frmPgmGraphDataCustom
     Friend WithEvents Lab_DataWallTemp As System.Windows.Forms.Label
 
 End Class
+End Namespace

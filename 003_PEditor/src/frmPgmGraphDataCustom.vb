@@ -1,3 +1,4 @@
+Namespace EditCustom
 Public Class frmPgmGraphDataCustom
     ''' <summary>
     ''' The limit is in seconds; -1 means no limit.
@@ -349,3 +350,4 @@ Public Class frmPgmGraphDataCustom
     End Sub
 
 End Class
+End Namespace

@@ -1,3 +1,4 @@
+Namespace EditTri
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmPgmGraphDataTri
     Inherits System.Windows.Forms.Form
@@ -382,3 +383,4 @@ Partial Class frmPgmGraphDataTri
     Friend WithEvents RateUpDownDummy As System.Windows.Forms.TextBox
 
 End Class
+End Namespace

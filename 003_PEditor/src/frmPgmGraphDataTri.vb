@@ -1,3 +1,4 @@
+Namespace EditTri
 Public Class frmPgmGraphDataTri
 
     ''' <summary>
@@ -414,3 +415,4 @@ Public Class frmPgmGraphDataTri
         End Try
     End Sub
 End Class
+End Namespace

@@ -1,3 +1,4 @@
+Namespace EditCustom
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmPgmGraphInfoCustom
     Inherits System.Windows.Forms.Form
@@ -469,3 +470,4 @@ Partial Class frmPgmGraphInfoCustom
     Friend WithEvents opt_RefSet_Auto As System.Windows.Forms.RadioButton
 
 End Class
+End Namespace

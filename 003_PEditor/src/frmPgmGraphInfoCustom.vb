@@ -1,3 +1,4 @@
+Namespace EditCustom
 Public Class frmPgmGraphInfoCustom
     Private Chk_Sig(32) As CheckBox
     Private Lab_Sig(16) As Label
@@ -478,3 +479,4 @@ Public Class frmPgmGraphInfoCustom
         End Try
     End Sub
 End Class
+End Namespace

@@ -1,3 +1,4 @@
+Namespace EditTri
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmPgmGraphInfoTri
     Inherits System.Windows.Forms.Form
@@ -689,3 +690,4 @@ Partial Class frmPgmGraphInfoTri
     Friend WithEvents NUD_InertCnt As System.Windows.Forms.NumericUpDown
 
 End Class
+End Namespace

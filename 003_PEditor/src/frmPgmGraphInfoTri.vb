@@ -1,4 +1,5 @@
 Option Explicit On
+Namespace EditTri
 ''' <summary>
 ''' Dialog for one step of a run graph. The form's Tag holds the step index, g_GDNow supplies the
 ''' values shown, and OK writes the choices to g_GD(0) to g_GD(2).
@@ -669,3 +670,4 @@ Public Class frmPgmGraphInfoTri
         End Try
     End Sub
 End Class
+End Namespace

@@ -1,3 +1,4 @@
+Namespace EditCustom
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmPgmGraphInitCustom
     Inherits System.Windows.Forms.Form
@@ -481,3 +482,4 @@ Partial Class frmPgmGraphInitCustom
     Friend WithEvents NUD_PressGrid As System.Windows.Forms.NumericUpDown
 
 End Class
+End Namespace

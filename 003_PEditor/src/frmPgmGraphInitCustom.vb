@@ -1,3 +1,4 @@
+Namespace EditCustom
 ''' <summary>
 ''' Dialog that edits the graph ranges and grids held in g_GEI. OK writes and saves them; Cancel
 ''' leaves them as they were.
@@ -502,3 +503,4 @@ Public Class frmPgmGraphInitCustom
         End Try
     End Sub
 End Class
+End Namespace

@@ -1,3 +1,4 @@
+Namespace EditTri
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmPgmGraphInitTri
     Inherits System.Windows.Forms.Form
@@ -479,3 +480,4 @@ Partial Class frmPgmGraphInitTri
     Friend WithEvents Lab_Press_AX As System.Windows.Forms.Label
 
 End Class
+End Namespace

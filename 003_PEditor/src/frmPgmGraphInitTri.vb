@@ -1,3 +1,4 @@
+Namespace EditTri
 Public Class frmPgmGraphInitTri
 
     ''' <summary>
@@ -587,3 +588,4 @@ Public Class frmPgmGraphInitTri
         End With
     End Sub
 End Class
+End Namespace
