@@ -8,9 +8,9 @@ Public Class LogoForm
         '起動時のロゴ表示用（初期状態は非表示）
         'スプラッシュの画像ファイルを取得
         Dim A As Assembly = MyBase.GetType.Assembly
-        ' The base name is the assembly name plus ".SplashScreen"; renaming either one makes this
-        ' lookup fail.
-        Dim r As New ResourceManager(A.GetName.Name + ".SplashScreen", A)
+        ' The base name is the root namespace (the assembly name, "-" read as "_") plus
+        ' ".SplashScreen"; renaming either one makes this lookup fail.
+        Dim r As New ResourceManager(A.GetName.Name.Replace("-", "_") + ".SplashScreen", A)
         ' The timer keeps raising Opacity while the form is hidden, so a later SetVisible(True)
         ' may show it partly or fully faded in.
         Me.Visible = False
