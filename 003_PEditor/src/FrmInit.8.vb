@@ -43,13 +43,13 @@ Partial Public Class FrmInit
             lngInit = g_PrgInit.PrgInit
 
             '装置タイプごとの設定項目の有効化
-            If lngChamberType = enmCHAMBER_CHAMBERTYPES.ThermoStream Or lngChamberType = enmCHAMBER_CHAMBERTYPES.Thermoneedle Then
+            If lngChamberType = enmPGDATA_TYPE.ThermoHygro Or lngChamberType = enmPGDATA_TYPE.Mta Then
 
                 ' Hiding pressure, wall temperature and alarm detection also empties their fields,
                 ' so no values remain in hidden controls.
                 Me.Height = 374                ' フォームサイズ
                 'StandBy設定・チェックボックスが存在する場合に限る
-                If lngChamberType = enmCHAMBER_CHAMBERTYPES.Thermoneedle Then
+                If lngChamberType = enmPGDATA_TYPE.Mta Then
                     ' Thermoneedle cannot use humidity, so the box is cleared as well as locked.
                     chk_Humi.Checked = False    'Thermoneedle選択時は湿度使用を常に不可能（with BO）
                     chk_Humi.Enabled = False
@@ -93,9 +93,9 @@ Partial Public Class FrmInit
                 cmd_Cancel.Top = 314                           ' キャンセルボタン表示位置
 
 
-            ElseIf lngChamberType = enmCHAMBER_CHAMBERTYPES.Thermotron Then
+            ElseIf lngChamberType = enmPGDATA_TYPE.Oven Then
 
-            ElseIf lngChamberType = enmCHAMBER_CHAMBERTYPES.ThermoStreamB Then  'thermo-stream_B形対応 20100527
+            ElseIf lngChamberType = enmPGDATA_TYPE.Custom Then  'thermo-stream_B形対応 20100527
                 Me.Height = 680                 ' フォームサイズ
                 ' Compact mode is cleared on lngInit for this chamber type.
                 lngInit.lngCompact = 0                     'コンパクトモード  常に無効
@@ -192,7 +192,7 @@ Partial Public Class FrmInit
                 cmd_Cancel.Top = 620                           ' キャンセルボタン表示位置
 
 
-            ElseIf lngChamberType = enmCHAMBER_CHAMBERTYPES.AC_45M_XE Then
+            ElseIf lngChamberType = enmPGDATA_TYPE.Tri Then
 
                 Me.Height = 394             ' フォームサイズ
                 grb_State.Size = New System.Drawing.Point(432, 94)          ' 運転状態設定グループ
@@ -454,8 +454,8 @@ Partial Public Class FrmInit
             ' This applies to ThermoStream, Thermoneedle and AC_45M_XE, in profile mode only. The
             ' chamber blocks above only make these boxes visible; they are enabled here, and are
             ' left disabled in "set all" mode.
-            If ((lngChamberType = enmCHAMBER_CHAMBERTYPES.ThermoStream OrElse lngChamberType = enmCHAMBER_CHAMBERTYPES.AC_45M_XE) AndAlso lngPrgDataType = enmPGDATA_PRGDATATYPE.SetProfile) Or _
-                     ((lngChamberType = enmCHAMBER_CHAMBERTYPES.Thermoneedle OrElse lngChamberType = enmCHAMBER_CHAMBERTYPES.AC_45M_XE) AndAlso lngPrgDataType = enmPGDATA_PRGDATATYPE.SetProfile) Then
+            If ((lngChamberType = enmPGDATA_TYPE.ThermoHygro OrElse lngChamberType = enmPGDATA_TYPE.Tri) AndAlso lngPrgDataType = enmPGDATA_PRGDATATYPE.SetProfile) Or _
+                     ((lngChamberType = enmPGDATA_TYPE.Mta OrElse lngChamberType = enmPGDATA_TYPE.Tri) AndAlso lngPrgDataType = enmPGDATA_PRGDATATYPE.SetProfile) Then
                 ' ヒーターチェックボックス
                 chk_Heater.Visible = True
                 chk_Heater.Enabled = True                            ' ヒーターチェBoYクス
@@ -487,7 +487,7 @@ Partial Public Class FrmInit
             End If
             ' Settings specific to ThermoStreamB in profile mode. This block runs after the
             ' general profile block and relies on it.
-            If lngChamberType = enmCHAMBER_CHAMBERTYPES.ThermoStreamB And lngPrgDataType = enmPGDATA_PRGDATATYPE.SetProfile Then
+            If lngChamberType = enmPGDATA_TYPE.Custom And lngPrgDataType = enmPGDATA_PRGDATATYPE.SetProfile Then
                 ' 製品温度モニタ
                 chk_ProdTempMon.Visible = True
                 chk_ProdTempMon.Enabled = True
@@ -505,11 +505,11 @@ Partial Public Class FrmInit
                         ' Alarm limits are stored in g_PgmData2 at 1000 times the displayed value,
                         ' so 101.3 becomes 101300. This reads the fields filled earlier in this
                         ' call, so it must run after the profile block.
-                        g_PgmData2.DataIdxInf.lngWarnMax(eTemp_DataIdx.Press) = NUD_PressWarnMax.Value * 1000
-                        g_PgmData2.DataIdxInf.lngWarnMin(eTemp_DataIdx.Press) = NUD_PressWarnMin.Value * 1000
+                        g_PgmData2.DataIdxInf.lngWarnMax(enmPGDATA_WARNIDX.PRESS) = NUD_PressWarnMax.Value * 1000
+                        g_PgmData2.DataIdxInf.lngWarnMin(enmPGDATA_WARNIDX.PRESS) = NUD_PressWarnMin.Value * 1000
                         ' The deviation limits are fixed values, not taken from the form.
-                        g_PgmData2.DataIdxInf.lngWarnDevMax(eTemp_DataIdx.Press) = 4000
-                        g_PgmData2.DataIdxInf.lngWarnDevMin(eTemp_DataIdx.Press) = 4000
+                        g_PgmData2.DataIdxInf.lngWarnDevMax(enmPGDATA_WARNIDX.PRESS) = 4000
+                        g_PgmData2.DataIdxInf.lngWarnDevMin(enmPGDATA_WARNIDX.PRESS) = 4000
                     End If
 
                     '変更前の最大最小値を保持
@@ -529,10 +529,10 @@ Partial Public Class FrmInit
                     If blnUpdateData = -1 Then
                         ' The wall temperature alarm data in g_PgmData2 is reset to fixed values
                         ' on every data update.
-                        g_PgmData2.DataIdxInf.lngWarnMax(eTemp_DataIdx.WallTemp) = 190000              ' 警報上限壁面温度
-                        g_PgmData2.DataIdxInf.lngWarnMin(eTemp_DataIdx.WallTemp) = -50000              ' 警報下限壁面温度
-                        g_PgmData2.DataIdxInf.lngWarnDevMax(eTemp_DataIdx.WallTemp) = 10000
-                        g_PgmData2.DataIdxInf.lngWarnDevMin(eTemp_DataIdx.WallTemp) = 10000
+                        g_PgmData2.DataIdxInf.lngWarnMax(enmPGDATA_WARNIDX.WALLTEMP) = 190000              ' 警報上限壁面温度
+                        g_PgmData2.DataIdxInf.lngWarnMin(enmPGDATA_WARNIDX.WALLTEMP) = -50000              ' 警報下限壁面温度
+                        g_PgmData2.DataIdxInf.lngWarnDevMax(enmPGDATA_WARNIDX.WALLTEMP) = 10000
+                        g_PgmData2.DataIdxInf.lngWarnDevMin(enmPGDATA_WARNIDX.WALLTEMP) = 10000
                     End If
 
                     ' Unlike humidity and pressure, the wall temperature fields are reloaded from
@@ -552,7 +552,7 @@ Partial Public Class FrmInit
 
             ' Thermo-Tronの場合・Profileld時のみ
             '設定温度条件の設定（最大・最小）
-            If lngChamberType = enmCHAMBER_CHAMBERTYPES.Thermotron And lngPrgDataType = enmPGDATA_PRGDATATYPE.SetProfile Then
+            If lngChamberType = enmPGDATA_TYPE.Oven And lngPrgDataType = enmPGDATA_PRGDATATYPE.SetProfile Then
                 ' Thermotron gets only the temperature limits in profile mode. Its layout branch
                 ' above changes nothing.
                 Grb_Temp.Enabled = True                                 '設定温度条件
@@ -582,22 +582,22 @@ Partial Public Class FrmInit
         'データ種別ごとの設定項目の有効化
         If txt_Chamber.Text = rm.getString("CHAMBER_A") Then            'OVEN 9700
 
-            ChangePrgDataType(lngPrgDataType, enmCHAMBER_CHAMBERTYPES.ThermoStream)
+            ChangePrgDataType(lngPrgDataType, enmPGDATA_TYPE.ThermoHygro)
 
         ElseIf txt_Chamber.Text = rm.getString("CHAMBER_B") Then 'Thermostream_B形対応 20100527
-            ChangePrgDataType(lngPrgDataType, enmCHAMBER_CHAMBERTYPES.ThermoStreamB)
+            ChangePrgDataType(lngPrgDataType, enmPGDATA_TYPE.Custom)
 
         ElseIf txt_Chamber.Text = rm.getString("CHAMBER_C") Then
 
-            ChangePrgDataType(lngPrgDataType, enmCHAMBER_CHAMBERTYPES.AC_45M_XE)
+            ChangePrgDataType(lngPrgDataType, enmPGDATA_TYPE.Tri)
 
         ElseIf txt_Chamber.Text = rm.getString("CHAMBER_D") Then
 
-            ChangePrgDataType(lngPrgDataType, enmCHAMBER_CHAMBERTYPES.Thermoneedle)
+            ChangePrgDataType(lngPrgDataType, enmPGDATA_TYPE.Mta)
 
         Else            'TermoTron 9500 (Core)
 
-            ChangePrgDataType(lngPrgDataType, enmCHAMBER_CHAMBERTYPES.Thermotron)
+            ChangePrgDataType(lngPrgDataType, enmPGDATA_TYPE.Oven)
 
         End If
         ' changeType is set only after the dialog has been rebuilt.
@@ -634,11 +634,11 @@ Partial Public Class FrmInit
     End Sub
 
     Private Sub chk_Press_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chk_Press.CheckedChanged
-        changeCheckBox(DataIdx.Press)
+        changeCheckBox(c_Press)
     End Sub
 
     Private Sub chk_WallTemp_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chk_WallTemp.CheckedChanged
-        changeCheckBox(DataIdx.WallTemp)
+        changeCheckBox(c_WallTemp)
     End Sub
 
     Private Sub chk_WallTemp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles chk_WallTemp.Click
@@ -665,64 +665,64 @@ Partial Public Class FrmInit
     ''' and the form's own flags are all written before the display is refreshed.
     ''' </summary>
     Private Sub setAlarmDetecteionDefault()
-        ' Each quantity sets the bit 1 << its eTemp_DataIdx index. Shifts bind tighter than Or, so
+        ' Each quantity sets the bit 1 << its enmPGDATA_WARNIDX index. Shifts bind tighter than Or, so
         ' this is a plain union of bits.
-        g_PgmData2.HedDBInf.lngWarnMax = 0 Or 1 << eTemp_DataIdx.Temp Or 1 << eTemp_DataIdx.Humi Or 1 << eTemp_DataIdx.WallTemp Or 1 << eTemp_DataIdx.Press        'Warn最大
-        g_PgmData2.HedDBInf.lngWarnMin = 0 Or 1 << eTemp_DataIdx.Temp Or 1 << eTemp_DataIdx.Humi Or 1 << eTemp_DataIdx.WallTemp Or 1 << eTemp_DataIdx.Press        'Warn最小
+        g_PgmData2.HedDBInf.lngWarnMax = 0 Or 1 << enmPGDATA_WARNIDX.TEMP Or 1 << enmPGDATA_WARNIDX.HUMI Or 1 << enmPGDATA_WARNIDX.WALLTEMP Or 1 << enmPGDATA_WARNIDX.PRESS        'Warn最大
+        g_PgmData2.HedDBInf.lngWarnMin = 0 Or 1 << enmPGDATA_WARNIDX.TEMP Or 1 << enmPGDATA_WARNIDX.HUMI Or 1 << enmPGDATA_WARNIDX.WALLTEMP Or 1 << enmPGDATA_WARNIDX.PRESS        'Warn最小
         ' Humidity is left out of the deviation maximum mask, and bit 6 is set besides.
-        g_PgmData2.HedDBInf.lngWarnDevMax = 1 << eTemp_DataIdx.Temp Or 1 << eTemp_DataIdx.WallTemp Or 1 << eTemp_DataIdx.Press Or 1 << 6    'Warn偏差最大
+        g_PgmData2.HedDBInf.lngWarnDevMax = 1 << enmPGDATA_WARNIDX.TEMP Or 1 << enmPGDATA_WARNIDX.WALLTEMP Or 1 << enmPGDATA_WARNIDX.PRESS Or 1 << 6    'Warn偏差最大
         ' Only bit 6 is set in the deviation minimum mask.
         g_PgmData2.HedDBInf.lngWarnDevMin = 1 << 6        'Warn偏差最小
         '警報条件について有効無効を設定して下さい-----------------
         '検出機能変更時のは有効データを上限-下限に設定して下さい
 
-        g_PgmData2.HedDBInf.blnWarnMax(eTemp_DataIdx.Temp) = True 'any Temp
-        g_PgmData2.HedDBInf.blnWarnMax(eTemp_DataIdx.Humi) = True 'any Humi
-        g_PgmData2.HedDBInf.blnWarnMax(eTemp_DataIdx.WallTemp) = True 'any Wall
-        g_PgmData2.HedDBInf.blnWarnMax(eTemp_DataIdx.Press) = True 'any Press
+        g_PgmData2.HedDBInf.blnWarnMax(enmPGDATA_WARNIDX.TEMP) = True 'any Temp
+        g_PgmData2.HedDBInf.blnWarnMax(enmPGDATA_WARNIDX.HUMI) = True 'any Humi
+        g_PgmData2.HedDBInf.blnWarnMax(enmPGDATA_WARNIDX.WALLTEMP) = True 'any Wall
+        g_PgmData2.HedDBInf.blnWarnMax(enmPGDATA_WARNIDX.PRESS) = True 'any Press
 
-        g_PgmData2.HedDBInf.blnWarnMin(eTemp_DataIdx.Temp) = True 'any Temp
-        g_PgmData2.HedDBInf.blnWarnMin(eTemp_DataIdx.Humi) = True 'any Humi
-        g_PgmData2.HedDBInf.blnWarnMin(eTemp_DataIdx.WallTemp) = True 'any Wall
-        g_PgmData2.HedDBInf.blnWarnMin(eTemp_DataIdx.Press) = True 'any Press
+        g_PgmData2.HedDBInf.blnWarnMin(enmPGDATA_WARNIDX.TEMP) = True 'any Temp
+        g_PgmData2.HedDBInf.blnWarnMin(enmPGDATA_WARNIDX.HUMI) = True 'any Humi
+        g_PgmData2.HedDBInf.blnWarnMin(enmPGDATA_WARNIDX.WALLTEMP) = True 'any Wall
+        g_PgmData2.HedDBInf.blnWarnMin(enmPGDATA_WARNIDX.PRESS) = True 'any Press
 
 
         ' Deviation maximum is on for every quantity except humidity.
-        g_PgmData2.HedDBInf.blnWarnDevMax(eTemp_DataIdx.Temp) = True 'any Temp
-        g_PgmData2.HedDBInf.blnWarnDevMax(eTemp_DataIdx.Humi) = False 'any Humi
-        g_PgmData2.HedDBInf.blnWarnDevMax(eTemp_DataIdx.WallTemp) = True 'any Wall
-        g_PgmData2.HedDBInf.blnWarnDevMax(eTemp_DataIdx.Press) = True 'any Press
+        g_PgmData2.HedDBInf.blnWarnDevMax(enmPGDATA_WARNIDX.TEMP) = True 'any Temp
+        g_PgmData2.HedDBInf.blnWarnDevMax(enmPGDATA_WARNIDX.HUMI) = False 'any Humi
+        g_PgmData2.HedDBInf.blnWarnDevMax(enmPGDATA_WARNIDX.WALLTEMP) = True 'any Wall
+        g_PgmData2.HedDBInf.blnWarnDevMax(enmPGDATA_WARNIDX.PRESS) = True 'any Press
 
         ' Deviation minimum is on only for pressure.
-        g_PgmData2.HedDBInf.blnWarnDevMin(eTemp_DataIdx.Temp) = False 'any Temp
-        g_PgmData2.HedDBInf.blnWarnDevMin(eTemp_DataIdx.Humi) = False 'any Humi
-        g_PgmData2.HedDBInf.blnWarnDevMin(eTemp_DataIdx.WallTemp) = False 'any Wall
-        g_PgmData2.HedDBInf.blnWarnDevMin(eTemp_DataIdx.Press) = True 'any Press
+        g_PgmData2.HedDBInf.blnWarnDevMin(enmPGDATA_WARNIDX.TEMP) = False 'any Temp
+        g_PgmData2.HedDBInf.blnWarnDevMin(enmPGDATA_WARNIDX.HUMI) = False 'any Humi
+        g_PgmData2.HedDBInf.blnWarnDevMin(enmPGDATA_WARNIDX.WALLTEMP) = False 'any Wall
+        g_PgmData2.HedDBInf.blnWarnDevMin(enmPGDATA_WARNIDX.PRESS) = True 'any Press
 
         ' The form's flags are copied from the header so that both hold the same defaults.
-        WarnTempMin = g_PgmData2.HedDBInf.blnWarnMin(eTemp_DataIdx.Temp)
-        WarnTempMax = g_PgmData2.HedDBInf.blnWarnMax(eTemp_DataIdx.Temp)
+        WarnTempMin = g_PgmData2.HedDBInf.blnWarnMin(enmPGDATA_WARNIDX.TEMP)
+        WarnTempMax = g_PgmData2.HedDBInf.blnWarnMax(enmPGDATA_WARNIDX.TEMP)
 
-        WarnDevTempMin = g_PgmData2.HedDBInf.blnWarnDevMin(eTemp_DataIdx.Temp)
-        WarnDevTempMax = g_PgmData2.HedDBInf.blnWarnDevMax(eTemp_DataIdx.Temp)
+        WarnDevTempMin = g_PgmData2.HedDBInf.blnWarnDevMin(enmPGDATA_WARNIDX.TEMP)
+        WarnDevTempMax = g_PgmData2.HedDBInf.blnWarnDevMax(enmPGDATA_WARNIDX.TEMP)
 
-        WarnHumiMin = g_PgmData2.HedDBInf.blnWarnMin(eTemp_DataIdx.Humi)
-        WarnHumiMax = g_PgmData2.HedDBInf.blnWarnMax(eTemp_DataIdx.Humi)
+        WarnHumiMin = g_PgmData2.HedDBInf.blnWarnMin(enmPGDATA_WARNIDX.HUMI)
+        WarnHumiMax = g_PgmData2.HedDBInf.blnWarnMax(enmPGDATA_WARNIDX.HUMI)
 
-        WarnDevHumiMin = g_PgmData2.HedDBInf.blnWarnDevMin(eTemp_DataIdx.Humi)
-        WarnDevHumiMax = g_PgmData2.HedDBInf.blnWarnDevMax(eTemp_DataIdx.Humi)
+        WarnDevHumiMin = g_PgmData2.HedDBInf.blnWarnDevMin(enmPGDATA_WARNIDX.HUMI)
+        WarnDevHumiMax = g_PgmData2.HedDBInf.blnWarnDevMax(enmPGDATA_WARNIDX.HUMI)
 
-        WarnPressMin = g_PgmData2.HedDBInf.blnWarnMin(eTemp_DataIdx.Press)
-        WarnPressMax = g_PgmData2.HedDBInf.blnWarnMax(eTemp_DataIdx.Press)
+        WarnPressMin = g_PgmData2.HedDBInf.blnWarnMin(enmPGDATA_WARNIDX.PRESS)
+        WarnPressMax = g_PgmData2.HedDBInf.blnWarnMax(enmPGDATA_WARNIDX.PRESS)
 
-        WarnDevPressMin = g_PgmData2.HedDBInf.blnWarnDevMin(eTemp_DataIdx.Press)
-        WarnDevPressMax = g_PgmData2.HedDBInf.blnWarnDevMax(eTemp_DataIdx.Press)
+        WarnDevPressMin = g_PgmData2.HedDBInf.blnWarnDevMin(enmPGDATA_WARNIDX.PRESS)
+        WarnDevPressMax = g_PgmData2.HedDBInf.blnWarnDevMax(enmPGDATA_WARNIDX.PRESS)
 
-        WarnWallTempMin = g_PgmData2.HedDBInf.blnWarnMin(eTemp_DataIdx.WallTemp)
-        WarnWallTempMax = g_PgmData2.HedDBInf.blnWarnMax(eTemp_DataIdx.WallTemp)
+        WarnWallTempMin = g_PgmData2.HedDBInf.blnWarnMin(enmPGDATA_WARNIDX.WALLTEMP)
+        WarnWallTempMax = g_PgmData2.HedDBInf.blnWarnMax(enmPGDATA_WARNIDX.WALLTEMP)
 
-        WarnDevWallTempMin = g_PgmData2.HedDBInf.blnWarnDevMin(eTemp_DataIdx.WallTemp)
-        WarnDevWallTempMax = g_PgmData2.HedDBInf.blnWarnDevMax(eTemp_DataIdx.WallTemp)
+        WarnDevWallTempMin = g_PgmData2.HedDBInf.blnWarnDevMin(enmPGDATA_WARNIDX.WALLTEMP)
+        WarnDevWallTempMax = g_PgmData2.HedDBInf.blnWarnDevMax(enmPGDATA_WARNIDX.WALLTEMP)
 
         ' Runs last, after the header data and the form flags both hold the defaults.
         setAlarmDetecteion()

@@ -361,7 +361,7 @@ Partial Public Class FrmInit
         End If
         ' Once the modal message box has closed, this sends a left-button-up event (flag 4). It
         ' ends the mouse press that moved focus into the box.
-        Call mouse_event(4, 0, 0, 0, 0)
+        Call Win32Api.mouse_event(4, 0, 0, 0, 0)
 
     End Sub
 

@@ -63,13 +63,6 @@ Partial Public Class FrmInit
     Friend WithEvents chk_ChangeRate As System.Windows.Forms.CheckBox
 
     ''' <summary>
-    ''' Win32 mouse_event from user32.dll, declared with 32-bit Integer arguments. The last argument
-    ''' is pointer-sized in the native signature, so passing it as Integer only matches in a 32-bit
-    ''' process.
-    ''' </summary>
-    Private Declare Sub mouse_event Lib "USER32.DLL" Alias "mouse_event" (ByVal dwFlags As Integer, ByVal dx As Integer, ByVal dy As Integer, ByVal cButtons As Integer, ByVal dwExtraInfo As Integer)
-
-    ''' <summary>
     ''' The left-button-up flag for mouse_event. Sending only this flag releases the left button
     ''' without a matching press.
     ''' </summary>

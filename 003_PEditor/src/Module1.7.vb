@@ -199,6 +199,19 @@ Public Module Module1
         SetProfile         '部分単位
     End Enum
 
+    '温度プログラム警報インデックス(lngWarnMax()等の添字、HedDBInf.lngWarnMax等のビット位置)
+    Public Enum enmPGDATA_WARNIDX As Long
+        TEMP = 0            '温度
+        HUMI = 1            '湿度
+        WALLTEMP = 2        '壁面温度
+        PRESS = 6           '圧力
+    End Enum
+
+    '温度プログラムデータ(str_Data)の列インデックス(0行目)
+    Public Enum enmPGDATA_IDX3 As Long
+        iPDI_JotyoMIKUDA = 0
+    End Enum
+
     '温度プログラム分解能
     Public Enum enmPGDATA_DECIMAL As Long
         None = 0            '整数

@@ -9,7 +9,7 @@ Public Class frmPgmGraphRate
         ' warning.
         Try
             ' Undo用データの作成
-            Call SetUndo()
+            Call Mdl_GraphEditTri.SetUndo()
 
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
