@@ -16,7 +16,7 @@ Public Structure ComboItem
     ''' Copies v element by element, so later changes to the caller's array do not reach the item; v
     ''' must not be Nothing.
     ''' </summary>
-    Public Sub New(ByVal str As String, ByVal v As Integer())
+    Public Sub New(ByVal str As String, ByVal ParamArray v As Integer())
         Text = str
         ReDim Value(v.Length - 1)
         For i As Integer = 0 To v.Length - 1
@@ -108,7 +108,7 @@ Public Class ExComboBox : Inherits ComboBox
     ''' swapped in place, so the caller's array is changed. While disabled, only the stored index
     ''' moves.
     ''' </summary>
-    Public Sub SetSelectedIndex(ByVal value As Integer())
+    Public Sub SetSelectedIndex(ByVal ParamArray value As Integer())
         If _isBigEndian Then
             For bits As Integer = 0 To value.Length - 1
                 value(bits) = ntohl(value(bits))

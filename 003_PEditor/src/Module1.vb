@@ -343,6 +343,7 @@ Partial Public Module Module1
     Public Const gc_lngStepLoop_TempRate As Long = &H10000
 
     '圧力制御
+    Public Const gc_lngPressCtrl_OFF As Long = &H0       'OFF
     Public Const gc_lngPressCtrl_UsualCtrl As Long = &H1       '1:通常制御
     Public Const gc_lngPressCtrl_AirExposure As Long = &H2       '大気開放制御
     Public Const gc_lngPressCtrl_Vacuuming As Long = &H4       '真空引き制御

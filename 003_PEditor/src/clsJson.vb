@@ -56,15 +56,15 @@ Public Class clsJson
         'タイプ別に登録処理を行う
         tmpHedLngType = tmpPgmData.HedDBInf.lngType
         Select Case tmpHedLngType
-            Case LPN.ePrgType.eSTD
+            Case enmPGDATA_TYPE.ThermoHygro
                 '標準データセット時
                 Call Dataset_BtoJ_STD(tmpPgmData, tmpJsonData)
 
-            Case LPN.ePrgType.eVAC
+            Case enmPGDATA_TYPE.Oven
                 '真空データセット
                 Call Dataset_BtoJ_VAC(tmpPgmData, tmpJsonData)
 
-            Case LPN.ePrgType.eTSA
+            Case enmPGDATA_TYPE.Cold
                 '試験データセット
                 Call Dataset_BtoJ_TSA(tmpPgmData, tmpJsonData)
 
@@ -664,22 +664,22 @@ ByVal jsonObj As JsonPxx) As Boolean
         ' missing value.
         tmpLngData = tmpPgmData.DataIdxInf.lngExit
         Select Case tmpLngData
-            Case LPN.eRunEnd.eDoorLock
+            Case gc_lngIdxExit_PowOff
                 '終了モード：OFF
                 tmpJsonData.end_mode = cOFF
-            Case LPN.eRunEnd.eOperationLock
+            Case gc_lngIdxExit_Standby
                 '終了モード：停止
                 tmpJsonData.end_mode = cSTOP
-            Case LPN.eRunEnd.eAirDry
+            Case gc_lngIdxExit_AtReturn
                 '終了モード：定置
                 tmpJsonData.end_mode = cROOM
-            Case LPN.eRunEnd.eHold
+            Case gc_lngIdxExit_Hold
                 '終了モード：保持
                 tmpJsonData.end_mode = cHOLD
-            Case LPN.eRunEnd.eCycle
+            Case gc_lngIdxExit_NextPG
                 '終了モード：サイクリック
                 tmpJsonData.end_mode = cRUN
-            Case LPN.eRunEnd.eConstant
+            Case gc_lngIdxExit_Constant
                 '終了モード：CONSTANT
                 tmpJsonData.end_mode = cCONSTANT
             Case Else
@@ -694,11 +694,11 @@ ByVal jsonObj As JsonPxx) As Boolean
 
         tmpLngData = tmpPgmData.DataIdxInf.lngStartInfTemp
         Select Case tmpLngData  'pre_mode_temp
-            Case LPN.eStartInfTemp.eOff
+            Case enmPGDATA_START.NotSet
                 tmpJsonData.pre_mode_temp = cOFF
-            Case LPN.eStartInfTemp.ePV
+            Case enmPGDATA_START.ChbData
                 tmpJsonData.pre_mode_temp = cPV
-            Case LPN.eStartInfTemp.eSV
+            Case enmPGDATA_START.SetData
                 tmpJsonData.pre_mode_temp = cSV
             Case Else
         End Select
@@ -708,11 +708,11 @@ ByVal jsonObj As JsonPxx) As Boolean
 
         tmpLngData = tmpPgmData.DataIdxInf.lngStartInfHumi
         Select Case tmpLngData  'pre_mode_humi
-            Case LPN.eStartInfHumi.eOff
+            Case enmPGDATA_START.NotSet
                 tmpJsonData.pre_mode_humi = cOFF
-            Case LPN.eStartInfHumi.ePV
+            Case enmPGDATA_START.ChbData
                 tmpJsonData.pre_mode_humi = cPV
-            Case LPN.eStartInfHumi.eSV
+            Case enmPGDATA_START.SetData
                 tmpJsonData.pre_mode_humi = cSV
             Case Else
         End Select
@@ -856,22 +856,22 @@ ByVal jsonObj As JsonPxx) As Boolean
 
         tmpLngData = tmpPgmData.DataIdxInf.lngExit
         Select Case tmpLngData
-            Case LPN.eRunEnd.eDoorLock
+            Case gc_lngIdxExit_PowOff
                 '終了モード：OFF
                 tmpJsonData.end_mode = cOFF
-            Case LPN.eRunEnd.eOperationLock
+            Case gc_lngIdxExit_Standby
                 '終了モード：停止
                 tmpJsonData.end_mode = cSTOP
-            Case LPN.eRunEnd.eAirDry
+            Case gc_lngIdxExit_AtReturn
                 '終了モード：定置
                 tmpJsonData.end_mode = cROOM
-            Case LPN.eRunEnd.eHold
+            Case gc_lngIdxExit_Hold
                 '終了モード：保持
                 tmpJsonData.end_mode = cHOLD
-            Case LPN.eRunEnd.eCycle
+            Case gc_lngIdxExit_NextPG
                 '終了モード：サイクリック
                 tmpJsonData.end_mode = cRUN
-            Case LPN.eRunEnd.eConstant
+            Case gc_lngIdxExit_Constant
                 '終了モード：CONSTANT
                 tmpJsonData.end_mode = cCONSTANT
             Case Else
@@ -886,11 +886,11 @@ ByVal jsonObj As JsonPxx) As Boolean
 
         tmpLngData = tmpPgmData.DataIdxInf.lngStartInfTemp
         Select Case tmpLngData
-            Case LPN.eStartInfTemp.eOff
+            Case enmPGDATA_START.NotSet
                 tmpJsonData.pre_mode_temp = cOFF
-            Case LPN.eStartInfTemp.ePV
+            Case enmPGDATA_START.ChbData
                 tmpJsonData.pre_mode_temp = cPV
-            Case LPN.eStartInfTemp.eSV
+            Case enmPGDATA_START.SetData
                 tmpJsonData.pre_mode_temp = cSV
             Case Else
         End Select
@@ -898,11 +898,11 @@ ByVal jsonObj As JsonPxx) As Boolean
 
         tmpLngData = tmpPgmData.DataIdxInf.lngStartInfPress
         Select Case tmpLngData
-            Case LPN.eStartInfTemp.eOff
+            Case enmPGDATA_START.NotSet
                 tmpJsonData.index.pre_mode_pres = cOFF
-            Case LPN.eStartInfTemp.ePV
+            Case enmPGDATA_START.ChbData
                 tmpJsonData.index.pre_mode_pres = cPV
-            Case LPN.eStartInfTemp.eSV
+            Case enmPGDATA_START.SetData
                 tmpJsonData.index.pre_mode_pres = cSV
             Case Else
         End Select
@@ -924,15 +924,15 @@ ByVal jsonObj As JsonPxx) As Boolean
             ' ventilation bit (&H100) out of it. An unknown mode is written as "0", the same as
             ' OFF.
             Select Case tmpPgmData.DataStepInf(p).lngDummy4 And &HF
-                Case LPN.ePresCtl.eOFF
+                Case gc_lngPressCtrl_OFF
                     tmpJsonData.steps(p).pres_ctl = cPresCtlOFF
-                Case LPN.ePresCtl.eUsualCtrl
+                Case gc_lngPressCtrl_UsualCtrl
                     tmpJsonData.steps(p).pres_ctl = cPresCtlUsualCtrl
-                Case LPN.ePresCtl.eAirExposure
+                Case gc_lngPressCtrl_AirExposure
                     tmpJsonData.steps(p).pres_ctl = cPresCtlAirExposure
-                Case LPN.ePresCtl.eVacuuming
+                Case gc_lngPressCtrl_Vacuuming
                     tmpJsonData.steps(p).pres_ctl = cPresCtlVacuuming
-                Case LPN.ePresCtl.eInert
+                Case gc_lngPressCtrl_Inert
                     tmpJsonData.steps(p).pres_ctl = cPresCtlInert
                 Case Else
                     tmpJsonData.steps(p).pres_ctl = cPresCtlOFF
@@ -1024,22 +1024,22 @@ ByVal jsonObj As JsonPxx) As Boolean
 
         tmpLngData = tmpPgmData.DataIdxInf.lngExit
         Select Case tmpLngData
-            Case LPN.eRunEnd.eDoorLock
+            Case gc_lngIdxExit_PowOff
                 '終了モード：OFF
                 tmpJsonData.end_mode = cOFF
-            Case LPN.eRunEnd.eOperationLock
+            Case gc_lngIdxExit_Standby
                 '終了モード：停止
                 tmpJsonData.end_mode = cSTOP
-            Case LPN.eRunEnd.eAirDry
+            Case gc_lngIdxExit_AtReturn
                 '終了モード：定置
                 tmpJsonData.end_mode = cROOM
-            Case LPN.eRunEnd.eHold
+            Case gc_lngIdxExit_Hold
                 '終了モード：保持
                 tmpJsonData.end_mode = cHOLD
-            Case LPN.eRunEnd.eCycle
+            Case gc_lngIdxExit_NextPG
                 '終了モード：サイクリック
                 tmpJsonData.end_mode = cRUN
-            Case LPN.eRunEnd.eConstant
+            Case gc_lngIdxExit_Constant
                 '終了モード：CONSTANT
                 tmpJsonData.end_mode = cCONSTANT
             Case Else
@@ -1051,11 +1051,11 @@ ByVal jsonObj As JsonPxx) As Boolean
 
         tmpLngData = tmpPgmData.DataIdxInf.lngStartInfTemp
         Select Case tmpLngData
-            Case LPN.eStartInfTemp.eOff
+            Case enmPGDATA_START.NotSet
                 tmpJsonData.pre_mode_temp = cOFF
-            Case LPN.eStartInfTemp.ePV
+            Case enmPGDATA_START.ChbData
                 tmpJsonData.pre_mode_temp = cPV
-            Case LPN.eStartInfTemp.eSV
+            Case enmPGDATA_START.SetData
                 tmpJsonData.pre_mode_temp = cSV
             Case Else
         End Select

@@ -105,7 +105,7 @@ Public Class frm_FileNavi
                     Me.Visible = True
                 End If
 
-            Case enmPGDATA_TYPE.UTY
+            Case enmPGDATA_TYPE.Tri
                 FrmEditTri.Dispose()
                 FrmEditTri.PGDataType = objPGDataType
                 FrmEditTri.Show(Me, True)
