@@ -893,6 +893,212 @@ Partial Public Module Module1
 
     End Sub  ''''''''''''''''' SaveProgram_DataIdx ''''''''''''''''''''''''''''''''''''''
 
+    ''
+    ''	 関数名　        ：　SaveProgram_DataStep
+    ''	 機能            ：　プログラムデータセーブ
+    ''
+    ''   引数            ：　
+    ''   リターン値      ：
+    ''
+    ''   機能説明        ：
+    ''
+    ''   備考            ：
+    ''
+    ''
+    Private Sub SaveProgram_DataStep(ByRef textfile As FileStream, ByRef PgmData As g_StruPgmData)
+        ' Step section: gc_lngInertCntMax records of 184 bytes, laid out field by field as
+        ' Load_Binnay_PRG reads them, every number big-endian like the index section. Rows 1 to
+        ' lngStepNum are rebuilt from the table (str_Data), the inverse of what the reader shows
+        ' there; the fields and bits the table does not show keep their DataStepInf values, and
+        ' later rows are written from DataStepInf as they are. On return, DataStepInf holds the
+        ' records that were written.
+        Dim bytData() As Byte
+        Dim i As Integer
+        Dim j As Integer
+        Dim lngDefTS As Long
+        Dim strTime() As String
+        Dim strRef() As String
+
+        ' The reader's default for TSIntToStr. SaveProgram_HeadDB has already stored the header TS.
+        If PgmData.HedDBInf.lngTS = 0 Then
+            lngDefTS = gc_lngTS_All
+        Else
+            lngDefTS = PgmData.HedDBInf.lngTS
+        End If
+
+        For i = 1 To gc_lngInertCntMax
+            With PgmData.DataStepInf(i)
+                If i <= PgmData.DataIdxInf.lngStepNum Then
+                    .lngStepNo = i
+                    ' The reader fills a table row only for a step whose state has &H10000.
+                    .lngState = (.lngState And Not (gc_lngStepState_Time Or gc_lngStepState_Soak Or gc_lngStepState_TS Or gc_lngStepState_Pause)) Or gc_lngStepState_Step
+                    .lngStepInf = .lngStepInf And Not (gc_lngStepLoop_Temp Or gc_lngStepLoop_Humi Or gc_lngStepLoop_WallTemp Or gc_lngStepLoop_Press Or _
+                        gc_lngStepLoop_TempK Or gc_lngStepLoop_HumiK Or gc_lngStepLoop_WallTempK Or gc_lngStepLoop_PressK Or gc_lngStepLoop_TempRate)
+
+                    '終了温度・湿度・圧力・壁面温度(NASは制御無し)
+                    If IsNumeric(PgmData.str_Data(i, 1)) Then
+                        .lngStepInf = .lngStepInf Or gc_lngStepLoop_Temp
+                        .lngEndInf(0) = CLng(CDbl(PgmData.str_Data(i, 1)) * 1000)
+                    End If
+                    If IsNumeric(PgmData.str_Data(i, 2)) Then
+                        .lngStepInf = .lngStepInf Or gc_lngStepLoop_Humi
+                        .lngEndInf(1) = CLng(CDbl(PgmData.str_Data(i, 2)) * 1000)
+                    End If
+                    If IsNumeric(PgmData.str_Data(i, 3)) Then
+                        .lngStepInf = .lngStepInf Or gc_lngStepLoop_Press
+                        .lngEndInf(6) = CLng(CDbl(PgmData.str_Data(i, 3)) * 1000)
+                    End If
+                    If IsNumeric(PgmData.str_Data(i, 4)) Then
+                        .lngStepInf = .lngStepInf Or gc_lngStepLoop_WallTemp
+                        .lngEndInf(2) = CLng(CDbl(PgmData.str_Data(i, 4)) * 1000)
+                    End If
+
+                    '時間 "時:分:秒"
+                    strTime = Split(PgmData.str_Data(i, 7), ":")
+                    If strTime.Length = 3 AndAlso IsNumeric(strTime(0)) AndAlso IsNumeric(strTime(1)) AndAlso IsNumeric(strTime(2)) Then
+                        .lngState = .lngState Or gc_lngStepState_Time
+                        .lngTimeSec = CLng(strTime(0)) * gc_intHourToSec + CLng(strTime(1)) * gc_intMinToSec + CLng(strTime(2))
+                    End If
+
+                    ' ON_CR is ON_F with the rate bit.
+                    If PgmData.str_Data(i, 11) = rm.getString("ON_CR") Then
+                        .lngStepInf = .lngStepInf Or gc_lngStepLoop_TempK Or gc_lngStepLoop_TempRate
+                    ElseIf PgmData.str_Data(i, 11) = rm.getString("ON_F") Then
+                        .lngStepInf = .lngStepInf Or gc_lngStepLoop_TempK
+                    End If
+                    If PgmData.str_Data(i, 13) = rm.getString("ON_F") Then .lngStepInf = .lngStepInf Or gc_lngStepLoop_HumiK
+                    If PgmData.str_Data(i, 14) = rm.getString("ON_F") Then .lngStepInf = .lngStepInf Or gc_lngStepLoop_PressK
+                    If PgmData.str_Data(i, 15) = rm.getString("ON_F") Then .lngStepInf = .lngStepInf Or gc_lngStepLoop_WallTempK
+
+                    'REF制御 (AUTO_F、またはREF毎の回数設定値をカンマ区切りで、0はOFF_F)
+                    If PgmData.str_Data(i, 22) = rm.getString("AUTO_F") Then
+                        .lngRef = 0
+                    ElseIf PgmData.str_Data(i, 22) <> "" Then
+                        .lngRef = 1
+                        strRef = Split(PgmData.str_Data(i, 22), ",")
+                        For j = 0 To strRef.Length - 1
+                            If strRef(j) = rm.getString("OFF_F") Then
+                                .lngRefMan(j) = 0
+                            Else
+                                .lngRefMan(j) = CLng(strRef(j))
+                            End If
+                        Next
+                    End If
+
+                    ' Soak ON_AIR and ON_SAMPLE are 1 and 2 in the low two bits of lngSoakTime.
+                    If PgmData.str_Data(i, 19) = rm.getString("ON_SAMPLE") Then
+                        .lngState = .lngState Or gc_lngStepState_Soak
+                        .lngSoakTime = (.lngSoakTime And Not 3) Or 2
+                    ElseIf PgmData.str_Data(i, 19) = rm.getString("ON_AIR") Then
+                        .lngState = .lngState Or gc_lngStepState_Soak
+                        .lngSoakTime = (.lngSoakTime And Not 3) Or 1
+                    ElseIf PgmData.str_Data(i, 19) = rm.getString("ON_F") Then
+                        .lngState = .lngState Or gc_lngStepState_Soak
+                    End If
+
+                    'TS (the step's TS is kept only under state &H100)
+                    .lngTS = TSStrToInt(PgmData.str_Data(i, 27), lngDefTS)
+                    If .lngTS <> 0 Then .lngState = .lngState Or gc_lngStepState_TS
+
+                    '動作選択・上限値・下限値
+                    If PgmData.str_Data(i, 8) = rm.getString("ON_F") Then .lngTemp = 1 Else .lngTemp = 0
+                    If IsNumeric(PgmData.str_Data(i, 9)) Then .lngTempMax = CLng(CDbl(PgmData.str_Data(i, 9)) * 1000)
+                    If IsNumeric(PgmData.str_Data(i, 10)) Then .lngTempMin = CLng(CDbl(PgmData.str_Data(i, 10)) * 1000)
+
+                    '一時停止
+                    If PgmData.str_Data(i, 20) = rm.getString("ON_F") Then .lngState = .lngState Or gc_lngStepState_Pause
+                    '送風・ヒーター
+                    If IsNumeric(PgmData.str_Data(i, 21)) Then .lngDummy1 = CLng(PgmData.str_Data(i, 21))
+                    If IsNumeric(PgmData.str_Data(i, 23)) Then .lngDummy8 = CLng(PgmData.str_Data(i, 23))
+
+                    '除湿・加湿 (AUTO_F = 0、OFF_F = 1と0、数値 = 1と設定値)
+                    If PgmData.str_Data(i, 24) = rm.getString("AUTO_F") Then
+                        .lngDummy2 = 0 : .lngDummy3 = 0
+                    ElseIf PgmData.str_Data(i, 24) = rm.getString("OFF_F") Then
+                        .lngDummy2 = 1 : .lngDummy3 = 0
+                    ElseIf IsNumeric(PgmData.str_Data(i, 24)) Then
+                        .lngDummy2 = 1 : .lngDummy3 = CLng(PgmData.str_Data(i, 24))
+                    End If
+                    If PgmData.str_Data(i, 25) = rm.getString("AUTO_F") Then
+                        .lngDummy6 = 0 : .lngDummy7 = 0
+                    ElseIf PgmData.str_Data(i, 25) = rm.getString("OFF_F") Then
+                        .lngDummy6 = 1 : .lngDummy7 = 0
+                    ElseIf IsNumeric(PgmData.str_Data(i, 25)) Then
+                        .lngDummy6 = 1 : .lngDummy7 = CLng(PgmData.str_Data(i, 25))
+                    End If
+
+                    '圧力制御・ベント
+                    .lngDummy4 = .lngDummy4 And Not (gc_lngPressCtrl_UsualCtrl Or gc_lngPressCtrl_AirExposure Or gc_lngPressCtrl_Vacuuming Or gc_lngPressCtrl_Inert Or gc_lngPressCtrl_Vent)
+                    Select Case PgmData.str_Data(i, 5)
+                        Case rm.getString("USUALCTRL")
+                            .lngDummy4 = .lngDummy4 Or gc_lngPressCtrl_UsualCtrl
+                        Case rm.getString("AIREXPOSURE")
+                            .lngDummy4 = .lngDummy4 Or gc_lngPressCtrl_AirExposure
+                        Case rm.getString("VACUUMING")
+                            .lngDummy4 = .lngDummy4 Or gc_lngPressCtrl_Vacuuming
+                        Case rm.getString("INERT")
+                            .lngDummy4 = .lngDummy4 Or gc_lngPressCtrl_Inert
+                    End Select
+                    If PgmData.str_Data(i, 6) = rm.getString("ON_F") Then .lngDummy4 = .lngDummy4 Or gc_lngPressCtrl_Vent
+
+                    '繰り返し・自動排出・圧力設定値・加圧値・真空排気流調設定値
+                    If IsNumeric(PgmData.str_Data(i, g_intMaxTS)) Then .lngDummy5 = CLng(PgmData.str_Data(i, g_intMaxTS))
+                    If PgmData.str_Data(i, 26) = rm.getString("ON_F") Then .lngDummy9 = 1 Else .lngDummy9 = 0
+                    If IsNumeric(PgmData.str_Data(i, 17)) Then .lngDummy13 = CLng(CDbl(PgmData.str_Data(i, 17)) * 1000)
+                    If IsNumeric(PgmData.str_Data(i, 18)) Then .lngDummy14 = CLng(CDbl(PgmData.str_Data(i, 18)) * 1000)
+                    If IsNumeric(PgmData.str_Data(i, 12)) Then .lngDummy15 = CLng(CDbl(PgmData.str_Data(i, 12)) * 1000)
+                End If
+
+                ' 184 bytes: 4 numbers, 8 start and 8 end values, TS, REF and 4 REF counts, 13
+                ' numbers, 12 dummy bytes and 4 numbers.
+                SaveProgram_NetLong(textfile, .lngStepNo)
+                SaveProgram_NetLong(textfile, .lngState)
+                SaveProgram_NetLong(textfile, .lngStepInf)
+                SaveProgram_NetLong(textfile, .lngTimeSec)
+                For j = 0 To 7
+                    SaveProgram_NetLong(textfile, .lngStartInf(j))
+                Next
+                For j = 0 To 7
+                    SaveProgram_NetLong(textfile, .lngEndInf(j))
+                Next
+                SaveProgram_NetLong(textfile, .lngTS)
+                SaveProgram_NetLong(textfile, .lngRef)
+                For j = 0 To 3
+                    SaveProgram_NetLong(textfile, .lngRefMan(j))
+                Next
+                SaveProgram_NetLong(textfile, .lngTemp)
+                SaveProgram_NetLong(textfile, .lngTempMax)
+                SaveProgram_NetLong(textfile, .lngTempMin)
+                SaveProgram_NetLong(textfile, .lngSoakTime)
+                SaveProgram_NetLong(textfile, .lngDummy1)
+                SaveProgram_NetLong(textfile, .lngDummy2)
+                SaveProgram_NetLong(textfile, .lngDummy3)
+                SaveProgram_NetLong(textfile, .lngDummy4)
+                SaveProgram_NetLong(textfile, .lngDummy5)
+                SaveProgram_NetLong(textfile, .lngDummy6)
+                SaveProgram_NetLong(textfile, .lngDummy7)
+                SaveProgram_NetLong(textfile, .lngDummy8)
+                SaveProgram_NetLong(textfile, .lngDummy9)
+                bytData = System.Text.Encoding.GetEncoding(932).GetBytes(LSet(.strDummy10_12, 12))
+                textfile.Write(bytData, 0, 12)
+                SaveProgram_NetLong(textfile, .lngDummy13)
+                SaveProgram_NetLong(textfile, .lngDummy14)
+                SaveProgram_NetLong(textfile, .lngDummy15)
+                SaveProgram_NetLong(textfile, .lngDummy16)
+            End With
+        Next
+
+    End Sub  ''''''''''''''''' SaveProgram_DataStep ''''''''''''''''''''''''''''''''''''''
+
+    ''' <summary>
+    ''' Writes one number as 4 bytes in network (big-endian) order, as the index and step sections
+    ''' store them.
+    ''' </summary>
+    Private Sub SaveProgram_NetLong(ByRef textfile As FileStream, ByVal lngData As Long)
+        Dim bytData() As Byte = BitConverter.GetBytes(System.Net.IPAddress.HostToNetworkOrder(CInt(lngData)))
+        textfile.Write(bytData, 0, 4)
+    End Sub
+
 
     ''
     ''	 関数名　        ：　TSIntToStr
