@@ -19,7 +19,7 @@ Partial Public Class FrmEditTri
         Dim intDtMax As Integer = 320
 
         Try
-            If g_GEI.int_Mode = enmMode.ModeDisable Then Exit Sub
+            If g_GEI.int_Mode = enmMode.ModeNoSel Then Exit Sub
             ' Cleared first so that every early exit below leaves no step selected.
             g_GEI.int_SelStep = -1
 
@@ -120,7 +120,7 @@ Partial Public Class FrmEditTri
             ' Shown before the disable check so the cursor readout still works when editing is
             ' off.
             NowTimeInfoDsp(Me, sngTime, e.Y)
-            If g_GEI.int_Mode = enmMode.ModeDisable Then Exit Sub
+            If g_GEI.int_Mode = enmMode.ModeNoSel Then Exit Sub
 
             G = AutoGraphics(Pic_GE)
             ' Erases the previous preview, so each move redraws from scratch.

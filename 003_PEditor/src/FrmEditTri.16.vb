@@ -209,7 +209,7 @@ Partial Public Class FrmEditTri
             End If
 
             ' Undo is available only while g_intUndoCount is above zero.
-            Cmd_GS(enmMode.ModeUNDO).Enabled = g_intUndoCount > 0
+            Cmd_GS(enmMode.ModoUndo).Enabled = g_intUndoCount > 0
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

@@ -162,6 +162,16 @@ Partial Public Class FrmEditTri
         PRINT_GRAPH
     End Enum
 
+    ''' <summary>開始値・ワーニングの種類(lngStart/blnWarnMax等の添字)</summary>
+    Private Enum OnKnd As Integer
+        ''' <summary>温度</summary>
+        Temp = 0
+        ''' <summary>湿度</summary>
+        Humi = 1
+        ''' <summary>圧力</summary>
+        Press = 6
+    End Enum
+
 #End Region
 
 #Region "変数宣言"
@@ -172,6 +182,33 @@ Partial Public Class FrmEditTri
 #End Region
 
 #Region "イベント"
+
+    ''' <summary>
+    ''' 画面ロード (言語変更時は SetLanguage からも呼ばれる)
+    ''' </summary>
+    Public Sub FrmEditTri_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Try
+            Me.Font = New Font(rm.getString("FONT_DEF").ToString, 9)
+
+            ' 現在の言語のメニューは使用不可にする
+            If g_PrgInit.PrgInit.lngLang = enmLANG.Japanese Then
+                TSM_Language_J.Enabled = False
+                TSM_Language_E.Enabled = True
+            ElseIf g_PrgInit.PrgInit.lngLang = enmLANG.English Then
+                TSM_Language_J.Enabled = True
+                TSM_Language_E.Enabled = False
+            End If
+
+            ' 見出し・リスト部・グラフ処理メニューの作成
+            MakeList()
+            MakeGraph()
+
+            ' 次のグラフ表示で軸と表示項目を初期化する
+            m_blnInitFlg = True
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        End Try
+    End Sub
 
     Private Sub TSM_Help_Ver_Click(sender As System.Object, e As System.EventArgs)
         Try
@@ -211,6 +248,14 @@ Partial Public Class FrmEditTri
 #End Region
 
 #Region "メソッド"
+
+    ''' <summary>
+    ''' owner を親にして表示する。blnVisible が False のときはロードだけ行い、表示しない。
+    ''' </summary>
+    Public Overloads Sub Show(ByVal owner As IWin32Window, ByVal blnVisible As Boolean)
+        MyBase.Show(owner)
+        Me.Visible = blnVisible
+    End Sub
 
     ''' <summary>
     ''' 表示切替

@@ -29,10 +29,10 @@ Partial Public Class FrmEditTri
                 ' Empty and obsolete files get the same warning. Other read errors get a second
                 ' message, and any unlisted result exits with no message. Every one of these
                 ' returns False.
-                Case enmPGREAD.Empty
+                Case enmPGREAD.FileSizeErr
                     MessageBox.Show(MsgStrAdjustment(rm.getString("T_READ_ERR1")), rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Function
-                Case enmPGREAD.Obsolete
+                Case enmPGREAD.FileVerErr
                     MessageBox.Show(MsgStrAdjustment(rm.getString("T_READ_ERR1")), rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Exit Function
                 Case enmPGREAD.Success

@@ -72,7 +72,7 @@ Partial Public Class FrmEditTri
                         '真空制御あり
                         If g_PrgInit.PrgInit.lngPress = 1 Then
                             '項目：真空制御設定＝""または"通常制御"
-                            If g_PgmData3.str_Data(i, ENUM_EDITTRI.vacuum_ctrl) = rm.getString("USUALCTRL") OrElse g_PgmData3.str_Data(i, ENUM_EDITTRI.vacuum_ctrl) = "" Then
+                            If g_PgmData3.str_Data(i, enmPGDATA.PressCtrl) = rm.getString("USUALCTRL") OrElse g_PgmData3.str_Data(i, enmPGDATA.PressCtrl) = "" Then
                                 blnPress = True
                             End If
                         End If
@@ -82,7 +82,7 @@ Partial Public Class FrmEditTri
 
                 ' When both warning limits are enabled, the minimum may not exceed the
                 ' maximum. Equal values pass.
-                If g_PgmData3.HedDBInf.blnWarnMax(ENUM_WarnPoint.TEMP) = True AndAlso g_PgmData3.HedDBInf.blnWarnMin(ENUM_WarnPoint.TEMP) = True Then
+                If g_PgmData3.HedDBInf.blnWarnMax(OnKnd.TEMP) = True AndAlso g_PgmData3.HedDBInf.blnWarnMin(OnKnd.TEMP) = True Then
                     If Me.NUD_WarnTempMin.Value > Me.NUD_WarnTempMax.Value Then
                         MessageBox.Show(MsgStrAdjustment(rm.getString("T_SET_WARNTEMP_ERR") & ControlChars.CrLf & rm.getString("T_SET_ERR2")), rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                         ' Nothing returned from a Boolean function is False, so every early
@@ -91,7 +91,7 @@ Partial Public Class FrmEditTri
                     End If
                 End If
 
-                If g_PgmData3.HedDBInf.blnWarnMax(ENUM_WarnPoint.TEMP) = True Then
+                If g_PgmData3.HedDBInf.blnWarnMax(OnKnd.TEMP) = True Then
                     ' An enabled upper warning must lie within the configured warning range
                     ' sngTempWarnMin..sngTempWarnMax, bounds included. The lower warning below
                     ' uses the same range.
@@ -103,7 +103,7 @@ Partial Public Class FrmEditTri
                     End If
                 End If
 
-                If g_PgmData3.HedDBInf.blnWarnMin(ENUM_WarnPoint.TEMP) = True Then
+                If g_PgmData3.HedDBInf.blnWarnMin(OnKnd.TEMP) = True Then
                     If (CType(Me.NUD_WarnTempMin.Value, Single) < sngTempWarnMin) OrElse (sngTempWarnMax < CType(Me.NUD_WarnTempMin.Value, Single)) Then
                         MessageBox.Show(MsgStrAdjustment(rm.getString("READ_WARNTEMPABS") & " " & rm.getString("LOWER") & " " & rm.getString("T_RANGE_ERR")) & ControlChars.CrLf & ControlChars.CrLf & _
                                         MsgStrAdjustment(rm.getString("READ_TEMP") & "：" & GetRoundDownVal(sngTempWarnMin, g_PgmData3.HedDBInf.lngTempFormat).ToString(g_PgmData3.HedDBInf.strTempFormat) & " " & rm.getString("KARA") & " " & GetRoundDownVal(sngTempWarnMax, g_PgmData3.HedDBInf.lngTempFormat).ToString(g_PgmData3.HedDBInf.strTempFormat)) _
@@ -114,14 +114,14 @@ Partial Public Class FrmEditTri
 
                 '湿度制御を使う場合
                 If blnHumi = True Then
-                    If g_PgmData3.HedDBInf.blnWarnMax(ENUM_WarnPoint.HUMI) = True AndAlso g_PgmData3.HedDBInf.blnWarnMin(ENUM_WarnPoint.HUMI) = True Then
+                    If g_PgmData3.HedDBInf.blnWarnMax(OnKnd.HUMI) = True AndAlso g_PgmData3.HedDBInf.blnWarnMin(OnKnd.HUMI) = True Then
                         If Me.NUD_WarnHumiMin.Value > Me.NUD_WarnHumiMax.Value Then
                             MessageBox.Show(MsgStrAdjustment(rm.getString("T_SET_WARNHUMI_ERR") & ControlChars.CrLf & rm.getString("T_SET_ERR2")), rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                             Return Nothing
                         End If
                     End If
 
-                    If g_PgmData3.HedDBInf.blnWarnMax(ENUM_WarnPoint.HUMI) = True Then
+                    If g_PgmData3.HedDBInf.blnWarnMax(OnKnd.HUMI) = True Then
                         If (sngHumiWarnMax < CType(Me.NUD_WarnHumiMax.Value, Single)) OrElse (CType(Me.NUD_WarnHumiMax.Value, Single) < sngHumiWarnMin) Then
                             MessageBox.Show(MsgStrAdjustment(rm.getString("READ_WARNHUMIABS") & " " & rm.getString("UPPER") & " " & rm.getString("T_RANGE_ERR")) & ControlChars.CrLf & ControlChars.CrLf & _
                                             MsgStrAdjustment(rm.getString("READ_HUMI") & "：" & GetRoundDownVal(sngHumiWarnMin, g_PgmData3.HedDBInf.lngHumiFormat).ToString(g_PgmData3.HedDBInf.strHumiFormat) & " " & rm.getString("KARA") & " " & GetRoundDownVal(sngHumiWarnMax, g_PgmData3.HedDBInf.lngHumiFormat).ToString(g_PgmData3.HedDBInf.strHumiFormat)) _
@@ -130,7 +130,7 @@ Partial Public Class FrmEditTri
                         End If
                     End If
 
-                    If g_PgmData3.HedDBInf.blnWarnMin(ENUM_WarnPoint.HUMI) = True Then
+                    If g_PgmData3.HedDBInf.blnWarnMin(OnKnd.HUMI) = True Then
                         If (CType(Me.NUD_WarnHumiMin.Value, Single) < sngHumiWarnMin) OrElse (sngHumiWarnMax < CType(Me.NUD_WarnHumiMin.Value, Single)) Then
                             MessageBox.Show(MsgStrAdjustment(rm.getString("READ_WARNHUMIABS") & " " & rm.getString("LOWER") & " " & rm.getString("T_RANGE_ERR")) & ControlChars.CrLf & ControlChars.CrLf & _
                                             MsgStrAdjustment(rm.getString("READ_HUMI") & "：" & GetRoundDownVal(sngHumiWarnMin, g_PgmData3.HedDBInf.lngHumiFormat).ToString(g_PgmData3.HedDBInf.strHumiFormat) & " " & rm.getString("KARA") & " " & GetRoundDownVal(sngHumiWarnMax, g_PgmData3.HedDBInf.lngHumiFormat).ToString(g_PgmData3.HedDBInf.strHumiFormat)) _
@@ -142,14 +142,14 @@ Partial Public Class FrmEditTri
 
                 '真空制御を使う場合
                 If blnPress Then
-                    If g_PgmData3.HedDBInf.blnWarnMax(ENUM_WarnPoint.PRESS) = True AndAlso g_PgmData3.HedDBInf.blnWarnMin(ENUM_WarnPoint.PRESS) = True Then
+                    If g_PgmData3.HedDBInf.blnWarnMax(OnKnd.PRESS) = True AndAlso g_PgmData3.HedDBInf.blnWarnMin(OnKnd.PRESS) = True Then
                         If Me.NUD_WarnPressMin.Value > Me.NUD_WarnPressMax.Value Then
                             MessageBox.Show(MsgStrAdjustment(rm.getString("T_SET_WARNPRESS_ERR") & ControlChars.CrLf & rm.getString("T_SET_ERR2")), rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                             Return Nothing
                         End If
                     End If
 
-                    If g_PgmData3.HedDBInf.blnWarnMax(ENUM_WarnPoint.PRESS) Then
+                    If g_PgmData3.HedDBInf.blnWarnMax(OnKnd.PRESS) Then
                         If (sngPressWarnMax < CType(Me.NUD_WarnPressMax.Value, Single)) OrElse (CType(Me.NUD_WarnPressMax.Value, Single) < sngPressWarnMin) Then
                             MessageBox.Show(MsgStrAdjustment(rm.getString("READ_WARNPRESSABS") & " " & rm.getString("UPPER") & " " & rm.getString("T_RANGE_ERR")) & ControlChars.CrLf & ControlChars.CrLf & _
                                             MsgStrAdjustment(rm.getString("READ_PRESS") & "：" & GetRoundDownVal(sngPressWarnMin, g_PgmData3.HedDBInf.lngPressFormat).ToString(g_PgmData3.HedDBInf.strPressFormat) & " " & rm.getString("KARA") & " " & GetRoundDownVal(sngPressWarnMax, g_PgmData3.HedDBInf.lngPressFormat).ToString(g_PgmData3.HedDBInf.strPressFormat)) _
@@ -158,7 +158,7 @@ Partial Public Class FrmEditTri
                         End If
                     End If
 
-                    If g_PgmData3.HedDBInf.blnWarnMin(ENUM_WarnPoint.PRESS) Then
+                    If g_PgmData3.HedDBInf.blnWarnMin(OnKnd.PRESS) Then
                         If (CType(Me.NUD_WarnPressMin.Value, Single) < sngPressWarnMin) OrElse (sngPressWarnMax < CType(Me.NUD_WarnPressMin.Value, Single)) Then
                             MessageBox.Show(MsgStrAdjustment(rm.getString("READ_WARNPRESSABS") & " " & rm.getString("LOWER") & " " & rm.getString("T_RANGE_ERR")) & ControlChars.CrLf & ControlChars.CrLf & _
                                             MsgStrAdjustment(rm.getString("READ_PRESS") & "：" & GetRoundDownVal(sngPressWarnMin, g_PgmData3.HedDBInf.lngPressFormat).ToString(g_PgmData3.HedDBInf.strPressFormat) & " " & rm.getString("KARA") & " " & GetRoundDownVal(sngPressWarnMax, g_PgmData3.HedDBInf.lngPressFormat).ToString(g_PgmData3.HedDBInf.strPressFormat)) _
@@ -176,7 +176,7 @@ Partial Public Class FrmEditTri
             End If
 
             'Step1：同期 チェックエラー
-            If g_PgmData3.str_Data(1, ENUM_EDITTRI.chk_sync) = rm.getString("ON_CR") Then
+            If g_PgmData3.str_Data(1, enmPGDATA.TempK) = rm.getString("ON_CR") Then
                 MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP1_ON_CR")), rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                 Return Nothing
             End If
@@ -193,7 +193,7 @@ Partial Public Class FrmEditTri
             Dim lngPressMin As Single
 
             '温度上限
-            If g_PgmData3.HedDBInf.blnWarnMax(ENUM_WarnPoint.TEMP) Then
+            If g_PgmData3.HedDBInf.blnWarnMax(OnKnd.TEMP) Then
                 ' The step limits are the tighter of the configured range and the enabled
                 ' warning limit. With a range maximum of 200 and a warning maximum of 150,
                 ' steps may go up to 150. With a range minimum of -40 and a warning minimum of
@@ -204,35 +204,35 @@ Partial Public Class FrmEditTri
             End If
 
             '温度下限
-            If g_PgmData3.HedDBInf.blnWarnMin(ENUM_WarnPoint.TEMP) Then
+            If g_PgmData3.HedDBInf.blnWarnMin(OnKnd.TEMP) Then
                 lngTempMin = If(CSng(NUD_WarnTempMin.Value) > sngTempMin, CType(Me.NUD_WarnTempMin.Value, Single), sngTempMin)
             Else
                 lngTempMin = sngTempMin
             End If
 
             '湿度上限
-            If g_PgmData3.HedDBInf.blnWarnMax(ENUM_WarnPoint.HUMI) Then
+            If g_PgmData3.HedDBInf.blnWarnMax(OnKnd.HUMI) Then
                 lngHumiMax = If(CSng(NUD_WarnHumiMax.Value) > sngHumiMax, sngHumiMax, CSng(NUD_WarnHumiMax.Value))
             Else
                 lngHumiMax = sngHumiMax
             End If
 
             '湿度下限
-            If g_PgmData3.HedDBInf.blnWarnMin(ENUM_WarnPoint.HUMI) Then
+            If g_PgmData3.HedDBInf.blnWarnMin(OnKnd.HUMI) Then
                 lngHumiMin = If(CSng(NUD_WarnHumiMin.Value) > sngHumiMin, CSng(NUD_WarnHumiMin.Value), sngHumiMin)
             Else
                 lngHumiMin = sngHumiMin
             End If
 
             '真空上限
-            If g_PgmData3.HedDBInf.blnWarnMax(ENUM_WarnPoint.PRESS) Then
+            If g_PgmData3.HedDBInf.blnWarnMax(OnKnd.PRESS) Then
                 lngPressMax = If(CSng(NUD_WarnPressMax.Value) > sngPressMax, sngPressMax, CSng(NUD_WarnPressMax.Value))
             Else
                 lngPressMax = sngPressMax
             End If
 
             '真空下限
-            If g_PgmData3.HedDBInf.blnWarnMin(ENUM_WarnPoint.PRESS) Then
+            If g_PgmData3.HedDBInf.blnWarnMin(OnKnd.PRESS) Then
                 lngPressMin = If(CSng(NUD_WarnPressMin.Value) > sngPressMin, CSng(NUD_WarnPressMin.Value), sngPressMin)
             Else
                 lngPressMin = sngPressMin
@@ -242,7 +242,7 @@ Partial Public Class FrmEditTri
             For i = 1 To intSteps
 
                 '温度未入力
-                If g_PgmData3.str_Data(i, ENUM_EDITTRI.temp) = "" Then
+                If g_PgmData3.str_Data(i, enmPGDATA.Temp) = "" Then
                     ' Only empty text is rejected here. "NOTHING" and the NAS text pass, and
                     ' the step then counts as having no temperature.
                     MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_OP_TEMP")) & ControlChars.CrLf & rm.getString("STEP_N") & "：" & i, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
@@ -250,7 +250,7 @@ Partial Public Class FrmEditTri
                 End If
 
                 '「ON_CR」（同期）
-                If g_PgmData3.str_Data(i, ENUM_EDITTRI.chk_sync) = rm.getString("ON_CR") Then
+                If g_PgmData3.str_Data(i, enmPGDATA.TempK) = rm.getString("ON_CR") Then
                     If g_PgmData3.str_Data(i, 7) = "0000:00:00" Then
                         MessageBox.Show(MsgStrAdjustment(rm.getString("T_TIME_ON_CR")) & ControlChars.CrLf & rm.getString("STEP_N") & "：" & i, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                     End If
@@ -263,23 +263,23 @@ Partial Public Class FrmEditTri
                 ' A value counts as used unless it is the NAS text, the literal "NOTHING" or
                 ' empty. Humidity, vacuum and wall temperature also need their g_PrgInit flag
                 ' to be 1. Temperature needs no flag.
-                If g_PgmData3.str_Data(i, ENUM_EDITTRI.temp) <> rm.getString("NAS") AndAlso g_PgmData3.str_Data(i, ENUM_EDITTRI.temp) <> "NOTHING" AndAlso g_PgmData3.str_Data(i, ENUM_EDITTRI.temp) <> "" Then
+                If g_PgmData3.str_Data(i, enmPGDATA.Temp) <> rm.getString("NAS") AndAlso g_PgmData3.str_Data(i, enmPGDATA.Temp) <> "NOTHING" AndAlso g_PgmData3.str_Data(i, enmPGDATA.Temp) <> "" Then
                     blnUSEPress = True
                 Else
                     blnUSEPress = False
                 End If
 
-                If g_PrgInit.PrgInit.lngHumi = 1 AndAlso g_PgmData3.str_Data(i, ENUM_EDITTRI.humi) <> rm.getString("NAS") AndAlso g_PgmData3.str_Data(i, ENUM_EDITTRI.humi) <> "NOTHING" AndAlso g_PgmData3.str_Data(i, ENUM_EDITTRI.humi) <> "" Then
+                If g_PrgInit.PrgInit.lngHumi = 1 AndAlso g_PgmData3.str_Data(i, enmPGDATA.Humi) <> rm.getString("NAS") AndAlso g_PgmData3.str_Data(i, enmPGDATA.Humi) <> "NOTHING" AndAlso g_PgmData3.str_Data(i, enmPGDATA.Humi) <> "" Then
                     blnUSEHumi = True
                 Else
                     blnUSEHumi = False
                 End If
-                If g_PrgInit.PrgInit.lngPress = 1 AndAlso g_PgmData3.str_Data(i, ENUM_EDITTRI.vacuum_temp) <> rm.getString("NAS") AndAlso g_PgmData3.str_Data(i, ENUM_EDITTRI.vacuum_temp) <> "NOTHING" AndAlso g_PgmData3.str_Data(i, ENUM_EDITTRI.vacuum_temp) <> "" Then
+                If g_PrgInit.PrgInit.lngPress = 1 AndAlso g_PgmData3.str_Data(i, enmPGDATA.Press) <> rm.getString("NAS") AndAlso g_PgmData3.str_Data(i, enmPGDATA.Press) <> "NOTHING" AndAlso g_PgmData3.str_Data(i, enmPGDATA.Press) <> "" Then
                     blnUSEVac = True
                 Else
                     blnUSEVac = False
                 End If
-                If g_PrgInit.PrgInit.lngWallTemp = 1 AndAlso g_PgmData3.str_Data(i, ENUM_EDITTRI.wall_temp) <> rm.getString("NAS") AndAlso g_PgmData3.str_Data(i, ENUM_EDITTRI.wall_temp) <> "NOTHING" AndAlso g_PgmData3.str_Data(i, ENUM_EDITTRI.wall_temp) <> "" Then
+                If g_PrgInit.PrgInit.lngWallTemp = 1 AndAlso g_PgmData3.str_Data(i, enmPGDATA.WallTemp) <> rm.getString("NAS") AndAlso g_PgmData3.str_Data(i, enmPGDATA.WallTemp) <> "NOTHING" AndAlso g_PgmData3.str_Data(i, enmPGDATA.WallTemp) <> "" Then
                     blnUSEWall = True
                 Else
                     blnUSEWall = False
@@ -291,7 +291,7 @@ Partial Public Class FrmEditTri
                         ' CType of step text to Single throws on non-numeric text. The Catch
                         ' then shows the exception message and returns False instead of a
                         ' range message.
-                        If CType(g_PgmData3.str_Data(i, ENUM_EDITTRI.temp), Single) < lngTempMin OrElse CType(g_PgmData3.str_Data(i, ENUM_EDITTRI.temp), Single) > lngTempMax Then
+                        If CType(g_PgmData3.str_Data(i, enmPGDATA.Temp), Single) < lngTempMin OrElse CType(g_PgmData3.str_Data(i, enmPGDATA.Temp), Single) > lngTempMax Then
                             MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_TEMP_ERR")) & ControlChars.CrLf & rm.getString("STEP_N") & "：" & i & ControlChars.CrLf & rm.getString("T_STEP_ERR2_1") & rm.getString("TEMP") & rm.getString("T_STEP_ERR2_2") & rm.getString("TEMP") & rm.getString("T_STEP_ERR2_3") & ControlChars.CrLf & ControlChars.CrLf & MsgStrAdjustment(rm.getString("READ_TEMP") & "：" & GetRoundDownVal(lngTempMin, g_PgmData3.HedDBInf.lngTempFormat).ToString(g_PgmData3.HedDBInf.strTempFormat) & " " & rm.getString("KARA") & " " & GetRoundDownVal(lngTempMax, g_PgmData3.HedDBInf.lngTempFormat).ToString(g_PgmData3.HedDBInf.strTempFormat)), rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                             Return Nothing
                         End If
@@ -300,7 +300,7 @@ Partial Public Class FrmEditTri
                     ' for type 0.
                     If g_PrgInit.PrgInit.lngType <> 1 Then
                         If blnUSEHumi = True Then
-                            If CType(g_PgmData3.str_Data(i, ENUM_EDITTRI.humi), Single) < lngHumiMin OrElse CType(g_PgmData3.str_Data(i, ENUM_EDITTRI.humi), Single) > lngHumiMax Then
+                            If CType(g_PgmData3.str_Data(i, enmPGDATA.Humi), Single) < lngHumiMin OrElse CType(g_PgmData3.str_Data(i, enmPGDATA.Humi), Single) > lngHumiMax Then
                                 MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_HUMI_ERR")) & ControlChars.CrLf & rm.getString("STEP_N") & "：" & i & ControlChars.CrLf & rm.getString("T_STEP_ERR2_1") & rm.getString("HUMI") & rm.getString("T_STEP_ERR2_2") & rm.getString("HUMI") & rm.getString("T_STEP_ERR2_3") & ControlChars.CrLf & ControlChars.CrLf & MsgStrAdjustment(rm.getString("READ_HUMI") & "：" & GetRoundDownVal(lngHumiMin, g_PgmData3.HedDBInf.lngHumiFormat).ToString(g_PgmData3.HedDBInf.strHumiFormat) & " " & rm.getString("KARA") & " " & GetRoundDownVal(lngHumiMax, g_PgmData3.HedDBInf.lngHumiFormat).ToString(g_PgmData3.HedDBInf.strHumiFormat)), rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                                 Return Nothing
                             End If
@@ -315,8 +315,8 @@ Partial Public Class FrmEditTri
                             ' control is none of OFF_F, AIREXPOSURE, VACUUMING or INERT. For
                             ' type 3 it is always checked. Other types get no vacuum range
                             ' check here.
-                            If (g_PrgInit.PrgInit.lngType = 1 AndAlso g_PgmData3.str_Data(i, ENUM_EDITTRI.vacuum_ctrl) <> rm.getString("OFF_F") AndAlso g_PgmData3.str_Data(i, ENUM_EDITTRI.vacuum_ctrl) <> rm.getString("AIREXPOSURE") AndAlso g_PgmData3.str_Data(i, ENUM_EDITTRI.vacuum_ctrl) <> rm.getString("VACUUMING") AndAlso g_PgmData3.str_Data(i, ENUM_EDITTRI.vacuum_ctrl) <> rm.getString("INERT")) OrElse g_PrgInit.PrgInit.lngType = 3 Then
-                                If CType(g_PgmData3.str_Data(i, ENUM_EDITTRI.vacuum_temp), Single) < lngPressMin OrElse CType(g_PgmData3.str_Data(i, ENUM_EDITTRI.vacuum_temp), Single) > lngPressMax Then
+                            If (g_PrgInit.PrgInit.lngType = 1 AndAlso g_PgmData3.str_Data(i, enmPGDATA.PressCtrl) <> rm.getString("OFF_F") AndAlso g_PgmData3.str_Data(i, enmPGDATA.PressCtrl) <> rm.getString("AIREXPOSURE") AndAlso g_PgmData3.str_Data(i, enmPGDATA.PressCtrl) <> rm.getString("VACUUMING") AndAlso g_PgmData3.str_Data(i, enmPGDATA.PressCtrl) <> rm.getString("INERT")) OrElse g_PrgInit.PrgInit.lngType = 3 Then
+                                If CType(g_PgmData3.str_Data(i, enmPGDATA.Press), Single) < lngPressMin OrElse CType(g_PgmData3.str_Data(i, enmPGDATA.Press), Single) > lngPressMax Then
                                     MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_PRESS_ERR")) & ControlChars.CrLf & rm.getString("STEP_N") & "：" & i & ControlChars.CrLf & rm.getString("T_STEP_ERR2_1") & rm.getString("PRESS") & rm.getString("T_STEP_ERR2_2") & rm.getString("PRESS") & rm.getString("T_STEP_ERR2_3") & ControlChars.CrLf & ControlChars.CrLf & MsgStrAdjustment(rm.getString("READ_PRESS") & "：" & GetRoundDownVal(lngPressMin, g_PgmData3.HedDBInf.lngPressFormat).ToString(g_PgmData3.HedDBInf.strPressFormat) & " " & rm.getString("KARA") & " " & GetRoundDownVal(lngPressMax, g_PgmData3.HedDBInf.lngPressFormat).ToString(g_PgmData3.HedDBInf.strPressFormat)), rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                                     Return Nothing
                                 End If
@@ -532,8 +532,8 @@ Partial Public Class FrmEditTri
                 '「デバイスマックス」 
                 If g_PrgInit.PrgInit.lngPrgDataType = 0 AndAlso g_PrgInit.PrgInit.lngType <> 1 AndAlso g_PrgInit.PrgInit.lngSample = 1 Then
                     If g_PgmData3.str_Data(i, 8) = rm.getString("ON_F") Then
-                        If g_PgmData3.str_Data(i, ENUM_EDITTRI.devmax) <> "" AndAlso g_PgmData3.str_Data(i, ENUM_EDITTRI.devmax) <> "NOTHING" Then
-                            If CType(g_PgmData3.str_Data(i, ENUM_EDITTRI.devmax), Single) < 0 OrElse CType(g_PgmData3.str_Data(i, ENUM_EDITTRI.devmax), Single) > 50 Then
+                        If g_PgmData3.str_Data(i, enmPGDATA.DevMax) <> "" AndAlso g_PgmData3.str_Data(i, enmPGDATA.DevMax) <> "NOTHING" Then
+                            If CType(g_PgmData3.str_Data(i, enmPGDATA.DevMax), Single) < 0 OrElse CType(g_PgmData3.str_Data(i, enmPGDATA.DevMax), Single) > 50 Then
                                 MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_DEVMAX_ERR")) & ControlChars.CrLf & rm.getString("STEP_N") & "：" & i, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                                 Return Nothing
                             End If
@@ -544,8 +544,8 @@ Partial Public Class FrmEditTri
                 '「デバイスミン」
                 If g_PrgInit.PrgInit.lngPrgDataType = 0 AndAlso g_PrgInit.PrgInit.lngType <> 1 AndAlso g_PrgInit.PrgInit.lngSample = 1 Then
                     If g_PgmData3.str_Data(i, 8) = rm.getString("ON_F") Then
-                        If g_PgmData3.str_Data(i, ENUM_EDITTRI.devmin) <> "" AndAlso g_PgmData3.str_Data(i, ENUM_EDITTRI.devmin) <> "NOTHING" Then
-                            If CType(g_PgmData3.str_Data(i, ENUM_EDITTRI.devmin), Single) < -50 OrElse CType(g_PgmData3.str_Data(i, ENUM_EDITTRI.devmin), Single) > 0 Then
+                        If g_PgmData3.str_Data(i, enmPGDATA.DevMin) <> "" AndAlso g_PgmData3.str_Data(i, enmPGDATA.DevMin) <> "NOTHING" Then
+                            If CType(g_PgmData3.str_Data(i, enmPGDATA.DevMin), Single) < -50 OrElse CType(g_PgmData3.str_Data(i, enmPGDATA.DevMin), Single) > 0 Then
                                 MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_DEVMIN_ERR")) & ControlChars.CrLf & rm.getString("STEP_N") & "：" & i, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                                 Return Nothing
                             End If
@@ -556,7 +556,7 @@ Partial Public Class FrmEditTri
                 ' Soak ON_F is rejected when any of columns 11, 13, 14 or 15 is ON_F in the
                 ' same step.
                 If g_PgmData3.str_Data(i, 11) = rm.getString("ON_F") OrElse g_PgmData3.str_Data(i, 13) = rm.getString("ON_F") OrElse g_PgmData3.str_Data(i, 14) = rm.getString("ON_F") OrElse g_PgmData3.str_Data(i, 15) = rm.getString("ON_F") Then
-                    If g_PgmData3.str_Data(i, ENUM_EDITTRI.soak) = rm.getString("ON_F") Then
+                    If g_PgmData3.str_Data(i, enmPGDATA.Soak) = rm.getString("ON_F") Then
                         MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_SOAK_ERR1")) & ControlChars.CrLf & rm.getString("STEP_N") & "：" & i, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                         Return Nothing
                     End If
@@ -568,10 +568,10 @@ Partial Public Class FrmEditTri
                     If g_PrgInit.PrgInit.lngPress = 1 Then
                         ' On type 1 with vacuum control, column 6 may not be ON_F while
                         ' control is VACUUMING, AIREXPOSURE, INERT or OFF_F.
-                        If g_PgmData3.str_Data(i, ENUM_EDITTRI.vacuum_ctrl) = rm.getString("VACUUMING") OrElse _
-                        g_PgmData3.str_Data(i, ENUM_EDITTRI.vacuum_ctrl) = rm.getString("AIREXPOSURE") OrElse _
-                        g_PgmData3.str_Data(i, ENUM_EDITTRI.vacuum_ctrl) = rm.getString("INERT") OrElse _
-                        g_PgmData3.str_Data(i, ENUM_EDITTRI.vacuum_ctrl) = rm.getString("OFF_F") Then
+                        If g_PgmData3.str_Data(i, enmPGDATA.PressCtrl) = rm.getString("VACUUMING") OrElse _
+                        g_PgmData3.str_Data(i, enmPGDATA.PressCtrl) = rm.getString("AIREXPOSURE") OrElse _
+                        g_PgmData3.str_Data(i, enmPGDATA.PressCtrl) = rm.getString("INERT") OrElse _
+                        g_PgmData3.str_Data(i, enmPGDATA.PressCtrl) = rm.getString("OFF_F") Then
                             If g_PgmData3.str_Data(i, 6) = rm.getString("ON_F") Then
                                 MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_VENT_ERR")) & ControlChars.CrLf & rm.getString("STEP_N") & "：" & i, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                                 Return Nothing
@@ -580,12 +580,12 @@ Partial Public Class FrmEditTri
                     End If
 
                     '真空制御 ＝ イナートならば
-                    If g_PgmData3.str_Data(i, ENUM_EDITTRI.vacuum_ctrl) = rm.getString("INERT") Then
+                    If g_PgmData3.str_Data(i, enmPGDATA.PressCtrl) = rm.getString("INERT") Then
                         '繰り返し数
-                        If g_PgmData3.str_Data(i, ENUM_EDITTRI.repeat) <> "" AndAlso g_PgmData3.str_Data(i, ENUM_EDITTRI.repeat) <> "NOTHING" Then
+                        If g_PgmData3.str_Data(i, enmPGDATA.InertCnt) <> "" AndAlso g_PgmData3.str_Data(i, enmPGDATA.InertCnt) <> "NOTHING" Then
                             ' The repeat count must be 1 to 99. CLng rounds text such as "3.5"
                             ' to 4 before the test.
-                            If CLng(g_PgmData3.str_Data(i, ENUM_EDITTRI.repeat)) < 1 OrElse CLng(g_PgmData3.str_Data(i, ENUM_EDITTRI.repeat)) > 99 Then
+                            If CLng(g_PgmData3.str_Data(i, enmPGDATA.InertCnt)) < 1 OrElse CLng(g_PgmData3.str_Data(i, enmPGDATA.InertCnt)) > 99 Then
                                 MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_INERTCNT_ERR")) & ControlChars.CrLf & rm.getString("STEP_N") & "：" & i, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                                 Return Nothing
                             End If
@@ -593,12 +593,12 @@ Partial Public Class FrmEditTri
                             ' Both inert pressures are checked against the raw g_PrgInit
                             ' pressure limits, not the rounded or warning-tightened ones. They
                             ' are checked only when a repeat count is entered.
-                            If CType(g_PgmData3.str_Data(i, ENUM_EDITTRI.inert_press_min), Single) < g_PrgInit.PrgInit.lngPressMin OrElse CType(g_PgmData3.str_Data(i, ENUM_EDITTRI.inert_press_min), Single) > g_PrgInit.PrgInit.lngPressMax Then
+                            If CType(g_PgmData3.str_Data(i, enmPGDATA.InertMin), Single) < g_PrgInit.PrgInit.lngPressMin OrElse CType(g_PgmData3.str_Data(i, enmPGDATA.InertMin), Single) > g_PrgInit.PrgInit.lngPressMax Then
                                 MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_INERTMAX_ERR")) & ControlChars.CrLf & rm.getString("STEP_N") & "：" & i, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                                 Return Nothing
                             End If
 
-                            If CType(g_PgmData3.str_Data(i, ENUM_EDITTRI.inert_press_max), Single) < g_PrgInit.PrgInit.lngPressMin OrElse CType(g_PgmData3.str_Data(i, ENUM_EDITTRI.inert_press_max), Single) > g_PrgInit.PrgInit.lngPressMax Then
+                            If CType(g_PgmData3.str_Data(i, enmPGDATA.InertMax), Single) < g_PrgInit.PrgInit.lngPressMin OrElse CType(g_PgmData3.str_Data(i, enmPGDATA.InertMax), Single) > g_PrgInit.PrgInit.lngPressMax Then
                                 MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_INERTMIN_ERR")) & ControlChars.CrLf & rm.getString("STEP_N") & "：" & i, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                                 Return Nothing
                             End If
@@ -606,7 +606,7 @@ Partial Public Class FrmEditTri
                     End If
 
                     '真空制御＝"通常制御"または未入力ならば
-                    If g_PgmData3.str_Data(i, ENUM_EDITTRI.vacuum_ctrl) = rm.getString("USUALCTRL") OrElse g_PgmData3.str_Data(i, ENUM_EDITTRI.vacuum_ctrl) = "" OrElse g_PgmData3.str_Data(i, ENUM_EDITTRI.vacuum_ctrl) = "NOTHING" Then
+                    If g_PgmData3.str_Data(i, enmPGDATA.PressCtrl) = rm.getString("USUALCTRL") OrElse g_PgmData3.str_Data(i, enmPGDATA.PressCtrl) = "" OrElse g_PgmData3.str_Data(i, enmPGDATA.PressCtrl) = "NOTHING" Then
                         '真空設定が無い場合
                         If g_PgmData3.str_Data(i, 3) = rm.getString("NAS") OrElse g_PgmData3.str_Data(i, 3) = "" OrElse g_PgmData3.str_Data(i, 3) = "NOTHING" Then
                             MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_PRESSCTRL_ERR")) & ControlChars.CrLf & rm.getString("STEP_N") & "：" & i, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
@@ -636,7 +636,7 @@ Partial Public Class FrmEditTri
 
             If (g_PgmData3.DataIdxInf.Count(0).lngCountSet = 0) Then
                 '繰り返し開始が同期の場合、繰り返し終了と開始前の温度が一致していない時エラー
-                If (g_PgmData3.str_Data(g_PgmData3.DataIdxInf.Count(0).lngFrom, ENUM_EDITTRI.chk_sync) = rm.getString("ON_CR") And g_PgmData3.str_Data(g_PgmData3.DataIdxInf.Count(0).lngTo, ENUM_EDITTRI.temp) <> g_PgmData3.str_Data(g_PgmData3.DataIdxInf.Count(0).lngFrom - 1, ENUM_EDITTRI.temp)) Then
+                If (g_PgmData3.str_Data(g_PgmData3.DataIdxInf.Count(0).lngFrom, enmPGDATA.TempK) = rm.getString("ON_CR") And g_PgmData3.str_Data(g_PgmData3.DataIdxInf.Count(0).lngTo, enmPGDATA.Temp) <> g_PgmData3.str_Data(g_PgmData3.DataIdxInf.Count(0).lngFrom - 1, enmPGDATA.Temp)) Then
                     MessageBox.Show(MsgStrAdjustment(rm.getString("T_TEMP_MISMATCH")) & ControlChars.CrLf & rm.getString("REPEAT_ORI") & "：" & g_PgmData3.DataIdxInf.Count(0).lngTo & ControlChars.CrLf & rm.getString("REPEAT_DES") & "：" & (g_PgmData3.DataIdxInf.Count(0).lngFrom - 1), rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                     Return Nothing
                 End If
@@ -650,7 +650,7 @@ Partial Public Class FrmEditTri
 
             If (g_PgmData3.DataIdxInf.Count(1).lngCountSet = 0) Then
                 '繰り返し開始が同期の場合、繰り返し終了と開始前の温度が一致していない時エラー
-                If (g_PgmData3.str_Data(g_PgmData3.DataIdxInf.Count(1).lngFrom, ENUM_EDITTRI.chk_sync) = rm.getString("ON_CR") And g_PgmData3.str_Data(g_PgmData3.DataIdxInf.Count(1).lngTo, ENUM_EDITTRI.temp) <> g_PgmData3.str_Data(g_PgmData3.DataIdxInf.Count(1).lngFrom - 1, ENUM_EDITTRI.temp)) Then
+                If (g_PgmData3.str_Data(g_PgmData3.DataIdxInf.Count(1).lngFrom, enmPGDATA.TempK) = rm.getString("ON_CR") And g_PgmData3.str_Data(g_PgmData3.DataIdxInf.Count(1).lngTo, enmPGDATA.Temp) <> g_PgmData3.str_Data(g_PgmData3.DataIdxInf.Count(1).lngFrom - 1, enmPGDATA.Temp)) Then
                     MessageBox.Show(MsgStrAdjustment(rm.getString("T_TEMP_MISMATCH")) & ControlChars.CrLf & rm.getString("REPEAT_ORI") & "：" & g_PgmData3.DataIdxInf.Count(1).lngTo & ControlChars.CrLf & rm.getString("REPEAT_DES") & "：" & (g_PgmData3.DataIdxInf.Count(1).lngFrom - 1), rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                     Return Nothing
                 End If
@@ -723,12 +723,12 @@ Partial Public Class FrmEditTri
                         Else
                             NUD_StartTemp.Value = lngTempMin
                         End If
-                        g_PgmData3.DataIdxInf.lngStart(ENUM_StartID.TEMP) = CType(NUD_StartTemp.Value * 1000, Long)
+                        g_PgmData3.DataIdxInf.lngStart(OnKnd.TEMP) = CType(NUD_StartTemp.Value * 1000, Long)
                         GoTo AddStartTemp
                     End If
                 End If
 
-                g_PgmData3.DataIdxInf.lngStart(ENUM_StartID.TEMP) = CType(NUD_StartTemp.Value * 1000, Long)
+                g_PgmData3.DataIdxInf.lngStart(OnKnd.TEMP) = CType(NUD_StartTemp.Value * 1000, Long)
 AddStartTemp:
                 ' Start humidity applies only to types other than 1, and start pressure only
                 ' to types other than 0. All start settings apply only to temperature-type
@@ -761,7 +761,7 @@ AddStartTemp:
                                 Else
                                     NUD_StartHumi.Value = lngHumiMin
                                 End If
-                                g_PgmData3.DataIdxInf.lngStart(ENUM_StartID.HUMI) = CType(NUD_StartHumi.Value * 1000, Long)
+                                g_PgmData3.DataIdxInf.lngStart(OnKnd.HUMI) = CType(NUD_StartHumi.Value * 1000, Long)
                                 GoTo AddStartHumi
                             End If
                         End If
@@ -769,7 +769,7 @@ AddStartTemp:
 
                     ' This line is reached whenever the type is not 1, including when lngHumi
                     ' is not 1, so the control's value is stored in either case.
-                    g_PgmData3.DataIdxInf.lngStart(ENUM_StartID.HUMI) = CType(NUD_StartHumi.Value * 1000, Long)
+                    g_PgmData3.DataIdxInf.lngStart(OnKnd.HUMI) = CType(NUD_StartHumi.Value * 1000, Long)
 AddStartHumi:
                 End If
 
@@ -806,12 +806,12 @@ AddStartHumi:
                                 Else
                                     NUD_StartPress.Value = lngPressMin
                                 End If
-                                g_PgmData3.DataIdxInf.lngStart(ENUM_StartID.PRESS) = CType(NUD_StartPress.Value * 1000, Long)
+                                g_PgmData3.DataIdxInf.lngStart(OnKnd.PRESS) = CType(NUD_StartPress.Value * 1000, Long)
                                 GoTo AddStartPress
                             End If
                         End If
                     End If
-                    g_PgmData3.DataIdxInf.lngStart(ENUM_StartID.PRESS) = CType(NUD_StartPress.Value * 1000, Long)
+                    g_PgmData3.DataIdxInf.lngStart(OnKnd.PRESS) = CType(NUD_StartPress.Value * 1000, Long)
 AddStartPress:
                 End If
             End If

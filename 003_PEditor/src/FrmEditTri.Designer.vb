@@ -4,6 +4,14 @@ Partial Class FrmEditTri
     Inherits System.Windows.Forms.Form
 
     Private components As System.ComponentModel.IContainer
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナーで必要です。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.Name = "FrmEditTri"
+    End Sub
+
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
     Friend WithEvents tsmFile As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmFile_Open As System.Windows.Forms.ToolStripMenuItem

@@ -479,7 +479,7 @@ Partial Public Class FrmEditTri
         NUD_PGMNo.Maximum = g_PgmData3.HedDBInf.lngPtnMax
 
         ' グラフエディタの初期処理
-        If g_GEI.int_Mode <> GraphMode.Step Then
+        If g_GEI.int_Mode <> enmMode.ModeNoSel Then
             ' Cmd_GS is indexed by the current graph mode, so every mode other than Step needs a
             ' button at that index. The button's default colour is restored before GraphEditInit
             ' runs.
