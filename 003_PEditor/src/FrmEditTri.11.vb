@@ -545,7 +545,7 @@ Partial Public Class FrmEditTri
     End Sub
 
 #Region "ｺﾝﾃｷｽﾄセット"
-    Private Sub CMS_List_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub CMS_List_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles CMS_List.Opening
 
         Try
             ' The clicked control's Text is converted to the step number. Text that is not a
@@ -599,7 +599,7 @@ Partial Public Class FrmEditTri
 
     End Sub
 
-    Private Sub TSM_List_Clera_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TSM_List_Clera_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSM_List_Clera.Click
         '消去
         Try
             ' The step number comes from the Tag of the strip that owns TSM_List_Clera, which
@@ -622,7 +622,7 @@ Partial Public Class FrmEditTri
         End Try
     End Sub
 
-    Private Sub TSM_List_Add_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TSM_List_Add_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSM_List_Add.Click
         '追加
         Try
             Dim p As Integer = CType(TSM_List_Clera.Owner.Tag, Integer)
@@ -744,7 +744,7 @@ Partial Public Class FrmEditTri
         Return Nothing
     End Function
 
-    Private Sub TSM_List_Del_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TSM_List_Del_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSM_List_Del.Click
         '削除
         Try
             Dim p As Integer = CType(TSM_List_Clera.Owner.Tag, Integer)
@@ -773,7 +773,7 @@ Partial Public Class FrmEditTri
         End Try
     End Sub
 
-    Private Sub TSM_List_Copy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TSM_List_Copy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSM_List_Copy.Click
         'ｺﾋﾟｰ
         Try
             Dim p As Integer = CType(TSM_List_Clera.Owner.Tag, Integer)
@@ -795,7 +795,7 @@ Partial Public Class FrmEditTri
         End Try
     End Sub
 
-    Private Sub TSM_List_Pase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TSM_List_Pase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSM_List_Pase.Click
         '貼り付け
         Try
             Dim p As Integer = CType(TSM_List_Clera.Owner.Tag, Integer)

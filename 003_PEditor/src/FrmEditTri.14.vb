@@ -220,7 +220,7 @@ Partial Public Class FrmEditTri
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub cmd_Graph_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cmd_Graph_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmd_Graph.Click
         Try
             Dim lngTime As Long
 
@@ -390,7 +390,7 @@ Partial Public Class FrmEditTri
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
-    Private Sub Rab_Temp_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Rab_Temp_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Rab_Temp.CheckedChanged
         Try
             If sender.Checked Then
                 g_GEI.int_Kind = enmKind.kindTemp
@@ -418,7 +418,7 @@ Partial Public Class FrmEditTri
         End Try
     End Sub
 
-    Private Sub Rab_Humi_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Rab_Humi_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Rab_Humi.CheckedChanged
         Try
             If sender.Checked Then
                 g_GEI.int_Kind = enmKind.kindHumi
@@ -441,7 +441,7 @@ Partial Public Class FrmEditTri
     End Sub
 
 
-    Private Sub cmd_Ok_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cmd_Ok_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmd_Ok.Click
         Try
             ' The graph edits are written back to the program before the list is moved back to
             ' position 1.
@@ -456,7 +456,7 @@ Partial Public Class FrmEditTri
         End Try
     End Sub
 
-    Private Sub cmd_GECancel_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cmd_GECancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmd_GECancel.Click
         Try
             If g_bleUndoFlg = True Then
                 ' Cancel is the default button; choosing it keeps the graph editor open with its

@@ -7,7 +7,7 @@ Partial Public Class FrmEditTri
     Private intStaticValue As Integer
 
 #Region "form"
-    Private Sub Pic_GE_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub Pic_GE_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Pic_GE.MouseDown
         Dim intSel As Integer
         Dim TimeInf As Long
         Dim DataInf As Integer
@@ -84,7 +84,7 @@ Partial Public Class FrmEditTri
         End Try
     End Sub
 
-    Private Sub Pic_GE_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub Pic_GE_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Pic_GE.MouseMove
 
         Dim G As Graphics
         Dim objPen As System.Drawing.Pen

@@ -2,7 +2,7 @@ Namespace EditTri
 Partial Public Class FrmEditTri
     Inherits System.Windows.Forms.Form
 
-    Private Sub Pic_GE_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub Pic_GE_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Pic_GE.MouseUp
         Try
             If g_GEI.int_Mode = 0 Then   'Modeが選択されていなかったら戻る
                 Exit Sub
@@ -132,7 +132,7 @@ Partial Public Class FrmEditTri
 
     End Sub
 
-    Private Sub Pic_GE_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Pic_GE_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Pic_GE.MouseLeave
 
         ' Leaving the graph clears that drawing, hides the total-time box and blanks the info
         ' labels.
@@ -216,7 +216,7 @@ Partial Public Class FrmEditTri
         End Try
     End Sub
 
-    Private Sub cmd_GE_LeftP_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmd_GE_LeftP_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmd_GE_LeftP.Click
         '--------------------------------100分の１ display
         Try
             If g_GEI.GJTime.sng_Min > 0 Then
@@ -233,7 +233,7 @@ Partial Public Class FrmEditTri
         End Try
     End Sub
 
-    Private Sub cmd_GE_Left_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmd_GE_Left_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmd_GE_Left.Click
         '-------------------------------マイナス１０分表示
         Try
             If g_GEI.GJTime.sng_Min > 0 Then
@@ -250,7 +250,7 @@ Partial Public Class FrmEditTri
         End Try
     End Sub
 
-    Private Sub cmd_GE_RightP_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmd_GE_RightP_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmd_GE_RightP.Click
         '------------------------------選択している範囲をもっと右側に表示
         Try
             ' There is no upper limit here; only the left buttons clamp. sng_Max is always
@@ -264,7 +264,7 @@ Partial Public Class FrmEditTri
         End Try
     End Sub
 
-    Private Sub cmd_GE_Right_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmd_GE_Right_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmd_GE_Right.Click
         '-----------------------------選択している範囲を一つ右に表示
         Try
             g_GEI.GJTime.sng_Min += (g_GEI.GJTime.sng_Scr / 10)
@@ -277,7 +277,7 @@ Partial Public Class FrmEditTri
     End Sub
 
 
-    Private Sub cmd_PgmGraphInit_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmd_PgmGraphInit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmd_PgmGraphInit.Click
         '開始時前の矩形モード表示(ソフト関係)
         Try
             Dim frm As frmPgmGraphInitTri = New frmPgmGraphInitTri
@@ -387,7 +387,7 @@ Partial Public Class FrmEditTri
     ''' <summary>
     ''' 印刷
     ''' </summary>
-    Private Sub cmd_Print_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmd_Print_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Cmd_Print.Click
         Try
             Dim PkSizeKind As System.Drawing.Printing.PaperKind = System.Drawing.Printing.PaperKind.A4 'A4
             Dim Psize As System.Drawing.Printing.PaperSize

@@ -395,6 +395,7 @@ Partial Public Class FrmEditTri
                     AddHandler .KeyPress, AddressOf TextBox_KeyPress
                     AddHandler .Leave, AddressOf TextBox_Leave
                     AddHandler .PreviewKeyDown, AddressOf TextBox_PreviewKeyDown
+                    AddHandler .DoubleClick, AddressOf TextBox_DoubleClick
                 End With
 
                 'txt_Humi()
@@ -422,6 +423,7 @@ Partial Public Class FrmEditTri
                     AddHandler .KeyPress, AddressOf TextBox_KeyPress
                     AddHandler .Leave, AddressOf TextBox_Leave
                     AddHandler .PreviewKeyDown, AddressOf TextBox_PreviewKeyDown
+                    AddHandler .DoubleClick, AddressOf TextBox_DoubleClick
                 End With
 
                 'txt_Press()
@@ -449,6 +451,7 @@ Partial Public Class FrmEditTri
                     AddHandler .KeyPress, AddressOf TextBox_KeyPress
                     AddHandler .Leave, AddressOf TextBox_Leave
                     AddHandler .PreviewKeyDown, AddressOf TextBox_PreviewKeyDown
+                    AddHandler .DoubleClick, AddressOf TextBox_DoubleClick
                 End With
 
                 'cmb_PressCtrl()

@@ -329,7 +329,7 @@ Partial Public Class FrmEditTri
     ''' <history>
     ''' </history>
     ''' ------------------------------------------------------------------
-    Public Sub TSM_Edit_Chang_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Public Sub TSM_Edit_Chang_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSM_Edit_Chang.Click
 
         Try
 

@@ -210,7 +210,26 @@ Partial Public Class FrmEditTri
         End Try
     End Sub
 
-    Private Sub TSM_Help_Ver_Click(sender As System.Object, e As System.EventArgs)
+    ''' <summary>
+    ''' 画面終了 (ファイルナビが非表示ならアプリケーションを終了する)
+    ''' </summary>
+    Private Sub FrmEditTri_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        If frm_FileNavi.Visible = False Then
+            FrmStart.Close()
+            Application.Exit()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' サイズ変更 (グラフのビットマップは作成時の大きさのままなので、画面は固定の大きさに戻す)
+    ''' </summary>
+    Private Sub FrmEditTri_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+        If Me.WindowState = FormWindowState.Normal AndAlso Me.Size <> New Size(960, 720) Then
+            Me.Size = New Size(960, 720)
+        End If
+    End Sub
+
+    Private Sub TSM_Help_Ver_Click(sender As System.Object, e As System.EventArgs) Handles TSM_Help_Ver.Click
         Try
             FrmVersion.ShowDialog()
         Catch ex As Exception

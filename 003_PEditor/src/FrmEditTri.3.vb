@@ -52,7 +52,7 @@ Partial Public Class FrmEditTri
     ''' イベントプロシージャ[ファイル]の[開く...]が選択された
     ''' </summary>
     ''' <remarks></remarks>
-    Public Function tsmFile_Open_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) As System.Windows.Forms.DialogResult
+    Public Function tsmFile_Open_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) As System.Windows.Forms.DialogResult Handles tsmFile_Open.Click
 
         Dim strProgramDir As String = g_PrgInit.PrgInit.strFileDialogDir
 

@@ -7,7 +7,7 @@ Partial Public Class FrmEditTri
     '----------------------------------------------
     '[ファイルメニュー保存]
     '----------------------------------------------
-    Private Sub tsmFile_Update_Click(sender As Object, e As EventArgs)
+    Private Sub tsmFile_Update_Click(sender As Object, e As EventArgs) Handles tsmFile_Update.Click
 
         Cursor.Current = Cursors.WaitCursor
 
@@ -80,7 +80,7 @@ Partial Public Class FrmEditTri
     '----------------------------------------------
     '[ファイルメニュー名前を付けて保存]
     '----------------------------------------------
-    Private Sub tsmFile_Save_Click(sender As Object, e As EventArgs)
+    Private Sub tsmFile_Save_Click(sender As Object, e As EventArgs) Handles tsmFile_Save.Click
         Dim strFile As String
 
         Dim strPgmNameTmp As String
@@ -225,7 +225,7 @@ Partial Public Class FrmEditTri
 
     End Sub
 
-    Private Sub cmd_Save_Click(sender As Object, e As EventArgs)
+    Private Sub cmd_Save_Click(sender As Object, e As EventArgs) Handles cmd_Save.Click
         ' When the Save item is enabled, the current file is overwritten. Otherwise the user is
         ' asked for a file name.
         If tsmFile_Update.Enabled Then

@@ -6,7 +6,7 @@ Partial Public Class FrmEditTri
 
 #End Region
 
-    Public Sub tsmFile_End_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Public Sub tsmFile_End_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmFile_End.Click
         Try
 
             txt_PrgName.Focus()
@@ -21,7 +21,7 @@ Partial Public Class FrmEditTri
     ''' Allows letters, digits, space, backspace, ! # $ % &amp; ' ( ) = ; . + _ - and two ranges
     ''' above 65000. A rejected key returns before the change flag is set.
     ''' </summary>
-    Private Sub txt_PrgName_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_PrgName_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_PrgName.KeyPress
         ' 20160624 : NOT ALLOW INPUT SPECIAL KEY
         If e.KeyChar <> Chr(33) _
             And e.KeyChar <> Chr(35) _
@@ -48,14 +48,14 @@ Partial Public Class FrmEditTri
         SetBleChagePrg(True)
     End Sub
 
-    Private Sub txt_PrgMemo_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_PrgMemo_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_PrgMemo.KeyPress
         SetBleChagePrg(True)
     End Sub
 
-    Private Sub cmd_Graph_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmd_Graph_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmd_Graph.LostFocus
     End Sub
 
-    Private Sub cmd_Graph_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs)
+    Private Sub cmd_Graph_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles cmd_Graph.PreviewKeyDown
         If e.KeyCode = Keys.Tab And e.Shift = False Then
             Me.txt_Temp(0).Focus()
             e.IsInputKey = True
