@@ -7,7 +7,7 @@ Partial Public Class FrmEditTri
     Private intStaticValue As Integer
 
 #Region "form"
-    Private Sub Pic_GE_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub Pic_GE_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Pic_GE.MouseDown
         Dim intSel As Integer
         Dim TimeInf As Long
         Dim DataInf As Integer
@@ -19,7 +19,7 @@ Partial Public Class FrmEditTri
         Dim intDtMax As Integer = 320
 
         Try
-            If g_GEI.int_Mode = enmMode.ModeDisable Then Exit Sub
+            If g_GEI.int_Mode = enmMode.ModeNoSel Then Exit Sub
             ' Cleared first so that every early exit below leaves no step selected.
             g_GEI.int_SelStep = -1
 
@@ -84,7 +84,7 @@ Partial Public Class FrmEditTri
         End Try
     End Sub
 
-    Private Sub Pic_GE_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub Pic_GE_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Pic_GE.MouseMove
 
         Dim G As Graphics
         Dim objPen As System.Drawing.Pen
@@ -120,7 +120,7 @@ Partial Public Class FrmEditTri
             ' Shown before the disable check so the cursor readout still works when editing is
             ' off.
             NowTimeInfoDsp(Me, sngTime, e.Y)
-            If g_GEI.int_Mode = enmMode.ModeDisable Then Exit Sub
+            If g_GEI.int_Mode = enmMode.ModeNoSel Then Exit Sub
 
             G = AutoGraphics(Pic_GE)
             ' Erases the previous preview, so each move redraws from scratch.

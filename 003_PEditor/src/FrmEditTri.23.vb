@@ -162,6 +162,16 @@ Partial Public Class FrmEditTri
         PRINT_GRAPH
     End Enum
 
+    ''' <summary>開始値・ワーニングの種類(lngStart/blnWarnMax等の添字)</summary>
+    Private Enum OnKnd As Integer
+        ''' <summary>温度</summary>
+        Temp = 0
+        ''' <summary>湿度</summary>
+        Humi = 1
+        ''' <summary>圧力</summary>
+        Press = 6
+    End Enum
+
 #End Region
 
 #Region "変数宣言"
@@ -173,7 +183,53 @@ Partial Public Class FrmEditTri
 
 #Region "イベント"
 
-    Private Sub TSM_Help_Ver_Click(sender As System.Object, e As System.EventArgs)
+    ''' <summary>
+    ''' 画面ロード (言語変更時は SetLanguage からも呼ばれる)
+    ''' </summary>
+    Public Sub FrmEditTri_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Try
+            Me.Font = New Font(rm.getString("FONT_DEF").ToString, 9)
+
+            ' 現在の言語のメニューは使用不可にする
+            If g_PrgInit.PrgInit.lngLang = enmLANG.Japanese Then
+                TSM_Language_J.Enabled = False
+                TSM_Language_E.Enabled = True
+            ElseIf g_PrgInit.PrgInit.lngLang = enmLANG.English Then
+                TSM_Language_J.Enabled = True
+                TSM_Language_E.Enabled = False
+            End If
+
+            ' 見出し・リスト部・グラフ処理メニューの作成
+            MakeList()
+            MakeGraph()
+
+            ' 次のグラフ表示で軸と表示項目を初期化する
+            m_blnInitFlg = True
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 画面終了 (ファイルナビが非表示ならアプリケーションを終了する)
+    ''' </summary>
+    Private Sub FrmEditTri_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        If frm_FileNavi.Visible = False Then
+            FrmStart.Close()
+            Application.Exit()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' サイズ変更 (グラフのビットマップは作成時の大きさのままなので、画面は固定の大きさに戻す)
+    ''' </summary>
+    Private Sub FrmEditTri_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+        If Me.WindowState = FormWindowState.Normal AndAlso Me.Size <> New Size(960, 720) Then
+            Me.Size = New Size(960, 720)
+        End If
+    End Sub
+
+    Private Sub TSM_Help_Ver_Click(sender As System.Object, e As System.EventArgs) Handles TSM_Help_Ver.Click
         Try
             FrmVersion.ShowDialog()
         Catch ex As Exception
@@ -211,6 +267,14 @@ Partial Public Class FrmEditTri
 #End Region
 
 #Region "メソッド"
+
+    ''' <summary>
+    ''' owner を親にして表示する。blnVisible が False のときはロードだけ行い、表示しない。
+    ''' </summary>
+    Public Overloads Sub Show(ByVal owner As IWin32Window, ByVal blnVisible As Boolean)
+        MyBase.Show(owner)
+        Me.Visible = blnVisible
+    End Sub
 
     ''' <summary>
     ''' 表示切替
