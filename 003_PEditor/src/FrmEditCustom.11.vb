@@ -36,9 +36,9 @@ Partial Public Class FrmEditCustom
 
                 'SAMPLE1,2では、NASの項目が存在
                 If g_PrgInit.PrgInit.lngCompact = 1 Then
-                    If g_PgmData2.str_Data(i2, P_STP.lngTemp) = rm.getString("NAS") _
-                    OrElse g_PgmData2.str_Data(i2, P_STP.lngTemp) = "" _
-                    OrElse g_PgmData2.str_Data(i2, P_STP.lngTemp) = "NOTHING" Then
+                    If g_PgmData2.str_Data(i2, enmPGDATA.Temp) = rm.getString("NAS") _
+                    OrElse g_PgmData2.str_Data(i2, enmPGDATA.Temp) = "" _
+                    OrElse g_PgmData2.str_Data(i2, enmPGDATA.Temp) = "NOTHING" Then
                         ' In compact mode a step whose temperature is NAS, empty or "NOTHING" gets
                         ' all of its other cells disabled and blanked. Blanking here touches only
                         ' the controls, not the stored step values.
@@ -51,23 +51,23 @@ Partial Public Class FrmEditCustom
                 End If
 
                 '温度
-                TextBoxSetTest(txt_Temp(i1), g_PgmData2.str_Data(i2, P_STP.lngTemp), g_PgmData2.HedDBInf.strTempFormat)
+                TextBoxSetTest(txt_Temp(i1), g_PgmData2.str_Data(i2, enmPGDATA.Temp), g_PgmData2.HedDBInf.strTempFormat)
                 '　湿度
                 If g_PrgInit.PrgInit.lngHumi = 1 Then
-                    TextBoxSetTest(txt_Humi(i1), g_PgmData2.str_Data(i2, P_STP.lngHumi), g_PgmData2.HedDBInf.strHumiFormat)
+                    TextBoxSetTest(txt_Humi(i1), g_PgmData2.str_Data(i2, enmPGDATA.Humi), g_PgmData2.HedDBInf.strHumiFormat)
                     txt_Humi(i1).Enabled = blnEnable2
                     txt_Humi(i1).BackColor = CType(IIf(blnEnable2, System.Drawing.SystemColors.Window, System.Drawing.SystemColors.Control), System.Drawing.Color)
                     If blnEnable2 = False Then txt_Humi(i1).Text = ""
                 Else
                     '不可の場合は、クリア
-                    If g_PgmData2.str_Data(i2, P_STP.lngHumi) <> "" Then g_PgmData2.str_Data(i2, P_STP.lngHumi) = rm.getString("NAS")
+                    If g_PgmData2.str_Data(i2, enmPGDATA.Humi) <> "" Then g_PgmData2.str_Data(i2, enmPGDATA.Humi) = rm.getString("NAS")
                     ' When the chamber has no humidity, the step data itself is rewritten, not
                     ' just the screen. Non-empty values become NAS and OFF_F, and empty values
                     ' stay empty.
-                    If g_PgmData2.str_Data(i2, P_STP.lngHumiTun) <> "" Then g_PgmData2.str_Data(i2, P_STP.lngHumiTun) = rm.getString("OFF_F")
+                    If g_PgmData2.str_Data(i2, enmPGDATA.HumiK) <> "" Then g_PgmData2.str_Data(i2, enmPGDATA.HumiK) = rm.getString("OFF_F")
                 End If
                 '時間
-                str_Temp = g_PgmData2.str_Data(i2, P_STP.lngTime)
+                str_Temp = g_PgmData2.str_Data(i2, enmPGDATA.Time)
 
                 ' The hour field is as wide as the digits of lngTimeMax_Hour. The stored time is
                 ' read as that many hour digits, one separator character, then two minute digits.
@@ -84,10 +84,10 @@ Partial Public Class FrmEditCustom
                 End If
 
                 '基本温度設定
-                ComboBoxSetTest(cmb_Temp(i1), g_PgmData2.str_Data(i2, P_STP.lngTempTun))
+                ComboBoxSetTest(cmb_Temp(i1), g_PgmData2.str_Data(i2, enmPGDATA.TempK))
                 '基本湿度設定
                 If g_PrgInit.PrgInit.lngHumi = 1 Then
-                    ComboBoxSetTest(cmb_Humi(i1), g_PgmData2.str_Data(i2, P_STP.lngHumiTun))
+                    ComboBoxSetTest(cmb_Humi(i1), g_PgmData2.str_Data(i2, enmPGDATA.HumiK))
                     cmb_Humi(i1).Enabled = blnEnable2
                     cmb_Humi(i1).BackColor = CType(IIf(blnEnable2, System.Drawing.SystemColors.Window, System.Drawing.SystemColors.Control), System.Drawing.Color)
                     If blnEnable2 = False Then cmb_Humi(i1).Text = ""
@@ -97,8 +97,8 @@ Partial Public Class FrmEditCustom
                 If g_PrgInit.PrgInit.lngRef = 1 Then
                     ' Only the exact AUTO_F value shows as AUTO_F. Any other non-empty stored
                     ' value is shown as MANU_F.
-                    If g_PgmData2.str_Data(i2, P_STP.lngRef) <> "" Then
-                        If g_PgmData2.str_Data(i2, P_STP.lngRef) = rm.getString("AUTO_F") Then
+                    If g_PgmData2.str_Data(i2, enmPGDATA.Ref) <> "" Then
+                        If g_PgmData2.str_Data(i2, enmPGDATA.Ref) = rm.getString("AUTO_F") Then
                             TextBoxSetTest(txt_Ref(i1), rm.getString("AUTO_F"), "")
                         Else
                             TextBoxSetTest(txt_Ref(i1), rm.getString("MANU_F"), "")
@@ -115,22 +115,22 @@ Partial Public Class FrmEditCustom
                 '2014/01/21
                 Dim intSoakBit As Int64 = (g_PgmData2.DataStepInf(i2).lngSoakTime And &H3)
                 If g_PrgInit.PrgInit.lngPrgDataType = 0 AndAlso g_PrgInit.PrgInit.lngProdTempMon = 1 Then
-                    If (g_PgmData2.str_Data(i2, P_STP.lngSoak) = rm.getString("ON_F")) AndAlso (intSoakBit > 1) AndAlso (intSoakBit <> 2) Then
+                    If (g_PgmData2.str_Data(i2, enmPGDATA.Soak) = rm.getString("ON_F")) AndAlso (intSoakBit > 1) AndAlso (intSoakBit <> 2) Then
                     End If
                 Else
-                    Select Case g_PgmData2.str_Data(i2, P_STP.lngSoak)
+                    Select Case g_PgmData2.str_Data(i2, enmPGDATA.Soak)
                         Case rm.getString("ON_AIR"), rm.getString("ON_SAMPLE")
                     End Select
                 End If
                 '吸気
-                ComboBoxSetTest(cmb_Soak(i1), g_PgmData2.str_Data(i2, P_STP.lngSoak))
+                ComboBoxSetTest(cmb_Soak(i1), g_PgmData2.str_Data(i2, enmPGDATA.Soak))
 
                 '基本吸気設定
                 If blnTSON Then
                     ' ARI is shown when a TSON temperature is set. NAS is shown when only a TSON
                     ' humidity is set, and the cell is empty when neither is set.
-                    If g_PgmData2.str_Data(i2, P_STP.lngTSONtemp) <> "" OrElse g_PgmData2.str_Data(i2, P_STP.lngTSONhumi) <> "" Then
-                        If g_PgmData2.str_Data(i2, P_STP.lngTSONtemp) <> "" Then
+                    If g_PgmData2.str_Data(i2, enmPGDATA.TSON) <> "" OrElse g_PgmData2.str_Data(i2, enmPGDATA.TSOFF) <> "" Then
+                        If g_PgmData2.str_Data(i2, enmPGDATA.TSON) <> "" Then
                             TextBoxSetTest(txt_TSON(i1), rm.getString("ARI"), "")
                         Else
                             TextBoxSetTest(txt_TSON(i1), rm.getString("NAS"), "")
@@ -146,11 +146,11 @@ Partial Public Class FrmEditCustom
                 '吸気
                 If g_PrgInit.PrgInit.lngSample = 1 Then
                     '基本吸気設定
-                    ComboBoxSetTest(cmb_Sample(i1), g_PgmData2.str_Data(i2, P_STP.lngSampleKind))
+                    ComboBoxSetTest(cmb_Sample(i1), g_PgmData2.str_Data(i2, enmPGDATA.Sample))
                     '基本吸気(Max)
-                    TextBoxSetTest(txt_DevMax(i1), g_PgmData2.str_Data(i2, P_STP.lngSampleMax), g_PgmData2.HedDBInf.strTempFormat) '小数点
+                    TextBoxSetTest(txt_DevMax(i1), g_PgmData2.str_Data(i2, enmPGDATA.DevMax), g_PgmData2.HedDBInf.strTempFormat) '小数点
                     '基本吸気(Min)
-                    TextBoxSetTest(txt_DevMin(i1), g_PgmData2.str_Data(i2, P_STP.lngSampleMin), g_PgmData2.HedDBInf.strTempFormat) '小数点
+                    TextBoxSetTest(txt_DevMin(i1), g_PgmData2.str_Data(i2, enmPGDATA.DevMin), g_PgmData2.HedDBInf.strTempFormat) '小数点
 
                     cmb_Sample(i1).Enabled = blnEnable2
                     txt_DevMax(i1).Enabled = blnEnable2
@@ -170,7 +170,7 @@ Partial Public Class FrmEditCustom
                     ' earlier would let the row setting win.
                     If blnEnable2 Then
                         '20080828追加　「切」の時は、入力不可
-                        blnEnable = CType(IIf(g_PgmData2.str_Data(i2, P_STP.lngSampleKind) = rm.getString("OFF_F"), False, True), Boolean)
+                        blnEnable = CType(IIf(g_PgmData2.str_Data(i2, enmPGDATA.Sample) = rm.getString("OFF_F"), False, True), Boolean)
                         txt_DevMax(i1).Enabled = blnEnable
                         txt_DevMax(i1).BackColor = CType(IIf(blnEnable, System.Drawing.SystemColors.Window, System.Drawing.SystemColors.Control), System.Drawing.Color)
                         txt_DevMin(i1).Enabled = blnEnable
@@ -184,11 +184,11 @@ Partial Public Class FrmEditCustom
                 End If
 
                 '待機入
-                ComboBoxSetTest(cmb_Pause(i1), g_PgmData2.str_Data(i2, P_STP.lngPause))
+                ComboBoxSetTest(cmb_Pause(i1), g_PgmData2.str_Data(i2, enmPGDATA.Pause))
 
                 If g_PrgInit.PrgInit.lngWind = 1 Then
                     '基本風向き設定
-                    ComboBoxSetTest(cmb_Wind(i1), g_PgmData2.str_Data(i2, P_STP.lngWind))
+                    ComboBoxSetTest(cmb_Wind(i1), g_PgmData2.str_Data(i2, enmPGDATA.Wind))
                     cmb_Wind(i1).Enabled = blnEnable2
                     cmb_Wind(i1).BackColor = CType(IIf(blnEnable2, System.Drawing.SystemColors.Window, System.Drawing.SystemColors.Control), System.Drawing.Color)
                     If blnEnable2 = False Then cmb_Wind(i1).Text = ""
@@ -209,18 +209,18 @@ Partial Public Class FrmEditCustom
                     cmb_Pause(i1).Text = ""
                 End If
 
-                ' Pressure and wall temperature cells are only set for SAMPLE3 programs. For other
+                ' Pressure and wall temperature cells are only set for the Custom chamber type. For other
                 ' types those controls are left as they were.
-                If intPType = PROG_TYPE.SAMPLE3 Then
+                If intPType = enmPGDATA_TYPE.Custom Then
 
                     '気圧
                     If g_PrgInit.PrgInit.lngPress = 1 Then
-                        TextBoxSetTest(txt_Press(i1), g_PgmData2.str_Data(i2, P_STP.lngPress), g_PgmData2.HedDBInf.strTempFormat)
+                        TextBoxSetTest(txt_Press(i1), g_PgmData2.str_Data(i2, enmPGDATA.Press), g_PgmData2.HedDBInf.strTempFormat)
                         txt_Press(i1).Enabled = blnEnable2
                         txt_Press(i1).BackColor = CType(IIf(blnEnable2, System.Drawing.SystemColors.Window, System.Drawing.SystemColors.Control), System.Drawing.Color)
                         If blnEnable2 = False Then txt_Press(i1).Text = ""
                         '基本気圧設定
-                        ComboBoxSetTest(cmb_Press(i1), g_PgmData2.str_Data(i2, P_STP.lngPressTun))
+                        ComboBoxSetTest(cmb_Press(i1), g_PgmData2.str_Data(i2, enmPGDATA.PressK))
                         cmb_Press(i1).Enabled = blnEnable2
                         cmb_Press(i1).BackColor = CType(IIf(blnEnable2, System.Drawing.SystemColors.Window, System.Drawing.SystemColors.Control), System.Drawing.Color)
                         If blnEnable2 = False Then cmb_Press(i1).Text = ""
@@ -232,18 +232,18 @@ Partial Public Class FrmEditCustom
                         txt_Press(i1).BackColor = System.Drawing.SystemColors.Control
                         ' As with humidity, switching pressure off rewrites the stored step values
                         ' to NAS and OFF_F.
-                        If g_PgmData2.str_Data(i2, P_STP.lngPress) <> "" Then g_PgmData2.str_Data(i2, P_STP.lngPress) = rm.getString("NAS")
-                        If g_PgmData2.str_Data(i2, P_STP.lngPressTun) <> "" Then g_PgmData2.str_Data(i2, P_STP.lngPressTun) = rm.getString("OFF_F")
+                        If g_PgmData2.str_Data(i2, enmPGDATA.Press) <> "" Then g_PgmData2.str_Data(i2, enmPGDATA.Press) = rm.getString("NAS")
+                        If g_PgmData2.str_Data(i2, enmPGDATA.PressK) <> "" Then g_PgmData2.str_Data(i2, enmPGDATA.PressK) = rm.getString("OFF_F")
                     End If
 
                     '壁面設定
                     If g_PrgInit.PrgInit.lngWallTemp = 1 Then
-                        TextBoxSetTest(txt_WallTemp(i1), g_PgmData2.str_Data(i2, P_STP.lngWallTemp), g_PgmData2.HedDBInf.strTempFormat)
+                        TextBoxSetTest(txt_WallTemp(i1), g_PgmData2.str_Data(i2, enmPGDATA.WallTemp), g_PgmData2.HedDBInf.strTempFormat)
                         txt_WallTemp(i1).Enabled = blnEnable2
                         txt_WallTemp(i1).BackColor = CType(IIf(blnEnable2, System.Drawing.SystemColors.Window, System.Drawing.SystemColors.Control), System.Drawing.Color)
                         If blnEnable2 = False Then txt_WallTemp(i1).Text = ""
                         '基本壁面設定
-                        ComboBoxSetTest(cmb_WallTemp(i1), g_PgmData2.str_Data(i2, P_STP.lngWallTempTun))
+                        ComboBoxSetTest(cmb_WallTemp(i1), g_PgmData2.str_Data(i2, enmPGDATA.WallTempK))
                         cmb_WallTemp(i1).Enabled = blnEnable2
                         cmb_WallTemp(i1).BackColor = CType(IIf(blnEnable2, System.Drawing.SystemColors.Window, System.Drawing.SystemColors.Control), System.Drawing.Color)
                         If blnEnable2 = False Then cmb_WallTemp(i1).Text = ""
@@ -255,8 +255,8 @@ Partial Public Class FrmEditCustom
                         txt_WallTemp(i1).BackColor = System.Drawing.SystemColors.Control
                         ' Wall temperature data is rewritten to NAS and OFF_F in the same way when
                         ' the feature is off.
-                        If g_PgmData2.str_Data(i2, P_STP.lngWallTemp) <> "" Then g_PgmData2.str_Data(i2, P_STP.lngWallTemp) = rm.getString("NAS")
-                        If g_PgmData2.str_Data(i2, P_STP.lngWallTempTun) <> "" Then g_PgmData2.str_Data(i2, P_STP.lngWallTempTun) = rm.getString("OFF_F")
+                        If g_PgmData2.str_Data(i2, enmPGDATA.WallTemp) <> "" Then g_PgmData2.str_Data(i2, enmPGDATA.WallTemp) = rm.getString("NAS")
+                        If g_PgmData2.str_Data(i2, enmPGDATA.WallTempK) <> "" Then g_PgmData2.str_Data(i2, enmPGDATA.WallTempK) = rm.getString("OFF_F")
                     End If
                 End If
             Next

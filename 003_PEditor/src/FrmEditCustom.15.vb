@@ -712,7 +712,7 @@ Partial Public Class FrmEditCustom
             Select Case g_GEI.int_Mode  'グラフ操作別の処理
 
                 Case enmMode.ModeMove, _
-                     enmMode.ModeDetail
+                     enmMode.ModeTime
 
                     If e.Button = MouseButtons.Left Then
 

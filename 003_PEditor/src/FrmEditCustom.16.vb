@@ -51,7 +51,7 @@ Partial Public Class FrmEditCustom
             NowTimeInfoDsp(Me, sngKeep, e.Y)
 
             'モード未確定の場合は処理を抜ける
-            If g_GEI.int_Mode = enmMode.ModeNone Then
+            If g_GEI.int_Mode = enmMode.ModeNoSel Then
                 Exit Sub
             End If
 

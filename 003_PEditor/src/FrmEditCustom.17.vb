@@ -14,7 +14,7 @@ Partial Public Class FrmEditCustom
             If g_GEI.int_Mode = enmMode.ModeNoSel Then Exit Sub
 
             Select Case g_GEI.int_Kind
-                Case enmPict.PictNrm
+                Case enmKind.kindTemp
                 Case Else
             End Select
 

@@ -271,7 +271,7 @@ Partial Public Class FrmEditCustom
         End If
 
         ' The axis is set to hours on both branches.
-        g_GEI.GJTime.int_Type = PICTURE_DLG_TYPE.AXIS_HOUR
+        g_GEI.GJTime.int_Type = enmDspTimeIdx.DspHour
 
     End Function
 

@@ -71,6 +71,42 @@ Partial Public Class FrmEditCustom
         InitializeComponent()
     End Sub
 
+    ''' <summary>
+    ''' Shows the editor owned by owner, then leaves it visible only when blnVisible is True, as
+    ''' Load_PRGDATA's blnVisible does for the program it loads.
+    ''' </summary>
+    Public Overloads Sub Show(ByVal owner As System.Windows.Forms.IWin32Window, ByVal blnVisible As Boolean)
+        MyBase.Show(owner)
+        Me.Visible = blnVisible
+    End Sub
+
+    ''' <summary>
+    ''' Builds the list rows and the graph-edit buttons in the current language. SetLanguage calls
+    ''' it again after a language switch, so everything here can run more than once.
+    ''' </summary>
+    Public Sub FrmEdit_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Try
+            Me.Font = New Font(rm.getString("FONT_DEF").ToString, 9)
+
+            '言語の状況に応じて画面上の変換メニューをEnableにする
+            If g_PrgInit.PrgInit.lngLang = enmLANG.Japanese Then
+                TSM_Language_J.Enabled = False
+                TSM_Language_E.Enabled = True
+            ElseIf g_PrgInit.PrgInit.lngLang = enmLANG.English Then
+                TSM_Language_J.Enabled = True
+                TSM_Language_E.Enabled = False
+            End If
+
+            Call MakeList()
+            Call MakeGraph()
+
+            ' The first graph build after a load sets the time axis and runs the initial setting.
+            m_blnInitFlg = True
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        End Try
+    End Sub
+
     <System.Diagnostics.DebuggerNonUserCode()>
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         ' Components are released only on an explicit Dispose, not during finalization.

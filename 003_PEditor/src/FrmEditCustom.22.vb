@@ -484,6 +484,14 @@ Partial Public Class FrmEditCustom
             Me.BleChagePrg = value
         End If
     End Sub
+
+    ''' <summary>
+    ''' Load_Binnay_PRG calls this before it reads a file: the program is cleared to its defaults,
+    ''' with its step arrays made, so the reader can fill them.
+    ''' </summary>
+    Public Sub NewPrg()
+        PgmClser(g_PgmData2)
+    End Sub
 #End Region
 
 End Class

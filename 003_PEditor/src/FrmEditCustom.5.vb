@@ -24,12 +24,12 @@ Partial Public Class FrmEditCustom
             er = Load_Binnay_PRG(Me, strFileName, g_PgmData2, False)
             ' Error codes other than the three listed fall through with no message and return
             ' False.
-            If er <> enmPGREAD.enmEr_Nomal Then
+            If er <> enmPGREAD.Success Then
                 Select Case er
                     ' A short file and a bad format share one message.
-                    Case enmPGREAD.enmEr_MiniLine, enmPGREAD.enmEr_ReadFormat
+                    Case enmPGREAD.FileSizeErr, enmPGREAD.FileKindErr
                         MessageBox.Show(MsgStrAdjustment(rm.getString("T_READ_ERR1")), rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                    Case enmPGREAD.enmEr_Version
+                    Case enmPGREAD.FileVerErr
                         MessageBox.Show(MsgStrAdjustment(rm.getString("T_READ_ERR2")), rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End Select
             Else

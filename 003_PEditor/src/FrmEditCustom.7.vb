@@ -23,7 +23,7 @@ Partial Public Class FrmEditCustom
             Dim b_Humi As Boolean
             Dim b_Press As Boolean
             Dim b_WallTemp As Boolean
-            ' These flags stay False for non-Standard programs, so all alarm checks are skipped
+            ' These flags stay False for non-SetAll programs, so all alarm checks are skipped
             ' there.
             b_Humi = False
             b_Press = False
@@ -70,22 +70,22 @@ Partial Public Class FrmEditCustom
             sngWarnMinWallTemp = g_PrgInit.PrgInit.lngWarnWallTempMin '警報値
 
             '■温度・湿度・気圧・防壁の使用可否
-            If g_PrgInit.PrgInit.lngPrgDataType = ProgDataType_TYPE.Standard Then
+            If g_PrgInit.PrgInit.lngPrgDataType = enmPGDATA_PRGDATATYPE.SetAll Then
 
                 '使用時のみ
                 '温湿度計装備の場合
-                If g_PrgInit.PrgInit.lngType = DensityType_TYPE.CFC Or g_PrgInit.PrgInit.lngType = DensityType_TYPE.TEMPBOX Then
-                    ' Humidity alarms are checked only for the CFC or TEMPBOX type with lngHumi =
-                    ' 1. Pressure alarms need the Pressure or TEMPBOX type with lngPress = 1. Wall
-                    ' temperature alarms need TEMPBOX with lngWallTemp = 1.
+                If g_PrgInit.PrgInit.lngType = enmPGDATA_TYPE.ThermoHygro Or g_PrgInit.PrgInit.lngType = enmPGDATA_TYPE.Custom Then
+                    ' Humidity alarms are checked only for the ThermoHygro or Custom type with lngHumi =
+                    ' 1. Pressure alarms need the Oven or Custom type with lngPress = 1. Wall
+                    ' temperature alarms need Custom with lngWallTemp = 1.
                     If g_PrgInit.PrgInit.lngHumi = 1 Then b_Humi = True
                 End If
                 '減圧装備の場合
-                If g_PrgInit.PrgInit.lngType = DensityType_TYPE.Pressure Or g_PrgInit.PrgInit.lngType = DensityType_TYPE.TEMPBOX Then
+                If g_PrgInit.PrgInit.lngType = enmPGDATA_TYPE.Oven Or g_PrgInit.PrgInit.lngType = enmPGDATA_TYPE.Custom Then
                     If g_PrgInit.PrgInit.lngPress = 1 Then b_Press = True
                 End If
                 '防壁装備の場合。防壁温度
-                If g_PrgInit.PrgInit.lngType = DensityType_TYPE.TEMPBOX Then
+                If g_PrgInit.PrgInit.lngType = enmPGDATA_TYPE.Custom Then
                     If g_PrgInit.PrgInit.lngWallTemp = 1 Then b_WallTemp = True
                 End If
 
@@ -380,7 +380,7 @@ Partial Public Class FrmEditCustom
                     b_WallTemp2 = False
                 End If
 
-                If g_PrgInit.PrgInit.lngPrgDataType = ProgDataType_TYPE.Standard Then
+                If g_PrgInit.PrgInit.lngPrgDataType = enmPGDATA_PRGDATATYPE.SetAll Then
 
                     ' CSng throws on non-numeric cell text. The exception ends in the Catch, which
                     ' shows its message and returns False.
@@ -407,13 +407,13 @@ Partial Public Class FrmEditCustom
                     End If
 
                     '減圧があれば
-                    If g_PrgInit.PrgInit.lngType <> DensityType_TYPE.CFC Then
+                    If g_PrgInit.PrgInit.lngType <> enmPGDATA_TYPE.ThermoHygro Then
                         If b_Press2 = True Then
-                            ' AndAlso binds tighter than OrElse. For the Pressure type, the step
+                            ' AndAlso binds tighter than OrElse. For the Oven type, the step
                             ' pressure is range-checked only when column 5 is none of OFF_F,
-                            ' AIREXPOSURE, VACUUMING or INERT. TEMPBOX steps are always checked.
-                            If DensityType_TYPE.Pressure = g_PrgInit.PrgInit.lngType AndAlso (g_PgmData2.str_Data(i, 5) <> rm.getString("OFF_F") AndAlso g_PgmData2.str_Data(i, 5) <> rm.getString("AIREXPOSURE") AndAlso g_PgmData2.str_Data(i, 5) <> rm.getString("VACUUMING") AndAlso g_PgmData2.str_Data(i, 5) <> rm.getString("INERT")) _
-                           OrElse DensityType_TYPE.TEMPBOX = g_PrgInit.PrgInit.lngType Then
+                            ' AIREXPOSURE, VACUUMING or INERT. Custom steps are always checked.
+                            If enmPGDATA_TYPE.Oven = g_PrgInit.PrgInit.lngType AndAlso (g_PgmData2.str_Data(i, 5) <> rm.getString("OFF_F") AndAlso g_PgmData2.str_Data(i, 5) <> rm.getString("AIREXPOSURE") AndAlso g_PgmData2.str_Data(i, 5) <> rm.getString("VACUUMING") AndAlso g_PgmData2.str_Data(i, 5) <> rm.getString("INERT")) _
+                           OrElse enmPGDATA_TYPE.Custom = g_PrgInit.PrgInit.lngType Then
                                 '気圧
                                 If CSng(g_PgmData2.str_Data(i, 3)) < sngStartPressMin OrElse CSng(g_PgmData2.str_Data(i, 3)) > sngStartPress Then
                                     MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_PRESS_ERR")) & vbCrLf & rm.getString("STEP_N") & "：" & i & vbCrLf & rm.getString("T_STEP_ERR2_1") & rm.getString("PRESS") & rm.getString("T_STEP_ERR2_2") & rm.getString("PRESS") & rm.getString("T_STEP_ERR2_3") & vbCrLf & vbCrLf & MsgStrAdjustment(rm.getString("READ_PRESS") & "：" & GetRoundDownVal(sngStartPressMin, g_PgmData2.HedDBInf.lngTempFormat).ToString(g_PgmData2.HedDBInf.strTempFormat) & " " & rm.getString("KARA") & " " & GetRoundDownVal(sngStartPress, g_PgmData2.HedDBInf.lngTempFormat).ToString(g_PgmData2.HedDBInf.strTempFormat)), rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
@@ -425,7 +425,7 @@ Partial Public Class FrmEditCustom
                     End If
 
                     '恒温箱なら、防壁温度の範囲内かをチェックする。
-                    If g_PrgInit.PrgInit.lngType = DensityType_TYPE.TEMPBOX Then
+                    If g_PrgInit.PrgInit.lngType = enmPGDATA_TYPE.Custom Then
                         If b_WallTemp2 = True Then
                             '防壁
                             If CSng(g_PgmData2.str_Data(i, 4)) < sngStartWallTempMin OrElse CSng(g_PgmData2.str_Data(i, 4)) > sngStartWallTemp Then
@@ -489,11 +489,11 @@ Partial Public Class FrmEditCustom
                 End If
 
                 'サンプル時間
-                If g_PrgInit.PrgInit.lngPrgDataType = ProgDataType_TYPE.Standard Then
-                    ' In Standard programs with temperature set and sampling ON (column 8 = ON_F),
+                If g_PrgInit.PrgInit.lngPrgDataType = enmPGDATA_PRGDATATYPE.SetAll Then
+                    ' In SetAll programs with temperature set and sampling ON (column 8 = ON_F),
                     ' the blocks below reject every added channel combination except one: humidity
                     ' plus pressure without wall temperature, when lngHumiPressCtrl is not
-                    ' USE_PARA. Temperature alone passes.
+                    ' SetOFF. Temperature alone passes.
                     If b_Temp2 = True AndAlso g_PgmData2.str_Data(i, 8) = rm.getString("ON_F") Then
                         If b_Humi2 = True AndAlso b_Press2 = False AndAlso b_WallTemp2 = False Then
                             MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_SAMPLE_ERR")) & vbCrLf & rm.getString("STEP_N") & "：" & i, rm.getString("TAITL"), MessageBoxButtons.OK,
@@ -505,7 +505,7 @@ Partial Public Class FrmEditCustom
                 End If
 
                 'サンプル時間
-                If g_PrgInit.PrgInit.lngPrgDataType = ProgDataType_TYPE.Standard Then
+                If g_PrgInit.PrgInit.lngPrgDataType = enmPGDATA_PRGDATATYPE.SetAll Then
                     If b_Temp2 = True AndAlso g_PgmData2.str_Data(i, 8) = rm.getString("ON_F") AndAlso b_Humi2 = False Then
                         If b_Press2 = True AndAlso b_WallTemp2 = False Then
                             MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_SAMPLE_ERR1")) & vbCrLf & rm.getString("STEP_N") & "：" & i, rm.getString("TAITL"), MessageBoxButtons.OK,
@@ -517,7 +517,7 @@ Partial Public Class FrmEditCustom
                 End If
 
                 'サンプル時間
-                If g_PrgInit.PrgInit.lngPrgDataType = ProgDataType_TYPE.Standard Then
+                If g_PrgInit.PrgInit.lngPrgDataType = enmPGDATA_PRGDATATYPE.SetAll Then
                     If b_Temp2 = True AndAlso g_PgmData2.str_Data(i, 8) = rm.getString("ON_F") AndAlso b_Humi2 = False AndAlso b_Press2 = False Then
                         If b_WallTemp2 = True Then
                             MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_SAMPLE_ERR2")) & vbCrLf & rm.getString("STEP_N") & "：" & i, rm.getString("TAITL"), MessageBoxButtons.OK,
@@ -569,9 +569,9 @@ Partial Public Class FrmEditCustom
                     If g_PgmData2.str_Data(i, 8) = rm.getString("OFF_F") OrElse g_PgmData2.str_Data(i, 8) = "" Then
                         If b_Humi2 = True Then
                             ' With sampling OFF or blank, temperature plus humidity plus pressure
-                            ' is rejected only under USE_PARA. This block covers the case without
+                            ' is rejected only under SetOFF. This block covers the case without
                             ' wall temperature, and the later one covers the case with it.
-                            If b_Press2 = True AndAlso b_WallTemp2 = False AndAlso g_PrgInit.PrgInit.lngHumiPressCtrl = OPERATION_PRESS.USE_PARA Then
+                            If b_Press2 = True AndAlso b_WallTemp2 = False AndAlso g_PrgInit.PrgInit.lngHumiPressCtrl = enmPGDATA_VALIDSET.SetOFF Then
                                 MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_HUMI_ERR1")) & vbCrLf & rm.getString("STEP_N") & "：" & i, rm.getString("TAITL"), MessageBoxButtons.OK,
                                                 MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
                                 SaveCheck = False
@@ -581,10 +581,10 @@ Partial Public Class FrmEditCustom
                     End If
                 End If
 
-                If g_PrgInit.PrgInit.lngPrgDataType = ProgDataType_TYPE.Standard Then
+                If g_PrgInit.PrgInit.lngPrgDataType = enmPGDATA_PRGDATATYPE.SetAll Then
                     If b_Temp2 = True AndAlso g_PgmData2.str_Data(i, 8) = rm.getString("ON_F") Then
                         If b_Humi2 = True Then
-                            If b_Press2 = True AndAlso b_WallTemp2 = False AndAlso g_PrgInit.PrgInit.lngHumiPressCtrl = OPERATION_PRESS.USE_PARA Then
+                            If b_Press2 = True AndAlso b_WallTemp2 = False AndAlso g_PrgInit.PrgInit.lngHumiPressCtrl = enmPGDATA_VALIDSET.SetOFF Then
                                 MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_SAMPLE_ERR")) & vbCrLf & rm.getString("STEP_N") & "：" & i, rm.getString("TAITL"), MessageBoxButtons.OK,
                                                 MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
                                 SaveCheck = False
@@ -594,7 +594,7 @@ Partial Public Class FrmEditCustom
                     End If
                 End If
 
-                If g_PrgInit.PrgInit.lngPrgDataType = ProgDataType_TYPE.Standard Then
+                If g_PrgInit.PrgInit.lngPrgDataType = enmPGDATA_PRGDATATYPE.SetAll Then
                     If b_Temp2 = True AndAlso g_PgmData2.str_Data(i, 8) = rm.getString("ON_F") Then
                         If b_Humi2 = True AndAlso b_Press2 = False Then
                             If b_WallTemp2 = True Then
@@ -607,7 +607,7 @@ Partial Public Class FrmEditCustom
                     End If
                 End If
 
-                If g_PrgInit.PrgInit.lngPrgDataType = ProgDataType_TYPE.Standard Then
+                If g_PrgInit.PrgInit.lngPrgDataType = enmPGDATA_PRGDATATYPE.SetAll Then
                     If b_Temp2 = True AndAlso g_PgmData2.str_Data(i, 8) = rm.getString("ON_F") AndAlso b_Humi2 = False Then
                         If b_Press2 = True Then
                             If b_WallTemp2 = True Then
@@ -639,7 +639,7 @@ Partial Public Class FrmEditCustom
                     If g_PgmData2.str_Data(i, 8) = rm.getString("OFF_F") OrElse g_PgmData2.str_Data(i, 8) = "" Then
                         If b_Humi2 = True Then
                             If b_Press2 = True Then
-                                If b_WallTemp2 = True AndAlso g_PrgInit.PrgInit.lngHumiPressCtrl = OPERATION_PRESS.USE_PARA Then
+                                If b_WallTemp2 = True AndAlso g_PrgInit.PrgInit.lngHumiPressCtrl = enmPGDATA_VALIDSET.SetOFF Then
                                     MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_HUMI_ERR1")) & vbCrLf & rm.getString("STEP_N") & "：" & i, rm.getString("TAITL"), MessageBoxButtons.OK,
                                                     MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
                                     SaveCheck = False
@@ -650,7 +650,7 @@ Partial Public Class FrmEditCustom
                     End If
                 End If
 
-                If g_PrgInit.PrgInit.lngPrgDataType = ProgDataType_TYPE.Standard Then
+                If g_PrgInit.PrgInit.lngPrgDataType = enmPGDATA_PRGDATATYPE.SetAll Then
                     If b_Temp2 = True AndAlso g_PgmData2.str_Data(i, 8) = rm.getString("ON_F") Then
                         If b_Humi2 = True Then
                             If b_Press2 = True Then
@@ -704,12 +704,12 @@ Partial Public Class FrmEditCustom
                 End If
 
                 '通常 Or 自動運転中
-                If g_PrgInit.PrgInit.lngPrgDataType = ProgDataType_TYPE.Standard AndAlso DensityType_TYPE.Pressure <> g_PrgInit.PrgInit.lngType AndAlso g_PrgInit.PrgInit.lngSample = 1 _
+                If g_PrgInit.PrgInit.lngPrgDataType = enmPGDATA_PRGDATATYPE.SetAll AndAlso enmPGDATA_TYPE.Oven <> g_PrgInit.PrgInit.lngType AndAlso g_PrgInit.PrgInit.lngSample = 1 _
                    AndAlso g_PgmData2.str_Data(i, 8) = rm.getString("ON_F") Then
                     'サンプル時の偏差上限
                     If g_PgmData2.str_Data(i, 9) <> "" AndAlso g_PgmData2.str_Data(i, 9) <> "NOTHING" Then
-                        ' Deviation limits are checked only for Standard programs that are not the
-                        ' Pressure type, with lngSample = 1 and sampling ON. An empty or "NOTHING"
+                        ' Deviation limits are checked only for SetAll programs that are not the
+                        ' Oven type, with lngSample = 1 and sampling ON. An empty or "NOTHING"
                         ' value skips the check. The upper deviation must be within 0 to 50, both
                         ' ends inclusive.
                         If CSng(g_PgmData2.str_Data(i, 9)) < 0 OrElse CSng(g_PgmData2.str_Data(i, 9)) > 50 Then
@@ -721,7 +721,7 @@ Partial Public Class FrmEditCustom
                 End If
 
                 '通常 Or 自動運転中
-                If g_PrgInit.PrgInit.lngPrgDataType = ProgDataType_TYPE.Standard AndAlso DensityType_TYPE.Pressure <> g_PrgInit.PrgInit.lngType AndAlso g_PrgInit.PrgInit.lngSample = 1 _
+                If g_PrgInit.PrgInit.lngPrgDataType = enmPGDATA_PRGDATATYPE.SetAll AndAlso enmPGDATA_TYPE.Oven <> g_PrgInit.PrgInit.lngType AndAlso g_PrgInit.PrgInit.lngSample = 1 _
                    AndAlso g_PgmData2.str_Data(i, 8) = rm.getString("ON_F") Then
                     'サンプル時の偏差下限
                     If g_PgmData2.str_Data(i, 10) <> "" AndAlso g_PgmData2.str_Data(i, 10) <> "NOTHING" Then
@@ -846,7 +846,7 @@ Partial Public Class FrmEditCustom
             End If
 
             '登録処理
-            If g_PrgInit.PrgInit.lngPrgDataType = ProgDataType_TYPE.Standard Then
+            If g_PrgInit.PrgInit.lngPrgDataType = enmPGDATA_PRGDATATYPE.SetAll Then
                 ' Index 2 rejects an out-of-range start temperature instead of correcting it.
                 If cmb_StartTemp.SelectedIndex = 2 Then '温度開始
                     '温度値
@@ -879,10 +879,10 @@ Partial Public Class FrmEditCustom
                     g_PgmData2.DataIdxInf.lngStart(0) = System.Convert.ToInt64(NUD_StartTemp.Value * 1000)
                 End If
 
-                ' The humidity start is skipped entirely for the Pressure type, leaving
+                ' The humidity start is skipped entirely for the Oven type, leaving
                 ' lngStart(1) as it was. Without the humidity switch, the value is stored
                 ' unchecked.
-                If DensityType_TYPE.Pressure <> g_PrgInit.PrgInit.lngType Then
+                If enmPGDATA_TYPE.Oven <> g_PrgInit.PrgInit.lngType Then
                     If g_PrgInit.PrgInit.lngHumi = 1 Then
                         If cmb_StartHumi.SelectedIndex = 2 Then  '湿度開始
                             '湿度値
@@ -914,9 +914,9 @@ Partial Public Class FrmEditCustom
                     End If
                 End If
 
-                ' The pressure start is skipped entirely for the CFC type, leaving lngStart(6) as
+                ' The pressure start is skipped entirely for the ThermoHygro type, leaving lngStart(6) as
                 ' it was.
-                If DensityType_TYPE.CFC <> g_PrgInit.PrgInit.lngType Then
+                If enmPGDATA_TYPE.ThermoHygro <> g_PrgInit.PrgInit.lngType Then
                     If g_PrgInit.PrgInit.lngPress = 1 Then
                         If cmb_StartPress.SelectedIndex = 2 Then  '気圧開始
                             '気圧
@@ -931,11 +931,11 @@ Partial Public Class FrmEditCustom
                         If (cmb_StartPress.SelectedIndex = 0) OrElse (cmb_StartPress.SelectedIndex = 1) Then
                             '気圧
                             If System.Convert.ToSingle(NUD_StartPress.Value) < sngStartPressMin OrElse System.Convert.ToSingle(NUD_StartPress.Value) > sngStartPress Then
-                                ' The fallback differs by type: 101.3 for TEMPBOX, 1013 otherwise.
+                                ' The fallback differs by type: 101.3 for Custom, 1013 otherwise.
                                 ' If the fallback is outside the start range, the lower bound is
                                 ' used instead.
                                 Dim sngTempDefault As Single
-                                If DensityType_TYPE.TEMPBOX = g_PrgInit.PrgInit.lngType Then
+                                If enmPGDATA_TYPE.Custom = g_PrgInit.PrgInit.lngType Then
                                     sngTempDefault = 101.3
                                 Else
                                     sngTempDefault = 1013
@@ -957,7 +957,7 @@ Partial Public Class FrmEditCustom
                     End If
                 End If
 
-                ' The wall temperature start is processed in every Standard program, whatever
+                ' The wall temperature start is processed in every SetAll program, whatever
                 ' lngType or lngWallTemp is.
                 If cmb_StartWallTemp.SelectedIndex = 2 Then  '防壁温度開始
                     '防壁温度

@@ -64,5 +64,22 @@ Partial Class FrmEditCustom
     Friend WithEvents NUD_WarnDevWallTempMax As System.Windows.Forms.NumericUpDown
     Friend WithEvents NUD_WarnDevWallTempMin As System.Windows.Forms.NumericUpDown
     Friend WithEvents grb_WarnDevPress As System.Windows.Forms.GroupBox
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナーで必要です。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.SuspendLayout()
+        '
+        'FrmEditCustom
+        '
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        Me.ClientSize = New System.Drawing.Size(954, 691)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.MaximizeBox = False
+        Me.Name = "FrmEditCustom"
+        Me.ResumeLayout(False)
+
+    End Sub
 End Class
 End Namespace

@@ -60,7 +60,7 @@ Partial Module Mdl_GraphEditCustom
 
             '1メモリ
             '壁の動きタイプ（現状な壁（1、2、4、5）、動く壁（3））
-            Dim objWallType As CmnGraphJUDGE.WallType = CInt(g_PrgInit.PrgInit.lngType)
+            Dim objWallType As enmPGDATA_TYPE = CInt(g_PrgInit.PrgInit.lngType)
 
             '作成するメモリ数
             Dim MemoCnt As Integer = 3

@@ -647,7 +647,7 @@ Partial Module Mdl_GraphEditCustom
         sng_WallTemp = LimitCutSngData(sng_WallTemp, enmKind.kindWallTemp)
 
         ' With pressure off, chk_TempOff is locked unless it is already checked.
-        If g_PrgInit.PrgInit.lngPress = enmPress.Press_Off AndAlso frm_InputData.chk_TempOff.Checked = False Then
+        If g_PrgInit.PrgInit.lngPress = enmPGDATA_VALIDSET.SetOFF AndAlso frm_InputData.chk_TempOff.Checked = False Then
             frm_InputData.chk_TempOff.Enabled = False
         End If
 
@@ -870,7 +870,7 @@ Partial Module Mdl_GraphEditCustom
             frm_InputData.NUD_Minute.Value = (sng_Tm Mod 3600) \ 60
             ' Seconds are editable only with pressure on; otherwise they are shown empty and held
             ' at 0.
-            If g_PrgInit.PrgInit.lngPress <> enmPress.Press_On Then
+            If g_PrgInit.PrgInit.lngPress <> enmPGDATA_VALIDSET.SetON Then
                 frm_InputData.NUD_Sec.Enabled = False
                 frm_InputData.NUD_Sec.Text = ""
                 frm_InputData.NUD_Sec.Value = 0
