@@ -419,7 +419,7 @@ FOCUS:
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub CMS_List_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub CMS_List_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles CMS_List.Opening
         Dim intRow As Integer
         Dim i As Integer
         Dim bleDataSet As Boolean
@@ -467,7 +467,7 @@ FOCUS:
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub TSM_List_Clera_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TSM_List_Clera_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TSM_List_Clear.Click
         Dim i As Integer
 
         Try
@@ -489,7 +489,7 @@ FOCUS:
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub TSM_List_Add_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TSM_List_Add_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TSM_List_Add.Click
         Dim i As Integer
         Dim intIdx As Integer
         Dim bleLast As Boolean
@@ -535,7 +535,7 @@ FOCUS:
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub TSM_List_Del_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TSM_List_Del_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TSM_List_Del.Click
         Dim i As Integer
         Dim intIdx As Integer
 
@@ -567,7 +567,7 @@ FOCUS:
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub TSM_List_Copy_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TSM_List_Copy_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TSM_List_Copy.Click
         Dim intRow As Integer
         Dim intIdx As Integer
 
@@ -593,7 +593,7 @@ FOCUS:
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub TSM_List_Pase_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TSM_List_Pase_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TSM_List_Past.Click
         Dim intRow As Integer
         Dim intIdx As Integer
 
@@ -617,7 +617,7 @@ FOCUS:
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub TSM_List_CopyIns_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TSM_List_CopyIns_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TSM_List_CopyIns.Click
         Dim intRow As Integer
         Dim intIdx As Integer
         Dim bleLast As Boolean
@@ -665,7 +665,7 @@ FOCUS:
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub cmb_StartTemp_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs)
+    Private Sub cmb_StartTemp_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles cmb_StartTemp.PreviewKeyDown
         ' Shift+Tab from the first control after the grid returns to the first cell of the top
         ' visible row.
         If e.KeyCode = Keys.Tab AndAlso e.Shift Then
@@ -682,7 +682,7 @@ FOCUS:
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub cmb_Exit_Syori_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmb_Exit_Syori_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmb_Exit_Syori.SelectedIndexChanged
         Try
             ' Index 3 enables NUD_PGMNo and index 2 enables NUD_ConNo. Every other index disables
             ' both.
@@ -734,7 +734,7 @@ FOCUS:
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub cmb_Count1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmb_Count1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmb_Count1.SelectedIndexChanged
         Try
             ' The selected index is stored as is. Index 0 is the only one that enables the manual
             ' count, from and to boxes.
@@ -762,7 +762,7 @@ FOCUS:
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub NUD_Count1_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub NUD_Count1_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NUD_Count1.ValueChanged
         Try
             ' BleNUDChanged is a one-shot skip. The next counter ValueChanged that checks it
             ' clears it and returns without storing, recalculating or flagging the program as
@@ -790,7 +790,7 @@ FOCUS:
         End Try
     End Sub
 
-    Private Sub NUD_Count1F_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub NUD_Count1F_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NUD_Count1F.ValueChanged
         Try
             If BleNUDChanged Then
                 BleNUDChanged = False
@@ -814,7 +814,7 @@ FOCUS:
         End Try
     End Sub
 
-    Private Sub NUD_Count1T_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub NUD_Count1T_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NUD_Count1T.ValueChanged
         Try
             If BleNUDChanged Then
                 BleNUDChanged = False
@@ -843,7 +843,7 @@ FOCUS:
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub cmb_Count2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmb_Count2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmb_Count2.SelectedIndexChanged
         Try
             ' The same rules as counter 1 apply, stored in Count(1).
             g_PgmData2.DataIdxInf.Count(1).lngCountSet = cmb_Count2.SelectedIndex
@@ -870,7 +870,7 @@ FOCUS:
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub NUD_Count2_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub NUD_Count2_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NUD_Count2.ValueChanged
         Try
             ' The same one-shot skip and load guard as NUD_Count1_ValueChanged apply, writing to
             ' Count(1).

@@ -9,7 +9,7 @@ Partial Public Class FrmEditCustom
 
 #End Region
 
-    Private Sub NUD_Count2F_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NUD_Count2F_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NUD_Count2F.ValueChanged
         Try
             If BleNUDChanged = True Then
                 BleNUDChanged = False
@@ -42,7 +42,7 @@ Partial Public Class FrmEditCustom
         End Try
     End Sub
 
-    Private Sub NUD_Count2T_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NUD_Count2T_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NUD_Count2T.ValueChanged
         Try
             If BleNUDChanged = True Then
                 BleNUDChanged = False
@@ -68,7 +68,7 @@ Partial Public Class FrmEditCustom
         End Try
     End Sub
 
-    Private Sub cmb_StartTemp_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmb_StartTemp_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_StartTemp.SelectedIndexChanged
         Try
 
             g_PgmData2.DataIdxInf.lngStartInfTemp = cmb_StartTemp.SelectedIndex
@@ -96,7 +96,7 @@ Partial Public Class FrmEditCustom
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
-    Private Sub NUD_StartTemp_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NUD_StartTemp_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NUD_StartTemp.Leave
         Try
             Dim nud As NumericUpDown = DirectCast(sender, NumericUpDown)
 
@@ -147,7 +147,7 @@ Partial Public Class FrmEditCustom
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
-    Private Sub NUD_StartHumi_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NUD_StartHumi_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NUD_StartHumi.Leave
         Try
             Dim nud As NumericUpDown = DirectCast(sender, NumericUpDown)
 
@@ -258,7 +258,7 @@ Partial Public Class FrmEditCustom
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
-    Private Sub NUD_GTempMin_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NUD_GTempMin_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NUD_GTempMin.ValueChanged
         Try
             If BleNUDChanged = True Then
                 BleNUDChanged = False
@@ -278,7 +278,7 @@ Partial Public Class FrmEditCustom
         End Try
     End Sub
 
-    Private Sub NUD_GTempMax_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NUD_GTempMax_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NUD_GTempMax.ValueChanged
         Try
             If BleNUDChanged = True Then
                 BleNUDChanged = False
@@ -295,7 +295,7 @@ Partial Public Class FrmEditCustom
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
-    Private Sub cmd_Left_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_Left_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_Left.Click
         Try
             If intGraphTopStep <= 0 Then Exit Sub
 
@@ -306,7 +306,7 @@ Partial Public Class FrmEditCustom
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
-    Private Sub cmd_Right_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_Right_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_Right.Click
         Try
 
             ' The first visible step may not pass 99 - intGraphStepCount. For example, with 7
@@ -321,7 +321,7 @@ Partial Public Class FrmEditCustom
         End Try
     End Sub
 
-    Private Sub cmd_LeftP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_LeftP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_LeftP.Click
         Try
             If intGraphTopStep <= 0 Then Exit Sub
 
@@ -335,7 +335,7 @@ Partial Public Class FrmEditCustom
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
-    Private Sub cmd_RightP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_RightP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_RightP.Click
         Try
             If intGraphTopStep >= (99 - intGraphStepCount) Then Exit Sub
 
@@ -348,7 +348,7 @@ Partial Public Class FrmEditCustom
         End Try
     End Sub
 
-    Private Sub cmd_GOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_GOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_GOK.Click
         Try
             ' グラフ設定の反映
 

@@ -373,7 +373,7 @@ Partial Public Class FrmEditCustom
     '   　　　e　　　　　　 I : イベント引数
     '   戻値：なし
     '----------------------------------------------------------------------------------------------------------------------
-    Private Sub cmd_Graph_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_Graph_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_Graph.Click
 
         Try
 
@@ -561,7 +561,7 @@ Partial Public Class FrmEditCustom
     End Sub
 
 
-    Private Sub Rab_Temp_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Rab_Temp_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rab_Temp.CheckedChanged
 
         Try
 
@@ -589,7 +589,7 @@ Partial Public Class FrmEditCustom
 
     End Sub
 
-    Private Sub Rab_Humi_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Rab_Humi_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rab_Humi.CheckedChanged
 
         Try
 
@@ -609,7 +609,7 @@ Partial Public Class FrmEditCustom
 
     End Sub
 
-    Private Sub cmd_Ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_Ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_Ok.Click
 
         Try
 
@@ -631,7 +631,7 @@ Partial Public Class FrmEditCustom
 
     End Sub
 
-    Private Sub cmd_GECancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_GECancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_GECancel.Click
 
         Try
 
@@ -659,7 +659,7 @@ Partial Public Class FrmEditCustom
 
     End Sub
 
-    Private Sub Pic_GE_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub Pic_GE_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Pic_GE.MouseDown
 
         Try
 

@@ -10,7 +10,7 @@ Partial Public Class FrmEditCustom
     '             e
     'Returns    : None
     '*******************************************************************************
-    Private Sub Pic_GE_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub Pic_GE_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Pic_GE.MouseMove
 
         Dim sngKeep As Single
         Dim objG As Graphics

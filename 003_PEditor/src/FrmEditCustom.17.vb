@@ -9,7 +9,7 @@ Partial Public Class FrmEditCustom
 
 #Region "グラフ編集関連"
 
-    Private Sub Pic_GE_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub Pic_GE_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Pic_GE.MouseUp
         Try
             If g_GEI.int_Mode = enmMode.ModeNoSel Then Exit Sub
 
@@ -148,7 +148,7 @@ Partial Public Class FrmEditCustom
     ''' Leaving the graph hides the overlay and the sum-time box and resets the readouts to their
     ''' idle text.
     ''' </summary>
-    Private Sub Pic_GE_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Pic_GE_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Pic_GE.MouseLeave
 
         AutoGraphics(Pic_GE).Clear(System.Drawing.Color.Transparent)
         Pic_GE.Refresh()
@@ -241,7 +241,7 @@ Partial Public Class FrmEditCustom
     ''' <summary>
     ''' ▼をクリックした場合
     ''' </summary>
-    Private Sub cmd_GE_LeftP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_GE_LeftP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_GE_LeftP.Click
         Try
 
             ' A large step moves the window by one full width and clamps at 0, and Max is
@@ -270,7 +270,7 @@ Partial Public Class FrmEditCustom
     ''' <summary>
     ''' ◀をクリックした時の処理
     ''' </summary>
-    Private Sub cmd_GE_Left_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_GE_Left_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_GE_Left.Click
         Try
 
             If g_GEI.GJTime.sng_Min > 0 Then
@@ -293,7 +293,7 @@ Partial Public Class FrmEditCustom
 
     End Sub
 
-    Private Sub cmd_GE_RightP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_GE_RightP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_GE_RightP.Click
         Try
             ' Scrolling right has no upper limit here; the width is kept by recomputing Max from
             ' Min.
@@ -309,7 +309,7 @@ Partial Public Class FrmEditCustom
         End Try
     End Sub
 
-    Private Sub cmd_GE_Right_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_GE_Right_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_GE_Right.Click
         Try
             g_GEI.GJTime.sng_Min += g_GEI.GJTime.sng_Scr / 10
             g_GEI.GJTime.sng_Max = g_GEI.GJTime.sng_Min + g_GEI.GJTime.sng_Scr
@@ -328,7 +328,7 @@ Partial Public Class FrmEditCustom
     ''' <summary>
     ''' グラフ表示設定
     ''' </summary>
-    Private Sub cmd_PgmGraphInit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_PgmGraphInit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_PgmGraphInit.Click
 
 
         Try
@@ -391,7 +391,7 @@ Partial Public Class FrmEditCustom
     ''' <summary>
     ''' 印刷ボタンクリック時のイベント
     ''' </summary>
-    Private Sub cmd_Print_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_Print_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cmd_Print.Click
 
         Try
 

@@ -21,7 +21,7 @@ Partial Public Class FrmEditCustom
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub PrintDocument1_PrintPage(ByVal sender As System.Object, _
-               ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+               ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
 
         Const cnt_TBL = 18                          '項目数
         Const cnt_PAGE = 30                         '1頁60行(各x 2)

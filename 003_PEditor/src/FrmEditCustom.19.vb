@@ -279,7 +279,7 @@ Partial Public Class FrmEditCustom
     '''menuitem 'change/init setting'
     '''</summary>
     '''make new formInit and set pgm data and init prg infor
-    Public Sub TSM_Edit_Chang_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Public Sub TSM_Edit_Chang_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSM_Edit_Chang.Click
 
         Try
             Dim obj_FrmInit As FrmInit = New FrmInit(g_PgmData2)

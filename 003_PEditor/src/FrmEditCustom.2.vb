@@ -107,6 +107,27 @@ Partial Public Class FrmEditCustom
         End Try
     End Sub
 
+    ''' <summary>
+    ''' As FrmEditCold does: with the file navigator hidden, closing the editor closes FrmStart and
+    ''' ends the program.
+    ''' </summary>
+    Private Sub FrmEditCustom_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        If frm_FileNavi.Visible = False Then
+            FrmStart.Close()
+            Application.[Exit]()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The graph pictures keep the bitmap size of their first drawing, so the window keeps the size
+    ''' SwitchDisplay gives each view: 960x720 for the list, 960x643 for the graph edit.
+    ''' </summary>
+    Private Sub FrmEditCustom_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+        If Me.WindowState = FormWindowState.Normal Then
+            Me.Size = New Drawing.Size(960, CInt(IIf(grb_GraphEdit.Visible, 643, 720)))
+        End If
+    End Sub
+
     <System.Diagnostics.DebuggerNonUserCode()>
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         ' Components are released only on an explicit Dispose, not during finalization.

@@ -73,7 +73,7 @@ Partial Public Class FrmEditCustom
 
 #End Region
 
-    Private Sub TSM_Help_Ver_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TSM_Help_Ver_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSM_Help_Ver.Click
         Try
             FrmVersion.ShowDialog()
         Catch ex As Exception
@@ -294,7 +294,7 @@ Partial Public Class FrmEditCustom
 
 #Region "運転スタート情報"
 
-    Private Sub cmb_StartPress_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmb_StartPress_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_StartPress.SelectedIndexChanged
         Try
             ' Unless the pressure option is 1, this handler stores nothing, redraws nothing and
             ' leaves the change flag alone.
@@ -327,7 +327,7 @@ Partial Public Class FrmEditCustom
         End Try
     End Sub
 
-    Private Sub cmb_StartWallTemp_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmb_StartWallTemp_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_StartWallTemp.SelectedIndexChanged
         Try
             If g_PrgInit.PrgInit.lngWallTemp = 1 Then
                 g_PgmData2.DataIdxInf.lngStartInfWallTemp = cmb_StartWallTemp.SelectedIndex
@@ -350,7 +350,7 @@ Partial Public Class FrmEditCustom
         End Try
     End Sub
 
-    Private Sub NUD_StartWallTemp_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NUD_StartWallTemp_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NUD_StartWallTemp.Leave
         Try
             Dim vl As System.Windows.Forms.NumericUpDown
             vl = CType(sender, System.Windows.Forms.NumericUpDown)
@@ -372,7 +372,7 @@ Partial Public Class FrmEditCustom
         End Try
     End Sub
 
-    Private Sub NUD_StartPRESS_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub NUD_StartPRESS_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles NUD_StartPress.Leave
         Try
             Dim vl As System.Windows.Forms.NumericUpDown
             vl = CType(sender, System.Windows.Forms.NumericUpDown)
@@ -390,7 +390,7 @@ Partial Public Class FrmEditCustom
     End Sub
 #End Region
 
-    Private Sub Rab_Press_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Rab_Press_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rab_Press.CheckedChanged
         Try
             ' CheckedChanged fires for both the button being checked and the one being unchecked.
             ' The kind is set only on the checked one, but the repaint runs both times.
@@ -406,7 +406,7 @@ Partial Public Class FrmEditCustom
         End Try
     End Sub
 
-    Private Sub Rab_WallTemp_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Rab_WallTemp_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rab_WallTemp.CheckedChanged
         Try
             If CType(sender.Checked, Boolean) = True Then
                 g_GEI.int_Kind = enmKind.kindWallTemp
@@ -421,7 +421,7 @@ Partial Public Class FrmEditCustom
     End Sub
 
 #Region "コンボマスター"
-    Private Sub cmb_Exit_Syori_DropDown(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmb_Exit_Syori_DropDown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_Exit_Syori.DropDown
         Try
             ' The list is rebuilt on every drop-down so the items follow the current language.
             ' Clearing drops the selection, which is why SelectedIndex is restored from lngExit

@@ -13,7 +13,7 @@ Partial Public Class FrmEditCustom
 
     '　備考：SC-1000_名称設定機能追加
     '--------------------------------------------------------------------------------
-    Private Sub tsmFile_Update_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsmFile_Update_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmFile_Update.Click
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
@@ -172,7 +172,7 @@ Partial Public Class FrmEditCustom
 
     '　備考：SC-1000_名称設定機能追加
     '--------------------------------------------------------------------------------
-    Private Sub tsmFile_Save_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsmFile_Save_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmFile_Save.Click
         Try
             Dim strInitPath As String
             Dim strTmp As String
@@ -393,7 +393,7 @@ Partial Public Class FrmEditCustom
 
     '　引数：なし
     '--------------------------------------------------------------------------------
-    Private Sub cmd_Save_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmd_Save_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmd_Save.Click
         ' With overwrite enabled, the button saves to the current file; otherwise it asks for a
         ' file name as Save As does.
         If tsmFile_Update.Enabled Then

@@ -2,7 +2,7 @@ Namespace EditCustom
 Partial Public Class FrmEditCustom
     Inherits System.Windows.Forms.Form
 
-    Public Sub tsmFile_End_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Public Sub tsmFile_End_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmFile_End.Click
         Try
             txt_PrgName.Focus()
             Application.Exit()
@@ -15,7 +15,7 @@ Partial Public Class FrmEditCustom
     '       NAME : txt_PrgName_KeyPress
     'DISCRIPTION : pNameÉÄtÌLÌ¨rpìÏXtOğÝÄ
     '     OUTPUT : BleChagePrg
-    Private Sub txt_PrgName_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_PrgName_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_PrgName.KeyPress
         ' Anything that isn't listed punctuation, space, Backspace, ASCII letters, digits or
         ' half-width katakana U+FF69–FF6F and U+FF71–FF9F is swallowed. U+FF70 lies between the
         ' two ranges and is rejected.
@@ -30,7 +30,7 @@ Partial Public Class FrmEditCustom
     '       NAME : txt_PrgMemo_KeyPress
     'DISCRIPTION : pè¾ÉÄtÌLÌ¨rpìÏXtOğÝé
     '     OUTPUT : BleChagePrg
-    Private Sub txt_PrgMemo_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_PrgMemo_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_PrgMemo.KeyPress
         ' Any key in the memo counts as a change; nothing is filtered.
         BleChagePrg = True
     End Sub
@@ -39,7 +39,7 @@ Partial Public Class FrmEditCustom
 #Region "R}hX{^[^_Ì^uÚ®Ýèm"
     '       NAME : cmd_Graph_PreviewKeyDown
     'DISCRIPTION : R}hX{^[ÅÌ^uml
-    Private Sub cmd_Graph_PreviewKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs)
+    Private Sub cmd_Graph_PreviewKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles cmd_Graph.PreviewKeyDown
         If e.KeyCode = Keys.Tab And e.Shift = False Then
             txt_Temp(0).Focus()
             ' Focus was already moved by hand. Marking Tab as an input key stops the form's own
