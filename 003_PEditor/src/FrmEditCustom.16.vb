@@ -10,7 +10,7 @@ Partial Public Class FrmEditCustom
     '             e
     'Returns    : None
     '*******************************************************************************
-    Private Sub Pic_GE_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub Pic_GE_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Pic_GE.MouseMove
 
         Dim sngKeep As Single
         Dim objG As Graphics
@@ -51,7 +51,7 @@ Partial Public Class FrmEditCustom
             NowTimeInfoDsp(Me, sngKeep, e.Y)
 
             'モード未確定の場合は処理を抜ける
-            If g_GEI.int_Mode = enmMode.ModeNone Then
+            If g_GEI.int_Mode = enmMode.ModeNoSel Then
                 Exit Sub
             End If
 
