@@ -18,7 +18,7 @@ Partial Public Class FrmEdit
                 sngTime = GetSelTime(e.X)
             End If
             NowTimeInfoDsp(Me, sngTime, e.Y)
-            If g_GEI.int_Mode = enmMode.ModeNon Then
+            If g_GEI.int_Mode = enmMode.ModeNoSel Then
                 Exit Sub
             End If
 
@@ -445,7 +445,7 @@ Partial Public Class FrmEdit
         Try
             Dim intKind As Integer
             Dim G As Graphics
-            If g_GEI.int_Mode = enmMode.ModeNon Then
+            If g_GEI.int_Mode = enmMode.ModeNoSel Then
                 Exit Sub
             Else
                 intKind = CInt(g_GEI.int_Kind)

@@ -496,9 +496,9 @@ Partial Public Class FrmEdit
         NUD_PGMNo.Maximum = g_PgmData1.HedDBInf.lngPtnMax
 
         'グラフ表示モード'
-        If g_GEI.int_Mode <> EDIT_MODE_NON Then
+        If g_GEI.int_Mode <> enmMode.ModeNoSel Then
             ' int_Mode is used directly as an index into Cmd_GS, so any mode other than
-            ' EDIT_MODE_NON must be a valid button index.
+            ' ModeNoSel must be a valid button index.
             Cmd_GS(g_GEI.int_Mode).BackColor = System.Drawing.SystemColors.Control
         End If
         ' This runs last, after every range above is set. blnTimeUpdate is passed through

@@ -10,6 +10,16 @@ Partial Public Class FrmEdit
     Private Const gc_intGOKLeft_Press As Integer = 510
 
     ''' <summary>
+    ''' Channel indexes of the start and warning arrays (lngStart, lngWarnMax, blnWarnMax, ...), as
+    ''' Load_Binnay_PRG reads them: temperature 0, humidity 1, pressure 6.
+    ''' </summary>
+    Private Enum enmState
+        Temp = 0
+        Humi = 1
+        Press = 6
+    End Enum
+
+    ''' <summary>
     ''' Loads a program file into g_PgmData1 and fills the form from it. It returns True only when
     ''' the file was read and every control was filled. A read error or an exception shows a message
     ''' box and returns False.
@@ -26,11 +36,11 @@ Partial Public Class FrmEdit
             ' False return value, and codes not listed below show no message.
             If ret_PG Then
                 Select Case ret_PG
-                    Case enmPGREAD.北海道リスト
+                    Case enmPGREAD.FileSizeErr
                         MessageBox.Show(MsgStrAdjustment(rm.getString("T_READ_ERR1")), rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                    Case enmPGREAD.本州リスト
+                    Case enmPGREAD.FileVerErr
                         MessageBox.Show(MsgStrAdjustment(rm.getString("T_READ_ERR2")), rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                    Case enmPGREAD.パス追加
+                    Case enmPGREAD.FileKindErr
                         MessageBox.Show(MsgStrAdjustment(rm.getString("T_READ_ERR1")), rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End Select
                 Exit Function
@@ -99,39 +109,39 @@ Partial Public Class FrmEdit
                 txt_PrgName.Text = .DataIdxInf.strPgmName.Trim
                 txt_PrgNo.Text = .DataIdxInf.lngPgmNo.ToString
                 txt_PrgMemo.Text = .DataIdxInf.strMemo.Trim
-                ' Both fields start disabled. Only 連続指定GOTO re-enables NUD_ConNo, and only 続行
+                ' Both fields start disabled. Only Constant re-enables NUD_ConNo, and only NextPG
                 ' re-enables NUD_PGMNo.
                 NUD_PGMNo.Enabled = False
                 NUD_ConNo.Enabled = False
                 Select Case .DataIdxInf.lngExit
-                    Case enmExit.GOTO
-                        cmb_Exit_Syori.SelectedIndex = enmExit_sel.GOTO
-                    Case enmExit.GOSUB
-                        cmb_Exit_Syori.SelectedIndex = enmExit_sel.GOSUB
-                    Case enmExit.連続指定GOTO
-                        cmb_Exit_Syori.SelectedIndex = enmExit_sel.連続指定GOTO
+                    Case gc_lngIdxExit_PowOff
+                        cmb_Exit_Syori.SelectedIndex = enmPGDATA_EXIT.PowOff
+                    Case gc_lngIdxExit_Standby
+                        cmb_Exit_Syori.SelectedIndex = enmPGDATA_EXIT.Standby
+                    Case gc_lngIdxExit_Constant
+                        cmb_Exit_Syori.SelectedIndex = enmPGDATA_EXIT.Constant
                         NUD_ConNo.Enabled = True
-                    Case enmExit.続行
-                        cmb_Exit_Syori.SelectedIndex = enmExit_sel.続行
+                    Case gc_lngIdxExit_NextPG
+                        cmb_Exit_Syori.SelectedIndex = enmPGDATA_EXIT.NextPG
                         NUD_PGMNo.Enabled = True
-                    Case enmExit.運転時間延長
-                        ' The extended-run-time entry exists only when the combo has more than 4
+                    Case gc_lngIdxExit_Hold
+                        ' The hold entry exists only when the combo has more than 4
                         ' items. With fewer items the last item is selected instead.
                         If cmb_Exit_Syori.Items.Count > 4 Then
-                            cmb_Exit_Syori.SelectedIndex = enmExit_sel.運転時間延長
+                            cmb_Exit_Syori.SelectedIndex = enmPGDATA_EXIT.Hold
                         Else
                             cmb_Exit_Syori.SelectedIndex = cmb_Exit_Syori.Items.Count - 1
                         End If
-                    Case enmExit.RETURN
-                        cmb_Exit_Syori.SelectedIndex = enmExit_sel.RETURN
-                    Case enmExit.終了
-                        cmb_Exit_Syori.SelectedIndex = enmExit_sel.終了
+                    Case gc_lngIdxExit_AtReturn
+                        cmb_Exit_Syori.SelectedIndex = enmPGDATA_EXIT.AtReturn
+                    Case gc_lngIdxExit_Defrost
+                        cmb_Exit_Syori.SelectedIndex = enmPGDATA_EXIT.Defrost
                     ' An unknown exit code is rewritten to GOTO in the loaded data itself. Because
                     ' the snapshot at 404 is taken later, the rewritten value is what counts as
                     ' the loaded state.
                     Case Else
                         cmb_Exit_Syori.SelectedIndex = 0
-                        .DataIdxInf.lngExit = enmExit.GOTO
+                        .DataIdxInf.lngExit = gc_lngIdxExit_PowOff
                 End Select
                 ' These values are assigned whether or not the controls are enabled, and without a
                 ' range check. A stored number outside Minimum..Maximum throws, which the Catch
@@ -142,7 +152,7 @@ Partial Public Class FrmEdit
                 'countコンボボックスの設定
                 cmb_Count1.SelectedIndex = .DataIdxInf.Count(0).lngCountSet
                 ' The counter fields can be edited only when the count mode is 単品.
-                If (cmb_Count1.SelectedIndex <> enmCount.単品) Then
+                If (cmb_Count1.SelectedIndex <> enmPGDATA_COUNTSET.CountON) Then
                     NUD_Count1.Enabled = False
                     NUD_Count1F.Enabled = False
                     NUD_Count1T.Enabled = False
@@ -158,7 +168,7 @@ Partial Public Class FrmEdit
                 NUD_Count1T.Value = CDec(.DataIdxInf.Count(0).lngTo)
 
                 cmb_Count2.SelectedIndex = .DataIdxInf.Count(1).lngCountSet
-                If (cmb_Count2.SelectedIndex <> enmCount.単品) Then
+                If (cmb_Count2.SelectedIndex <> enmPGDATA_COUNTSET.CountON) Then
 
                     NUD_Count2.Enabled = False
                     NUD_Count2F.Enabled = False
@@ -178,7 +188,7 @@ Partial Public Class FrmEdit
                 Dim sngVal As Single
 
                 '温度
-                sngVal = Val(Format(GetRoundDownVal((g_PgmData1.DataIdxInf.lngStart(enmStart.Temp) / 1000), g_PgmData1.HedDBInf.lngTempFormat), g_PgmData1.HedDBInf.strTempFormat))
+                sngVal = Val(Format(GetRoundDownVal((g_PgmData1.DataIdxInf.lngStart(enmState.Temp) / 1000), g_PgmData1.HedDBInf.lngTempFormat), g_PgmData1.HedDBInf.strTempFormat))
                 ' The range check comes before the assignment because NumericUpDown.Value throws
                 ' ArgumentOutOfRangeException outside Minimum..Maximum. An out-of-range stored
                 ' value is skipped silently, and the control keeps whatever value it had before.
@@ -188,8 +198,8 @@ Partial Public Class FrmEdit
                 End If
 
                 '湿度
-                If g_PrgInit.PrgInit.lngHumi = enmHumiUse.使う Then
-                    sngVal = Val(Format(GetRoundDownVal((g_PgmData1.DataIdxInf.lngStart(enmStart.Humi) / 1000), g_PgmData1.HedDBInf.lngHumiFormat), g_PgmData1.HedDBInf.strHumiFormat))
+                If g_PrgInit.PrgInit.lngHumi = enmPGDATA_VALIDSET.SetON Then
+                    sngVal = Val(Format(GetRoundDownVal((g_PgmData1.DataIdxInf.lngStart(enmState.Humi) / 1000), g_PgmData1.HedDBInf.lngHumiFormat), g_PgmData1.HedDBInf.strHumiFormat))
                     If NUD_StartHumi.Maximum >= sngVal And sngVal >= NUD_StartHumi.Minimum Then
                         NUD_StartHumi.Value = CDec(sngVal)
                         NUD_StartHumi.Text = sngVal.ToString
@@ -199,16 +209,16 @@ Partial Public Class FrmEdit
                 ' The start-mode indices are used as item indices directly. Setting -1 clears the
                 ' selection when humidity or pressure is not in use.
                 cmb_StartTemp.SelectedIndex = .DataIdxInf.lngStartInfTemp
-                If g_PrgInit.PrgInit.lngHumi = enmHumiUse.使う Then
+                If g_PrgInit.PrgInit.lngHumi = enmPGDATA_VALIDSET.SetON Then
                     cmb_StartHumi.SelectedIndex = .DataIdxInf.lngStartInfHumi
                 Else
                     cmb_StartHumi.SelectedIndex = -1
                 End If
 
                 '圧力
-                If g_PrgInit.PrgInit.lngPress = enmPressUse.使う Then
+                If g_PrgInit.PrgInit.lngPress = enmPGDATA_VALIDSET.SetON Then
 
-                    sngVal = Val(Format(GetRoundDownVal((g_PgmData1.DataIdxInf.lngStart(enmStart.Press) / 1000), g_PgmData1.HedDBInf.lngPressFormat), g_PgmData1.HedDBInf.strPressFormat))
+                    sngVal = Val(Format(GetRoundDownVal((g_PgmData1.DataIdxInf.lngStart(enmState.Press) / 1000), g_PgmData1.HedDBInf.lngPressFormat), g_PgmData1.HedDBInf.strPressFormat))
                     If NUD_StartPress.Maximum >= sngVal And sngVal >= NUD_StartPress.Minimum Then
                         NUD_StartPress.Value = CDec(sngVal)
                         NUD_StartPress.Text = sngVal.ToString
@@ -273,7 +283,7 @@ Partial Public Class FrmEdit
                     End If
                 End If
                 'NumericUpDownの設定(湿度)
-                If g_PrgInit.PrgInit.lngHumi = enmHumiUse.使う Then
+                If g_PrgInit.PrgInit.lngHumi = enmPGDATA_VALIDSET.SetON Then
                     '上限下限設定(湿度)
                     If .HedDBInf.blnWarnMax(enmState.Humi) = True Then
 
@@ -314,7 +324,7 @@ Partial Public Class FrmEdit
                 End If
 
                 'NumericUpDownの設定(圧力)
-                If g_PrgInit.PrgInit.lngPress = enmPressUse.使う Then
+                If g_PrgInit.PrgInit.lngPress = enmPGDATA_VALIDSET.SetON Then
                     '上限下限設定(圧力)
                     If .HedDBInf.blnWarnMax(enmState.Press) = True Then
 

@@ -66,7 +66,7 @@ Partial Public Class FrmEdit
                     ' is USUALCTRL or blank. The scan stops at the first such step.
                     If g_PrgInit.PrgInit.lngType = 1 OrElse g_PrgInit.PrgInit.lngType = 3 Then
                         If g_PrgInit.PrgInit.lngPress = 1 Then
-                            If g_PgmData1.str_Data(lngStepCnt, [PARAMETER].PRESSCTRL) = rm.getString("USUALCTRL") OrElse g_PgmData1.str_Data(lngStepCnt, [PARAMETER].PRESSCTRL) = "" Then
+                            If g_PgmData1.str_Data(lngStepCnt, enmPGDATA.PressCtrl) = rm.getString("USUALCTRL") OrElse g_PgmData1.str_Data(lngStepCnt, enmPGDATA.PressCtrl) = "" Then
                                 blnGetWallTempErr = True
                             End If
                         End If
@@ -237,7 +237,7 @@ Partial Public Class FrmEdit
             '***** 数値入力から６項目が有効かチェック *****
             For lngStepCnt As Integer = 1 To lngGetStepCnt
                 '温度の入力されているステップがあるかどうかチェック
-                If g_PgmData1.str_Data(lngStepCnt, [PARAMETER].TEMP) = "" Then
+                If g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Temp) = "" Then
                     MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_OP_TEMP")) & vbCrLf & rm.getString("STEP_N") & "：" & lngStepCnt, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                     SaveCheck = False
                     Exit Function
@@ -248,32 +248,32 @@ Partial Public Class FrmEdit
                 ' A parameter counts as set only when its text is not NAS, not the literal
                 ' "NOTHING" and not empty. Humidity, pressure and wall temperature also need their
                 ' system switch equal to 1, while temperature has no such switch.
-                If g_PgmData1.str_Data(lngStepCnt, [PARAMETER].TEMP) <> rm.getString("NAS") AndAlso g_PgmData1.str_Data(lngStepCnt, [PARAMETER].TEMP) <> "NOTHING" _
-                        AndAlso g_PgmData1.str_Data(lngStepCnt, [PARAMETER].TEMP) <> "" Then
+                If g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Temp) <> rm.getString("NAS") AndAlso g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Temp) <> "NOTHING" _
+                        AndAlso g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Temp) <> "" Then
                     blnGetTempSet = True
                 Else
                     blnGetTempSet = False
                 End If
 
                 Dim blnGetHumiSetting As Boolean
-                If (g_PrgInit.PrgInit.lngHumi = 1) AndAlso (g_PgmData1.str_Data(lngStepCnt, [PARAMETER].HUMI) <> rm.getString("NAS") AndAlso g_PgmData1.str_Data(lngStepCnt, [PARAMETER].HUMI) <> "NOTHING" _
-                        AndAlso g_PgmData1.str_Data(lngStepCnt, [PARAMETER].HUMI) <> "") Then
+                If (g_PrgInit.PrgInit.lngHumi = 1) AndAlso (g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Humi) <> rm.getString("NAS") AndAlso g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Humi) <> "NOTHING" _
+                        AndAlso g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Humi) <> "") Then
                     blnGetHumiSetting = True
                 Else
                     blnGetHumiSetting = False
                 End If
 
                 Dim blnGetPressSetting As Boolean
-                If (g_PrgInit.PrgInit.lngPress = 1) AndAlso (g_PgmData1.str_Data(lngStepCnt, [PARAMETER].PRESS) <> rm.getString("NAS") AndAlso g_PgmData1.str_Data(lngStepCnt, [PARAMETER].PRESS) <> "NOTHING" _
-                    AndAlso g_PgmData1.str_Data(lngStepCnt, [PARAMETER].PRESS) <> "") Then
+                If (g_PrgInit.PrgInit.lngPress = 1) AndAlso (g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Press) <> rm.getString("NAS") AndAlso g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Press) <> "NOTHING" _
+                    AndAlso g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Press) <> "") Then
                     blnGetPressSetting = True
                 Else
                     blnGetPressSetting = False
                 End If
 
                 Dim blnGetWallTempSet As Boolean
-                If (g_PrgInit.PrgInit.lngWallTemp = 1) AndAlso (g_PgmData1.str_Data(lngStepCnt, [PARAMETER].WALLTEMP) <> rm.getString("NAS") AndAlso g_PgmData1.str_Data(lngStepCnt, [PARAMETER].WALLTEMP) <> "NOTHING" _
-                    AndAlso g_PgmData1.str_Data(lngStepCnt, [PARAMETER].WALLTEMP) <> "") Then
+                If (g_PrgInit.PrgInit.lngWallTemp = 1) AndAlso (g_PgmData1.str_Data(lngStepCnt, enmPGDATA.WallTemp) <> rm.getString("NAS") AndAlso g_PgmData1.str_Data(lngStepCnt, enmPGDATA.WallTemp) <> "NOTHING" _
+                    AndAlso g_PgmData1.str_Data(lngStepCnt, enmPGDATA.WallTemp) <> "") Then
                     blnGetWallTempSet = True
                 Else
                     blnGetWallTempSet = False
@@ -283,7 +283,7 @@ Partial Public Class FrmEdit
                 If g_PrgInit.PrgInit.lngPrgDataType = 0 Then
                     If blnGetTempSet = True Then
                         '入力デ?タがシステム設定上下限温度内に収まっているか
-                        If ((CType(g_PgmData1.str_Data(lngStepCnt, [PARAMETER].TEMP), Single) < lngTempMin) OrElse (lngTempMax < CType(g_PgmData1.str_Data(lngStepCnt, [PARAMETER].TEMP), Single))) Then
+                        If ((CType(g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Temp), Single) < lngTempMin) OrElse (lngTempMax < CType(g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Temp), Single))) Then
                             MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_TEMP_ERR")) & vbCrLf & rm.getString("STEP_N") & "：" & lngStepCnt & vbCrLf & rm.getString("T_STEP_ERR2_1") & rm.getString("TEMP") & rm.getString("T_STEP_ERR2_2") & rm.getString("TEMP") & rm.getString("T_STEP_ERR2_3") & vbCrLf & vbCrLf & MsgStrAdjustment(rm.getString("READ_TEMP") & "：" & GetRoundDownVal(lngTempMin, g_PgmData1.HedDBInf.lngTempFormat).ToString(g_PgmData1.HedDBInf.strTempFormat) & " " & rm.getString("KARA") & " " & GetRoundDownVal(lngTempMax, g_PgmData1.HedDBInf.lngTempFormat).ToString(g_PgmData1.HedDBInf.strTempFormat)), rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                             SaveCheck = False
                             Exit Function
@@ -293,7 +293,7 @@ Partial Public Class FrmEdit
                     '湿度
                     If g_PrgInit.PrgInit.lngType <> 1 Then
                         If blnGetHumiSetting = True Then
-                            If ((CType(g_PgmData1.str_Data(lngStepCnt, [PARAMETER].HUMI), Single) < lngHumiMin) OrElse (lngHumiMax < CType(g_PgmData1.str_Data(lngStepCnt, [PARAMETER].HUMI), Single))) Then
+                            If ((CType(g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Humi), Single) < lngHumiMin) OrElse (lngHumiMax < CType(g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Humi), Single))) Then
                                 MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_HUMI_ERR")) & vbCrLf & rm.getString("STEP_N") & "：" & lngStepCnt & vbCrLf & rm.getString("T_STEP_ERR2_1") & rm.getString("HUMI") & rm.getString("T_STEP_ERR2_2") & rm.getString("HUMI") & rm.getString("T_STEP_ERR2_3") & vbCrLf & vbCrLf & MsgStrAdjustment(rm.getString("READ_HUMI") & "：" & GetRoundDownVal(lngHumiMin, g_PgmData1.HedDBInf.lngHumiFormat).ToString(g_PgmData1.HedDBInf.strHumiFormat) & " " & rm.getString("KARA") & " " & GetRoundDownVal(lngHumiMax, g_PgmData1.HedDBInf.lngHumiFormat).ToString(g_PgmData1.HedDBInf.strHumiFormat)), rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                                 SaveCheck = False
                                 Exit Function
@@ -307,11 +307,11 @@ Partial Public Class FrmEdit
                             ' The pressure range is checked for type 3 on every step. For type 1
                             ' it is checked only when the pressure control is not OFF, air
                             ' exposure, vacuuming or inert. Types 0 and 5 never reach this check.
-                            If (g_PrgInit.PrgInit.lngType = 1 AndAlso g_PgmData1.str_Data(lngStepCnt, [PARAMETER].PRESSCTRL) <> rm.getString("OFF_F") _
-                                    AndAlso g_PgmData1.str_Data(lngStepCnt, [PARAMETER].PRESSCTRL) <> rm.getString("AIREXPOSURE") _
-                                    AndAlso g_PgmData1.str_Data(lngStepCnt, [PARAMETER].PRESSCTRL) <> rm.getString("VACUUMING") _
-                                    AndAlso g_PgmData1.str_Data(lngStepCnt, [PARAMETER].PRESSCTRL) <> rm.getString("INERT")) OrElse g_PrgInit.PrgInit.lngType = 3 Then
-                                If ((CType(g_PgmData1.str_Data(lngStepCnt, [PARAMETER].PRESS), Single) < lngPressMin) OrElse (lngPressMax < CType(g_PgmData1.str_Data(lngStepCnt, [PARAMETER].PRESS), Single))) Then
+                            If (g_PrgInit.PrgInit.lngType = 1 AndAlso g_PgmData1.str_Data(lngStepCnt, enmPGDATA.PressCtrl) <> rm.getString("OFF_F") _
+                                    AndAlso g_PgmData1.str_Data(lngStepCnt, enmPGDATA.PressCtrl) <> rm.getString("AIREXPOSURE") _
+                                    AndAlso g_PgmData1.str_Data(lngStepCnt, enmPGDATA.PressCtrl) <> rm.getString("VACUUMING") _
+                                    AndAlso g_PgmData1.str_Data(lngStepCnt, enmPGDATA.PressCtrl) <> rm.getString("INERT")) OrElse g_PrgInit.PrgInit.lngType = 3 Then
+                                If ((CType(g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Press), Single) < lngPressMin) OrElse (lngPressMax < CType(g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Press), Single))) Then
                                     MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_PRESS_ERR")) & vbCrLf & rm.getString("STEP_N") & "：" & lngStepCnt & vbCrLf & rm.getString("T_STEP_ERR2_1") & rm.getString("PRESS") & rm.getString("T_STEP_ERR2_2") & rm.getString("PRESS") & rm.getString("T_STEP_ERR2_3") & vbCrLf & vbCrLf & MsgStrAdjustment(rm.getString("READ_PRESS") & "：" & GetRoundDownVal(lngPressMin, g_PgmData1.HedDBInf.lngPressFormat).ToString(g_PgmData1.HedDBInf.strPressFormat) & " " & rm.getString("KARA") & " " & GetRoundDownVal(lngPressMax, g_PgmData1.HedDBInf.lngPressFormat).ToString(g_PgmData1.HedDBInf.strPressFormat)), rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                                     SaveCheck = False
                                     Exit Function
@@ -363,7 +363,7 @@ Partial Public Class FrmEdit
                 End If
 
                 'サンプル温度のチェック
-                If blnGetTempSet = False AndAlso g_PgmData1.str_Data(lngStepCnt, [PARAMETER].SAMPLE) = rm.getString("ON_F") AndAlso blnGetHumiSetting = False Then
+                If blnGetTempSet = False AndAlso g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Sample) = rm.getString("ON_F") AndAlso blnGetHumiSetting = False Then
                     If blnGetPressSetting AndAlso blnGetWallTempSet = False Then
                         MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_ERROR_SAMPLE_TEMP_NON")) & vbCrLf & rm.getString("STEP_N") & "：" & lngStepCnt, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                         SaveCheck = False
@@ -376,7 +376,7 @@ Partial Public Class FrmEdit
                     If blnGetTempSet Then
 
                         '温度入力あり 「サンプル」入力有り
-                        If g_PgmData1.str_Data(lngStepCnt, [PARAMETER].SAMPLE) = rm.getString("ON_F") AndAlso blnGetHumiSetting AndAlso blnGetPressSetting = False AndAlso blnGetWallTempSet = False Then
+                        If g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Sample) = rm.getString("ON_F") AndAlso blnGetHumiSetting AndAlso blnGetPressSetting = False AndAlso blnGetWallTempSet = False Then
                             ' With temperature set and the sample column ON, the sample checks for
                             ' data type 0 reject humidity alone, pressure alone, wall temperature
                             ' alone, and pressure with wall temperature. They reject humidity
@@ -395,7 +395,7 @@ Partial Public Class FrmEdit
                 If g_PrgInit.PrgInit.lngPrgDataType = 0 Then
                     If blnGetTempSet Then
                         '温度入力あり 「サンプル」入力有り
-                        If g_PgmData1.str_Data(lngStepCnt, [PARAMETER].SAMPLE) = rm.getString("ON_F") AndAlso blnGetHumiSetting = False AndAlso blnGetPressSetting AndAlso blnGetWallTempSet = False Then
+                        If g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Sample) = rm.getString("ON_F") AndAlso blnGetHumiSetting = False AndAlso blnGetPressSetting AndAlso blnGetWallTempSet = False Then
                             MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_SAMPLE_ERR1")) & vbCrLf & rm.getString("STEP_N") & "：" & lngStepCnt, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                             SaveCheck = False
                             Exit Function
@@ -407,7 +407,7 @@ Partial Public Class FrmEdit
                 If g_PrgInit.PrgInit.lngPrgDataType = 0 Then
                     If blnGetTempSet Then
                         '温度入力あり 「サンプル」入力有り
-                        If g_PgmData1.str_Data(lngStepCnt, [PARAMETER].SAMPLE) = rm.getString("ON_F") AndAlso blnGetHumiSetting = False AndAlso blnGetPressSetting = False AndAlso blnGetWallTempSet Then
+                        If g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Sample) = rm.getString("ON_F") AndAlso blnGetHumiSetting = False AndAlso blnGetPressSetting = False AndAlso blnGetWallTempSet Then
                             MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_SAMPLE_ERR2")) & vbCrLf & rm.getString("STEP_N") & "：" & lngStepCnt, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                             SaveCheck = False
                             Exit Function
@@ -444,7 +444,7 @@ Partial Public Class FrmEdit
                 End If
 
                 'サンプルチェック1
-                If blnGetTempSet AndAlso (g_PgmData1.str_Data(lngStepCnt, [PARAMETER].SAMPLE) = rm.getString("OFF_F") OrElse g_PgmData1.str_Data(lngStepCnt, [PARAMETER].SAMPLE) = "") Then
+                If blnGetTempSet AndAlso (g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Sample) = rm.getString("OFF_F") OrElse g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Sample) = "") Then
                     If blnGetHumiSetting AndAlso blnGetPressSetting AndAlso blnGetWallTempSet = False AndAlso g_PrgInit.PrgInit.lngHumiPressCtrl = 0 Then
                         ' With the sample column OFF or blank, humidity and pressure together are
                         ' rejected under lngHumiPressCtrl = 0. The check further down does the
@@ -459,7 +459,7 @@ Partial Public Class FrmEdit
                 'サンプルチェック2
                 If g_PrgInit.PrgInit.lngPrgDataType = 0 Then
                     If blnGetTempSet Then
-                        If g_PgmData1.str_Data(lngStepCnt, [PARAMETER].SAMPLE) = rm.getString("ON_F") AndAlso blnGetHumiSetting AndAlso blnGetPressSetting Then
+                        If g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Sample) = rm.getString("ON_F") AndAlso blnGetHumiSetting AndAlso blnGetPressSetting Then
                             If blnGetWallTempSet = False Then
                                 If g_PrgInit.PrgInit.lngHumiPressCtrl = 0 Then '湿度圧力制御 0:一般制御 1:併用制御
                                     MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_SAMPLE_ERR")) & vbCrLf & rm.getString("STEP_N") & "：" & lngStepCnt, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
@@ -474,7 +474,7 @@ Partial Public Class FrmEdit
                 'サンプルチェック3
                 If g_PrgInit.PrgInit.lngPrgDataType = 0 Then
                     If blnGetTempSet Then
-                        If g_PgmData1.str_Data(lngStepCnt, [PARAMETER].SAMPLE) = rm.getString("ON_F") AndAlso blnGetHumiSetting AndAlso blnGetPressSetting = False Then
+                        If g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Sample) = rm.getString("ON_F") AndAlso blnGetHumiSetting AndAlso blnGetPressSetting = False Then
                             If blnGetWallTempSet AndAlso g_PrgInit.PrgInit.lngHumiPressCtrl = 0 Then '湿度圧力制御 0:一般制御 1:併用制御
                                 MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_SAMPLE_ERR")) & vbCrLf & rm.getString("STEP_N") & "：" & lngStepCnt, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                                 SaveCheck = False
@@ -487,7 +487,7 @@ Partial Public Class FrmEdit
                 'サンプルチェック4
                 If g_PrgInit.PrgInit.lngPrgDataType = 0 Then
                     If blnGetTempSet Then
-                        If g_PgmData1.str_Data(lngStepCnt, [PARAMETER].SAMPLE) = rm.getString("ON_F") AndAlso blnGetHumiSetting = False AndAlso blnGetPressSetting Then
+                        If g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Sample) = rm.getString("ON_F") AndAlso blnGetHumiSetting = False AndAlso blnGetPressSetting Then
                             If blnGetWallTempSet Then
                                 MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_SAMPLE_ERR1")) & vbCrLf & rm.getString("STEP_N") & "：" & lngStepCnt, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                                 SaveCheck = False
@@ -509,7 +509,7 @@ Partial Public Class FrmEdit
                 End If
 
                 'サンプルチェック5
-                If blnGetTempSet AndAlso (g_PgmData1.str_Data(lngStepCnt, [PARAMETER].SAMPLE) = rm.getString("OFF_F") OrElse g_PgmData1.str_Data(lngStepCnt, [PARAMETER].SAMPLE) = "") Then
+                If blnGetTempSet AndAlso (g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Sample) = rm.getString("OFF_F") OrElse g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Sample) = "") Then
                     If blnGetHumiSetting AndAlso blnGetPressSetting Then
                         If blnGetWallTempSet AndAlso g_PrgInit.PrgInit.lngHumiPressCtrl = 0 Then '湿度圧力制御 0:一般制御 1:併用制御
                             MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_HUMI_ERR1")) & vbCrLf & rm.getString("STEP_N") & "：" & lngStepCnt, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
@@ -521,7 +521,7 @@ Partial Public Class FrmEdit
 
                 'サンプルチェック6
                 If g_PrgInit.PrgInit.lngPrgDataType = 0 Then
-                    If blnGetTempSet AndAlso g_PgmData1.str_Data(lngStepCnt, [PARAMETER].SAMPLE) = rm.getString("ON_F") AndAlso blnGetHumiSetting Then
+                    If blnGetTempSet AndAlso g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Sample) = rm.getString("ON_F") AndAlso blnGetHumiSetting Then
                         If blnGetPressSetting AndAlso blnGetWallTempSet Then
                             If g_PrgInit.PrgInit.lngHumiPressCtrl = 0 Then '湿度圧力制御 0:一般制御 1:併用制御
                                 MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_SAMPLE_ERR")) & vbCrLf & rm.getString("STEP_N") & "：" & lngStepCnt, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
@@ -533,7 +533,7 @@ Partial Public Class FrmEdit
                 End If
 
                 '時間入力チェック
-                If (g_PrgInit.PrgInit.lngPress <> 1 OrElse g_PgmData1.str_Data(lngStepCnt, [PARAMETER].PRESSCTRL) <> rm.getString("INERT")) AndAlso g_PgmData1.str_Data(lngStepCnt, [PARAMETER].TIME) = "" Then
+                If (g_PrgInit.PrgInit.lngPress <> 1 OrElse g_PgmData1.str_Data(lngStepCnt, enmPGDATA.PressCtrl) <> rm.getString("INERT")) AndAlso g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Time) = "" Then
                     ' A step time is required unless pressure is enabled and the step's pressure
                     ' control is INERT. The range check that follows makes the same exception.
                     MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_OP_TIME")) & vbCrLf & rm.getString("STEP_N") & "：" & lngStepCnt, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
@@ -542,9 +542,9 @@ Partial Public Class FrmEdit
                 End If
 
                 '時間が最大値、最小値の範囲からはみ出ないか？
-                If (g_PrgInit.PrgInit.lngPress <> 1 OrElse g_PgmData1.str_Data(lngStepCnt, [PARAMETER].PRESSCTRL) <> rm.getString("INERT")) AndAlso _
-                    (CLng(g_PgmData1.str_Data(lngStepCnt, [PARAMETER].TIME).Substring(0, g_PgmData1.HedDBInf.lngTimeMax_Hour.ToString.Length)) * 3600 + CLng(g_PgmData1.str_Data(lngStepCnt, [PARAMETER].TIME).Substring(g_PgmData1.HedDBInf.lngTimeMax_Hour.ToString.Length + 1, 2)) * 60 + CLng(g_PgmData1.str_Data(lngStepCnt, [PARAMETER].TIME).Substring(g_PgmData1.HedDBInf.lngTimeMax_Hour.ToString.Length + 4, 2)) > g_PgmData1.HedDBInf.lngTimeMax OrElse _
-                      CLng(g_PgmData1.str_Data(lngStepCnt, [PARAMETER].TIME).Substring(0, g_PgmData1.HedDBInf.lngTimeMax_Hour.ToString.Length)) * 3600 + CLng(g_PgmData1.str_Data(lngStepCnt, [PARAMETER].TIME).Substring(g_PgmData1.HedDBInf.lngTimeMax_Hour.ToString.Length + 1, 2)) * 60 + CLng(g_PgmData1.str_Data(lngStepCnt, [PARAMETER].TIME).Substring(g_PgmData1.HedDBInf.lngTimeMax_Hour.ToString.Length + 4, 2)) < g_PgmData1.HedDBInf.lngTimeMin) Then
+                If (g_PrgInit.PrgInit.lngPress <> 1 OrElse g_PgmData1.str_Data(lngStepCnt, enmPGDATA.PressCtrl) <> rm.getString("INERT")) AndAlso _
+                    (CLng(g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Time).Substring(0, g_PgmData1.HedDBInf.lngTimeMax_Hour.ToString.Length)) * 3600 + CLng(g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Time).Substring(g_PgmData1.HedDBInf.lngTimeMax_Hour.ToString.Length + 1, 2)) * 60 + CLng(g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Time).Substring(g_PgmData1.HedDBInf.lngTimeMax_Hour.ToString.Length + 4, 2)) > g_PgmData1.HedDBInf.lngTimeMax OrElse _
+                      CLng(g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Time).Substring(0, g_PgmData1.HedDBInf.lngTimeMax_Hour.ToString.Length)) * 3600 + CLng(g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Time).Substring(g_PgmData1.HedDBInf.lngTimeMax_Hour.ToString.Length + 1, 2)) * 60 + CLng(g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Time).Substring(g_PgmData1.HedDBInf.lngTimeMax_Hour.ToString.Length + 4, 2)) < g_PgmData1.HedDBInf.lngTimeMin) Then
 
                     ' The seconds part is shown in the limit text only when pressure is enabled.
                     Dim strTimeMax As String = g_PgmData1.HedDBInf.lngTimeMax_Hour.ToString + " " + rm.getstring("HOUR") + " " + g_PgmData1.HedDBInf.lngTimeMax_Min.ToString + " " + rm.getstring("MIN")
@@ -563,14 +563,14 @@ Partial Public Class FrmEdit
 
                 'ADD 2010/12/09
                 If g_PrgInit.PrgInit.lngPrgDataType = 0 AndAlso g_PrgInit.PrgInit.lngType <> 1 AndAlso g_PrgInit.PrgInit.lngSample = 1 Then
-                    If g_PgmData1.str_Data(lngStepCnt, [PARAMETER].SAMPLE) = rm.getString("ON_F") Then
+                    If g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Sample) = rm.getString("ON_F") Then
                         '温度
-                        If g_PgmData1.str_Data(lngStepCnt, [PARAMETER].DEVMAX) <> "" AndAlso g_PgmData1.str_Data(lngStepCnt, [PARAMETER].DEVMAX) <> "NOTHING" Then
+                        If g_PgmData1.str_Data(lngStepCnt, enmPGDATA.DevMax) <> "" AndAlso g_PgmData1.str_Data(lngStepCnt, enmPGDATA.DevMax) <> "NOTHING" Then
                             ' The upper deviation must be 0 to 50 inclusive, and the lower
                             ' deviation further down must be -50 to 0. Both are checked only for
                             ' data type 0, types other than 1, lngSample = 1 and a sample column
                             ' set to ON.
-                            If (CType(g_PgmData1.str_Data(lngStepCnt, [PARAMETER].DEVMAX), Single) < 0 OrElse CType(g_PgmData1.str_Data(lngStepCnt, [PARAMETER].DEVMAX), Single) > 50) Then
+                            If (CType(g_PgmData1.str_Data(lngStepCnt, enmPGDATA.DevMax), Single) < 0 OrElse CType(g_PgmData1.str_Data(lngStepCnt, enmPGDATA.DevMax), Single) > 50) Then
                                 MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_DEVMAX_ERR")) & vbCrLf & rm.getString("STEP_N") & "：" & lngStepCnt, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                                 SaveCheck = False
                                 Exit Function
@@ -581,10 +581,10 @@ Partial Public Class FrmEdit
 
                 'ADD 2010/12/09
                 If g_PrgInit.PrgInit.lngPrgDataType = 0 AndAlso g_PrgInit.PrgInit.lngType <> 1 AndAlso g_PrgInit.PrgInit.lngSample = 1 Then
-                    If g_PgmData1.str_Data(lngStepCnt, [PARAMETER].SAMPLE) = rm.getString("ON_F") Then
+                    If g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Sample) = rm.getString("ON_F") Then
                         '温度
-                        If g_PgmData1.str_Data(lngStepCnt, [PARAMETER].DEVMIN) <> "" AndAlso g_PgmData1.str_Data(lngStepCnt, [PARAMETER].DEVMIN) <> "NOTHING" Then
-                            If (CType(g_PgmData1.str_Data(lngStepCnt, [PARAMETER].DEVMIN), Single) < -50 OrElse CType(g_PgmData1.str_Data(lngStepCnt, [PARAMETER].DEVMIN), Single) > 0) Then
+                        If g_PgmData1.str_Data(lngStepCnt, enmPGDATA.DevMin) <> "" AndAlso g_PgmData1.str_Data(lngStepCnt, enmPGDATA.DevMin) <> "NOTHING" Then
+                            If (CType(g_PgmData1.str_Data(lngStepCnt, enmPGDATA.DevMin), Single) < -50 OrElse CType(g_PgmData1.str_Data(lngStepCnt, enmPGDATA.DevMin), Single) > 0) Then
                                 MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_DEVMIN_ERR")) & vbCrLf & rm.getString("STEP_N") & "：" & lngStepCnt, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                                 SaveCheck = False
                                 Exit Function
@@ -594,13 +594,13 @@ Partial Public Class FrmEdit
                 End If
 
                 '温度ソークの値が有効か？
-                If (g_PgmData1.str_Data(lngStepCnt, [PARAMETER].TSOAK) = rm.getString("ON_F")) OrElse _
-                    (g_PgmData1.str_Data(lngStepCnt, [PARAMETER].HSOAK) = rm.getString("ON_F")) OrElse _
-                        (g_PgmData1.str_Data(lngStepCnt, [PARAMETER].PSOAK) = rm.getString("ON_F")) OrElse _
-                            (g_PgmData1.str_Data(lngStepCnt, [PARAMETER].WSOAK) = rm.getString("ON_F")) Then
+                If (g_PgmData1.str_Data(lngStepCnt, enmPGDATA.TempK) = rm.getString("ON_F")) OrElse _
+                    (g_PgmData1.str_Data(lngStepCnt, enmPGDATA.HumiK) = rm.getString("ON_F")) OrElse _
+                        (g_PgmData1.str_Data(lngStepCnt, enmPGDATA.PressK) = rm.getString("ON_F")) OrElse _
+                            (g_PgmData1.str_Data(lngStepCnt, enmPGDATA.WallTempK) = rm.getString("ON_F")) Then
                     ' The general soak setting cannot be ON at the same time as any of the
                     ' temperature, humidity, pressure or wall-temperature soak settings.
-                    If (g_PgmData1.str_Data(lngStepCnt, [PARAMETER].SOAK) = rm.getString("ON_F")) Then
+                    If (g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Soak) = rm.getString("ON_F")) Then
                         MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_SOAK_ERR1")) & vbCrLf & rm.getString("STEP_N") & "：" & lngStepCnt, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                         SaveCheck = False
                         Exit Function
@@ -609,13 +609,13 @@ Partial Public Class FrmEdit
 
                 If g_PrgInit.PrgInit.lngType = 1 Then
                     If g_PrgInit.PrgInit.lngPress = 1 Then
-                        If (g_PgmData1.str_Data(lngStepCnt, [PARAMETER].PRESSCTRL) = rm.getString("VACUUMING")) OrElse _
-                                (g_PgmData1.str_Data(lngStepCnt, [PARAMETER].PRESSCTRL) = rm.getString("AIREXPOSURE")) OrElse _
-                                    (g_PgmData1.str_Data(lngStepCnt, [PARAMETER].PRESSCTRL) = rm.getString("INERT")) OrElse _
-                                        (g_PgmData1.str_Data(lngStepCnt, [PARAMETER].PRESSCTRL) = rm.getString("OFF_F")) Then
+                        If (g_PgmData1.str_Data(lngStepCnt, enmPGDATA.PressCtrl) = rm.getString("VACUUMING")) OrElse _
+                                (g_PgmData1.str_Data(lngStepCnt, enmPGDATA.PressCtrl) = rm.getString("AIREXPOSURE")) OrElse _
+                                    (g_PgmData1.str_Data(lngStepCnt, enmPGDATA.PressCtrl) = rm.getString("INERT")) OrElse _
+                                        (g_PgmData1.str_Data(lngStepCnt, enmPGDATA.PressCtrl) = rm.getString("OFF_F")) Then
                             ' For type 1 with pressure enabled, ventilation ON is rejected when
                             ' the pressure control is vacuuming, air exposure, inert or OFF.
-                            If (g_PgmData1.str_Data(lngStepCnt, [PARAMETER].VENT) = rm.getString("ON_F")) Then
+                            If (g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Vent) = rm.getString("ON_F")) Then
                                 MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_VENT_ERR")) & vbCrLf & rm.getString("STEP_N") & "：" & lngStepCnt, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                                 SaveCheck = False
                                 Exit Function
@@ -624,28 +624,28 @@ Partial Public Class FrmEdit
                     End If
                     ' This inert-gas check runs for type 1 whatever the value of lngPress. The
                     ' repeat count must be between 1 and 99 inclusive.
-                    If g_PgmData1.str_Data(lngStepCnt, [PARAMETER].PRESSCTRL) = rm.getString("INERT") Then
-                        If g_PgmData1.str_Data(lngStepCnt, [PARAMETER].INERTCNT) <> "" AndAlso g_PgmData1.str_Data(lngStepCnt, [PARAMETER].INERTCNT) <> "NOTHING" Then
+                    If g_PgmData1.str_Data(lngStepCnt, enmPGDATA.PressCtrl) = rm.getString("INERT") Then
+                        If g_PgmData1.str_Data(lngStepCnt, enmPGDATA.InertCnt) <> "" AndAlso g_PgmData1.str_Data(lngStepCnt, enmPGDATA.InertCnt) <> "NOTHING" Then
 
                             'ADD 20161222
-                            If (CLng(g_PgmData1.str_Data(lngStepCnt, [PARAMETER].INERTCNT)) < 1) OrElse (CLng(g_PgmData1.str_Data(lngStepCnt, [PARAMETER].INERTCNT)) > 99) Then
+                            If (CLng(g_PgmData1.str_Data(lngStepCnt, enmPGDATA.InertCnt)) < 1) OrElse (CLng(g_PgmData1.str_Data(lngStepCnt, enmPGDATA.InertCnt)) > 99) Then
 
                                 MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_INERTCNT_ERR")) & vbCrLf & rm.getString("STEP_N") & "：" & lngStepCnt, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                                 SaveCheck = False
                                 Exit Function
                             End If
 
-                            ' INERTF and INERTM are compared with the raw pressure limits from
+                            ' InertMax and InertMin are compared with the raw pressure limits from
                             ' g_PrgInit, not with the rounded or alarm-narrowed ones. They are
-                            ' checked only when INERTCNT is filled in. A blank or non-numeric
+                            ' checked only when InertCnt is filled in. A blank or non-numeric
                             ' value throws and is reported by the Catch below.
-                            If CSng(g_PgmData1.str_Data(lngStepCnt, [PARAMETER].INERTF)) < g_PrgInit.PrgInit.lngPressMin OrElse CSng(g_PgmData1.str_Data(lngStepCnt, [PARAMETER].INERTF)) > g_PrgInit.PrgInit.lngPressMax Then
+                            If CSng(g_PgmData1.str_Data(lngStepCnt, enmPGDATA.InertMax)) < g_PrgInit.PrgInit.lngPressMin OrElse CSng(g_PgmData1.str_Data(lngStepCnt, enmPGDATA.InertMax)) > g_PrgInit.PrgInit.lngPressMax Then
                                 MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_INERTMAX_ERR")) & vbCrLf & rm.getString("STEP_N") & "：" & lngStepCnt, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                                 SaveCheck = False
                                 Exit Function
                             End If
 
-                            If CSng(g_PgmData1.str_Data(lngStepCnt, [PARAMETER].INERTM)) < g_PrgInit.PrgInit.lngPressMin OrElse CSng(g_PgmData1.str_Data(lngStepCnt, [PARAMETER].INERTM)) > g_PrgInit.PrgInit.lngPressMax Then
+                            If CSng(g_PgmData1.str_Data(lngStepCnt, enmPGDATA.InertMin)) < g_PrgInit.PrgInit.lngPressMin OrElse CSng(g_PgmData1.str_Data(lngStepCnt, enmPGDATA.InertMin)) > g_PrgInit.PrgInit.lngPressMax Then
                                 MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_INERTMIN_ERR")) & vbCrLf & rm.getString("STEP_N") & "：" & lngStepCnt, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                                 SaveCheck = False
                                 Exit Function
@@ -654,8 +654,8 @@ Partial Public Class FrmEdit
                     End If
 
                     '定圧制御は放出以外は選択できない
-                    If g_PgmData1.str_Data(lngStepCnt, [PARAMETER].PRESSCTRL) = rm.getString("USUALCTRL") OrElse g_PgmData1.str_Data(lngStepCnt, [PARAMETER].PRESSCTRL) = "" OrElse g_PgmData1.str_Data(lngStepCnt, [PARAMETER].PRESSCTRL) = "NOTHING" Then
-                        If g_PgmData1.str_Data(lngStepCnt, [PARAMETER].PRESS) = rm.getString("NAS") OrElse g_PgmData1.str_Data(lngStepCnt, [PARAMETER].PRESS) = "" OrElse g_PgmData1.str_Data(lngStepCnt, [PARAMETER].PRESS) = "NOTHING" Then
+                    If g_PgmData1.str_Data(lngStepCnt, enmPGDATA.PressCtrl) = rm.getString("USUALCTRL") OrElse g_PgmData1.str_Data(lngStepCnt, enmPGDATA.PressCtrl) = "" OrElse g_PgmData1.str_Data(lngStepCnt, enmPGDATA.PressCtrl) = "NOTHING" Then
+                        If g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Press) = rm.getString("NAS") OrElse g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Press) = "" OrElse g_PgmData1.str_Data(lngStepCnt, enmPGDATA.Press) = "NOTHING" Then
                             ' USUALCTRL, a blank value or "NOTHING" as the pressure control needs
                             ' a pressure value on that step.
                             MessageBox.Show(MsgStrAdjustment(rm.getString("T_STEP_PRESSCTRL_ERR")) & vbCrLf & rm.getString("STEP_N") & "：" & lngStepCnt, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)

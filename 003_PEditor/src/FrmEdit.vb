@@ -132,6 +132,8 @@ Partial Public Class FrmEdit
     '   変数定義（リスト）
     '   機能：リストで使用する変数を定義する
     Private ListMoveCancel As Boolean
+    ''' <summary>Top step of the list after the last completed ListMove.</summary>
+    Private m As Integer
 
 
 #End Region

@@ -148,7 +148,7 @@ Partial Module Mdl_GraphEdit
 
             ReDim apts(0)
 
-            'gc_GA_TypeKind.typTemp To gc_GA_TypeKind.typPress>>Temp,Humi,Press
+            'enmKind.kindTemp To enmKind.kindPress>>Temp,Humi,Press
             For int_Typ = int_DrawCount0 To int_DrawCount1 Step int_Typ
                 'Mode>>Press?Temp?Humi?
                 If Not (int_Typ = 1 AndAlso g_PrgInit.PrgInit.lngHumi <> 1) Then
@@ -160,7 +160,7 @@ Partial Module Mdl_GraphEdit
                             For int_P = 0 To g_GD(int_Typ).intCnt
                                 With g_GD(int_Typ).GDI(int_P)
 
-                                    If int_Typ = gc_GA_TypeKind.typTemp Then
+                                    If int_Typ = enmKind.kindTemp Then
                                         pn_segment = g_objTempPen
                                         If g_GEI.int_Kind = enmKind.kindTemp Then
                                             If .intSample = 1 AndAlso g_PrgInit.PrgInit.lngSample = 1 Then
@@ -180,7 +180,7 @@ Partial Module Mdl_GraphEdit
                                                 br_str = Brushes.LightCoral
                                             End If
                                         End If
-                                    ElseIf int_Typ = gc_GA_TypeKind.typPress Then
+                                    ElseIf int_Typ = enmKind.kindPress Then
                                         pn_segment = g_objHumiPen
                                         If g_GEI.int_Kind = enmKind.kindPress Then
                                             pn_segment.Color = Color.Green
@@ -211,11 +211,11 @@ Partial Module Mdl_GraphEdit
                                         ' The first point takes its height from the form's start
                                         ' value when that curve's start setting is 2 and the next
                                         ' point is not marked bleNot.
-                                        If int_Typ = gc_GA_TypeKind.typTemp And Not g_GD(int_Typ).GDI(int_P + 1).bleNot = True And g_PgmData1.DataIdxInf.lngStartInfTemp = 2 Then
+                                        If int_Typ = enmKind.kindTemp And Not g_GD(int_Typ).GDI(int_P + 1).bleNot = True And g_PgmData1.DataIdxInf.lngStartInfTemp = 2 Then
                                             int_gy2_prev = GetGraphData(CSng(FrmEdit.NUD_StartTemp.Value), CType(int_Typ, enmKind))
-                                        ElseIf int_Typ = gc_GA_TypeKind.typHumi And Not g_GD(int_Typ).GDI(int_P + 1).bleNot = True And g_PgmData1.DataIdxInf.lngStartInfHumi = 2 Then
+                                        ElseIf int_Typ = enmKind.kindHumi And Not g_GD(int_Typ).GDI(int_P + 1).bleNot = True And g_PgmData1.DataIdxInf.lngStartInfHumi = 2 Then
                                             int_gy2_prev = GetGraphData(CSng(FrmEdit.NUD_StartHumi.Value), CType(int_Typ, enmKind))
-                                        ElseIf int_Typ = gc_GA_TypeKind.typPress And Not g_GD(int_Typ).GDI(int_P + 1).bleNot = True And g_PgmData1.DataIdxInf.lngStartInfPress = 2 Then
+                                        ElseIf int_Typ = enmKind.kindPress And Not g_GD(int_Typ).GDI(int_P + 1).bleNot = True And g_PgmData1.DataIdxInf.lngStartInfPress = 2 Then
                                             int_gy2_prev = GetGraphData(CSng(FrmEdit.NUD_StartPress.Value), CType(int_Typ, enmKind))
                                         End If
                                     End If
@@ -253,9 +253,9 @@ Partial Module Mdl_GraphEdit
                                     ' per point above; this puts back the full colour once the
                                     ' point is done. Pressure and humidity share g_objHumiPen, so
                                     ' its colour is set again for every point.
-                                    If int_Typ = gc_GA_TypeKind.typTemp Then
+                                    If int_Typ = enmKind.kindTemp Then
                                         pn_segment.Color = Color.Red
-                                    ElseIf int_Typ = gc_GA_TypeKind.typPress Then
+                                    ElseIf int_Typ = enmKind.kindPress Then
                                         pn_segment.Color = Color.Green
                                     Else
                                         pn_segment.Color = Color.Blue

@@ -96,10 +96,10 @@ Partial Module Mdl_GraphEdit
             End If
 
             '温度
-            If g_GD.Item(0).GDI(i).bleNot = False Then
+            If g_GD(0).GDI(i).bleNot = False Then
                 ' Series 0 is read for temperature. Its bleNot flag also decides the "---" display
                 ' of most fields below.
-                FrmEdit.Lab_GE_Temp.Text = g_GD.Item(0).GDI(i).sngData.ToString(g_PgmData1.HedDBInf.strTempFormat) & " " & rm.getString("ONDO")
+                FrmEdit.Lab_GE_Temp.Text = g_GD(0).GDI(i).sngData.ToString(g_PgmData1.HedDBInf.strTempFormat) & " " & rm.getString("ONDO")
             Else
                 FrmEdit.Lab_GE_Temp.Text = rm.getstring("NAS")
             End If
@@ -110,11 +110,11 @@ Partial Module Mdl_GraphEdit
                 FrmEdit.Lab_GE_Humi_T.Enabled = True
                 ' "---" means the temperature point is unset, while NAS means only the humidity
                 ' point is unset.
-                If g_GD.Item(0).GDI(i).bleNot = True Then
+                If g_GD(0).GDI(i).bleNot = True Then
                     FrmEdit.Lab_GE_Humi.Text = "---"
                 Else
-                    If g_GD.Item(1).GDI(i).bleNot = False Then
-                        FrmEdit.Lab_GE_Humi.Text = g_GD.Item(1).GDI(i).sngData.ToString(g_PgmData1.HedDBInf.strHumiFormat) & " " & rm.getString("PRH")
+                    If g_GD(1).GDI(i).bleNot = False Then
+                        FrmEdit.Lab_GE_Humi.Text = g_GD(1).GDI(i).sngData.ToString(g_PgmData1.HedDBInf.strHumiFormat) & " " & rm.getString("PRH")
                     Else
                         FrmEdit.Lab_GE_Humi.Text = rm.getstring("NAS")
                     End If
@@ -137,8 +137,8 @@ Partial Module Mdl_GraphEdit
                         g_GD(g_GEI.int_Kind).GDI(i).intPressCtrl = 2 Then
                     FrmEdit.Lab_GE_Press.Text = "---"
                 Else
-                    If g_GD.Item(2).GDI(i).bleNot = False Then
-                        FrmEdit.Lab_GE_Press.Text = g_GD.Item(2).GDI(i).sngData.ToString(g_PgmData1.HedDBInf.strPressFormat) & " " & rm.getString("HPA")
+                    If g_GD(2).GDI(i).bleNot = False Then
+                        FrmEdit.Lab_GE_Press.Text = g_GD(2).GDI(i).sngData.ToString(g_PgmData1.HedDBInf.strPressFormat) & " " & rm.getString("HPA")
                     Else
                         FrmEdit.Lab_GE_Press.Text = rm.getstring("NAS")
                     End If
@@ -170,7 +170,7 @@ Partial Module Mdl_GraphEdit
 
             If g_PrgInit.PrgInit.lngRef = 1 Then
                 FrmEdit.Lab_GE_Ref_T.Enabled = True
-                If g_GD.Item(0).GDI(i).bleNot = True Then
+                If g_GD(0).GDI(i).bleNot = True Then
                     FrmEdit.Lab_GE_Ref.Text = "---"
                 Else
                     If g_GD(g_GEI.int_Kind).GDI(i).strRef = "" Then
@@ -186,7 +186,7 @@ Partial Module Mdl_GraphEdit
 
             ' The "---" display for an unset temperature point applies only in compact mode.
             ' Otherwise the soak value is shown anyway.
-            If g_PrgInit.PrgInit.lngCompact = 1 AndAlso g_GD.Item(0).GDI(i).bleNot = True Then
+            If g_PrgInit.PrgInit.lngCompact = 1 AndAlso g_GD(0).GDI(i).bleNot = True Then
                 FrmEdit.Lab_GE_SOAK.Text = "---"
             Else
                 FrmEdit.Lab_GE_SOAK.Text = printSelect(g_GD(g_GEI.int_Kind).GDI(i).intSoak)
@@ -198,7 +198,7 @@ Partial Module Mdl_GraphEdit
                 FrmEdit.Lab_GE_Sample_T.Enabled = True
                 FrmEdit.Lab_GE_DevMax_T.Enabled = True
                 FrmEdit.Lab_GE_DevMin_T.Enabled = True
-                If g_GD.Item(0).GDI(i).bleNot = True Then
+                If g_GD(0).GDI(i).bleNot = True Then
                     FrmEdit.Lab_GE_Sample.Text = "---"
                     FrmEdit.Lab_GE_DevMax.Text = "---"
                     FrmEdit.Lab_GE_DevMin.Text = "---"
@@ -232,7 +232,7 @@ Partial Module Mdl_GraphEdit
             '「風速タイトル」「風速出力値」
             If g_PrgInit.PrgInit.lngWind = 1 Then
                 FrmEdit.Lab_GE_Wind_T.Enabled = True
-                If g_GD.Item(0).GDI(i).bleNot = True Then
+                If g_GD(0).GDI(i).bleNot = True Then
                     FrmEdit.Lab_GE_Wind.Text = "---"
                 Else
                     FrmEdit.Lab_GE_Wind.Text = printWind(g_GD(g_GEI.int_Kind).GDI(i).intWind)
@@ -245,7 +245,7 @@ Partial Module Mdl_GraphEdit
             '「ヒーター出力タイトル」「ヒーター出力値」
             If g_PrgInit.PrgInit.lngHeater = 1 Then
                 FrmEdit.Lab_GE_Heater_T.Enabled = True
-                If g_GD.Item(0).GDI(i).bleNot = True Then
+                If g_GD(0).GDI(i).bleNot = True Then
                     FrmEdit.Lab_GE_Heater.Text = "---"
                 Else
                     FrmEdit.Lab_GE_Heater.Text = printHeater(g_GD(g_GEI.int_Kind).GDI(i).intHeater)
@@ -259,7 +259,7 @@ Partial Module Mdl_GraphEdit
             '「除湿器タイトル」「除湿器温度」
             If g_PrgInit.PrgInit.lngDehu = 1 Then
                 FrmEdit.Lab_GE_Dehu_T.Enabled = True
-                If g_GD.Item(0).GDI(i).bleNot = True Then
+                If g_GD(0).GDI(i).bleNot = True Then
                     FrmEdit.Lab_GE_Dehu.Text = "---"
                 Else
                     FrmEdit.Lab_GE_Dehu.Text = printDehu(g_GD(g_GEI.int_Kind).GDI(i).intDehu)
@@ -272,7 +272,7 @@ Partial Module Mdl_GraphEdit
             '「副加湿タイトル」「副加湿温度」
             If g_PrgInit.PrgInit.lngSubHu = 1 Then
                 FrmEdit.Lab_GE_SubHu_T.Enabled = True
-                If g_GD.Item(0).GDI(i).bleNot = True Then
+                If g_GD(0).GDI(i).bleNot = True Then
                     FrmEdit.Lab_GE_SubHu.Text = "---"
                 Else
                     FrmEdit.Lab_GE_SubHu.Text = printSubHu(g_GD(g_GEI.int_Kind).GDI(i).intSubHu)
@@ -285,7 +285,7 @@ Partial Module Mdl_GraphEdit
             '「自動排液タイトル」「自動排液出力値」
             If g_PrgInit.PrgInit.lngAutoDrain = 1 Then
                 FrmEdit.Lab_GE_AutoDrain_T.Enabled = True
-                If g_GD.Item(0).GDI(i).bleNot = True Then
+                If g_GD(0).GDI(i).bleNot = True Then
                     FrmEdit.Lab_GE_AutoDrain.Text = "---"
                 Else
                     FrmEdit.Lab_GE_AutoDrain.Text = printSelect(g_GD(g_GEI.int_Kind).GDI(i).intAutoDrain)
@@ -301,7 +301,7 @@ Partial Module Mdl_GraphEdit
                 FrmEdit.Lab_GE_TS_T.Enabled = False
                 FrmEdit.Lab_GE_TS.Text = ""
 
-            ElseIf g_PrgInit.PrgInit.lngCompact = 1 AndAlso g_GD.Item(0).GDI(i).bleNot = True Then
+            ElseIf g_PrgInit.PrgInit.lngCompact = 1 AndAlso g_GD(0).GDI(i).bleNot = True Then
                 FrmEdit.Lab_GE_TS_T.Enabled = True
                 FrmEdit.Lab_GE_TS.Text = "---"
 
@@ -313,7 +313,7 @@ Partial Module Mdl_GraphEdit
                 Dim intTS_count_g As Integer
                 FrmEdit.Lab_GE_TS_T.Enabled = True
                 ' A step without a slot array counts as 0 and shows the NAS text.
-                If g_GD.Item(g_GEI.int_Kind).GDI(i).intTS Is Nothing Then
+                If g_GD(g_GEI.int_Kind).GDI(i).intTS Is Nothing Then
                     intTS_count_g = 0
                 Else
                     ' Slots 1 to 16 are read and element 0 is skipped, so a non-null array needs

@@ -712,6 +712,25 @@ Public Module Module1
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
+
+    'タイムシグナル
+    Public Sub timesignalInitResult(ByRef PgmData As g_StruPgmData, ByVal lngMaxStep As Long)
+        Try
+            With PgmData
+                ' Without a time signal setting (empty or the OFF_F text), both T/S columns are
+                ' cleared, so no step keeps a switch on or off.
+                If g_PrgInit.PrgInit.strTS = "" OrElse g_PrgInit.PrgInit.strTS = rm.getString("OFF_F") Then
+                    For idx As Long = 1 To lngMaxStep
+                        .str_Data(idx, 27) = ""
+                        .str_Data(idx, 28) = ""
+                    Next
+                End If
+            End With
+
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        End Try
+    End Sub
 #End Region
 
 #Region "getPressMax"

@@ -30,7 +30,7 @@ Public Class frmPgmGraphData
                     Me.NUD_Hour.Value = psngLimitHour \ 3600
                     Me.NUD_Minute.Value = (psngLimitHour Mod 3600) \ 60
 
-                    If g_PrgInit.PrgInit.lngPress = PreType.pressfunction Then
+                    If g_PrgInit.PrgInit.lngPress = enmPGDATA_VALIDSET.SetON Then
                         Me.NUD_Sec.Value = psngLimitHour Mod 3600 Mod 60
                         lngHour = psngLimitHour
                     Else
@@ -51,7 +51,7 @@ Public Class frmPgmGraphData
                     Me.NUD_Hour.Value = g_PgmData1.HedDBInf.lngTimeMin \ 3600
                     Me.NUD_Minute.Value = (g_PgmData1.HedDBInf.lngTimeMin Mod 3600) \ 60
 
-                    If g_PrgInit.PrgInit.lngPress = PreType.pressfunction Then
+                    If g_PrgInit.PrgInit.lngPress = enmPGDATA_VALIDSET.SetON Then
                         Me.NUD_Sec.Value = g_PgmData1.HedDBInf.lngTimeMin Mod 3600 Mod 60
                     Else
                         ' 下限時間が秒をもつ場合、常に切り上げ。(恒温槽値分配信側の仕様)
@@ -84,7 +84,7 @@ Public Class frmPgmGraphData
 
                             ' The seconds part of the range text is added only with the pressure
                             ' function, matching the visible fields.
-                            If g_PrgInit.PrgInit.lngPress = PreType.pressfunction Then
+                            If g_PrgInit.PrgInit.lngPress = enmPGDATA_VALIDSET.SetON Then
                                 strMsg = strMsg & " " & _
                                          g_PgmData1.HedDBInf.lngTimeMax_Sec.ToString & " " & rm.getstring("SEC")
                                 tmp = tmp & " " & _
@@ -264,7 +264,7 @@ Public Class frmPgmGraphData
                     Me.NUD_Hour.Value = psngLimitHour \ 3600
                     Me.NUD_Minute.Value = (psngLimitHour Mod 3600) \ 60
 
-                    If g_PrgInit.PrgInit.lngPress = PreType.pressfunction Then
+                    If g_PrgInit.PrgInit.lngPress = enmPGDATA_VALIDSET.SetON Then
                         Me.NUD_Sec.Value = psngLimitHour Mod 3600 Mod 60
                         lngHour = psngLimitHour
                     Else
@@ -282,7 +282,7 @@ Public Class frmPgmGraphData
                 Me.NUD_Hour.Value = g_PgmData1.HedDBInf.lngTimeMin \ 3600
                 Me.NUD_Minute.Value = (g_PgmData1.HedDBInf.lngTimeMin Mod 3600) \ 60
 
-                If g_PrgInit.PrgInit.lngPress = PreType.pressfunction Then
+                If g_PrgInit.PrgInit.lngPress = enmPGDATA_VALIDSET.SetON Then
                     Me.NUD_Sec.Value = g_PgmData1.HedDBInf.lngTimeMin Mod 3600 Mod 60
                 Else
                     ' 下限時間が秒をもつ場合、常に切り上げ。(恒温槽値分配信側の仕様)
@@ -351,7 +351,7 @@ Public Class frmPgmGraphData
 
             ' Without the humidity function, the group is locked, its value is blanked and its
             ' slope is reset to the blank first entry.
-            If g_PrgInit.PrgInit.lngHumi = PreType.humifunction Then
+            If g_PrgInit.PrgInit.lngHumi = enmPGDATA_VALIDSET.SetON Then
                 Grb_Humi.Enabled = True
             Else
                 Grb_Humi.Enabled = False
@@ -369,7 +369,7 @@ Public Class frmPgmGraphData
             NUD_DataPress.Minimum = GetRoundDownVal(g_PrgInit.PrgInit.lngPressMin, g_PgmData1.HedDBInf.lngPressFormat) 'Ver0.3
             ' The pressure and humidity groups share one position. The pressure group is 27 pixels
             ' taller (80 against 53), so the time row and the form height move down by 27.
-            If g_PrgInit.PrgInit.lngPress = PreType.pressfunction Then
+            If g_PrgInit.PrgInit.lngPress = enmPGDATA_VALIDSET.SetON Then
                 Grb_Press.Enabled = True
                 chk_TempOff.Enabled = True
 
@@ -399,7 +399,7 @@ Public Class frmPgmGraphData
 
                 ' The temperature-off box is offered only on pressure or compact equipment.
                 ' Elsewhere it is cleared and hidden.
-                If g_PrgInit.PrgInit.lngCompact = PreType.compact Then
+                If g_PrgInit.PrgInit.lngCompact = enmPGDATA_VALIDSET.SetON Then
                     chk_TempOff.Enabled = True
                 Else
                     chk_TempOff.Enabled = False
@@ -409,7 +409,7 @@ Public Class frmPgmGraphData
                 Me.Grb_Humi.Visible = True
                 Me.Grb_Press.Visible = False
 
-                If g_PrgInit.PrgInit.lngCompact = PreType.compact Then
+                If g_PrgInit.PrgInit.lngCompact = enmPGDATA_VALIDSET.SetON Then
                     chk_TempOff.Visible = True
                 Else
                     chk_TempOff.Visible = False
@@ -501,7 +501,7 @@ Public Class frmPgmGraphData
         ' InitializeComponent() 呼び出しの後で初期化を追加します。
         Dim blePress As Boolean
 
-        blePress = (PreType.pressfunction = g_PrgInit.PrgInit.lngType)
+        blePress = (enmPGDATA_TYPE.Oven = g_PrgInit.PrgInit.lngType)
 
         NUD_DataTemp.Maximum = GetRoundDownVal(g_PrgInit.PrgInit.lngTempMax, g_PgmData1.HedDBInf.lngTempFormat)
         NUD_DataTemp.Minimum = GetRoundDownVal(g_PrgInit.PrgInit.lngTempMin, g_PgmData1.HedDBInf.lngTempFormat) '2017.03.06
@@ -573,7 +573,7 @@ Public Class frmPgmGraphData
 
                 Me.NUD_Hour.Value = psngLimitHour \ 3600
                 Me.NUD_Minute.Value = (psngLimitHour Mod 3600) \ 60
-                If g_PrgInit.PrgInit.lngPress = PreType.pressfunction Then
+                If g_PrgInit.PrgInit.lngPress = enmPGDATA_VALIDSET.SetON Then
                     Me.NUD_Sec.Value = psngLimitHour Mod 3600 Mod 60
                 Else
                     Me.NUD_Sec.Value = 0
@@ -585,7 +585,7 @@ Public Class frmPgmGraphData
     Private Sub cmb_PressCtrl_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmb_PressCtrl.SelectedIndexChanged
         Try
             ' This only acts on pressure equipment.
-            If g_PrgInit.PrgInit.lngPress = PreType.pressfunction Then
+            If g_PrgInit.PrgInit.lngPress = enmPGDATA_VALIDSET.SetON Then
                 '--- 圧力タイプの時 ---
                 If Me.cmb_PressCtrl.SelectedIndex = 5 Or Me.cmb_PressCtrl.SelectedIndex = 4 Or Me.cmb_PressCtrl.SelectedIndex = 3 Or _
                     Me.cmb_PressCtrl.SelectedIndex = 2 Then
@@ -675,12 +675,12 @@ Public Class frmPgmGraphData
     Private Sub chk_TempOff_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk_TempOff.CheckedChanged
         '処方設定ツール　Ver0.3R　追加
         If chk_TempOff.Checked = True Then
-            If g_PrgInit.PrgInit.lngHumi = PreType.humifunction Then
+            If g_PrgInit.PrgInit.lngHumi = enmPGDATA_VALIDSET.SetON Then
                 chk_HumiOff.Checked = True
                 chk_HumiOff.Enabled = False
             End If
         Else
-            If g_PrgInit.PrgInit.lngHumi = PreType.humifunction Then
+            If g_PrgInit.PrgInit.lngHumi = enmPGDATA_VALIDSET.SetON Then
                 chk_HumiOff.Checked = CBool(IIf(g_GD(1).GDI(Me.Tag).bleNot, True, False))
                 chk_HumiOff.Enabled = True
             End If
