@@ -381,7 +381,7 @@ C:
 
     'カーソル操作
     'list操作
-    Private Sub CMS_List_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub CMS_List_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles CMS_List.Opening
         ' Runs before the row menu opens. It records which step was clicked and enables items by
         ' that row's data and the copy buffer.
         Try
@@ -435,7 +435,7 @@ C:
     ''' <summary>
     ''' Clears every field of the row; the rows below do not move.
     ''' </summary>
-    Private Sub TSM_List_Clera_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TSM_List_Clera_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSM_List_Clera.Click
 
         Try
             Dim intRow As Integer = TSM_List_Clera.Owner.Tag
@@ -451,7 +451,7 @@ C:
         End Try
     End Sub
 
-    Private Sub TSM_List_Add_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TSM_List_Add_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSM_List_Add.Click
 
         Try
             Dim intList As Integer = TSM_List_Clera.Owner.Tag
@@ -496,7 +496,7 @@ C:
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
-    Private Sub TSM_List_Del_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TSM_List_Del_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSM_List_Del.Click
 
         Try
             Dim i, ii As Integer
@@ -521,7 +521,7 @@ C:
         End Try
     End Sub
 
-    Private Sub TSM_List_Copy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TSM_List_Copy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSM_List_Copy.Click
 
         Try
             Dim intRow As Integer = TSM_List_Clera.Owner.Tag
@@ -539,7 +539,7 @@ C:
         End Try
     End Sub
 
-    Private Sub TSM_List_Pase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TSM_List_Pase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSM_List_Pase.Click
 
         Try
             Dim intRow As Integer = TSM_List_Clera.Owner.Tag
@@ -557,7 +557,7 @@ C:
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
-    Private Sub TSM_List_CopyIns_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TSM_List_CopyIns_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSM_List_CopyIns.Click
 
         Try
             Dim intList As Integer = TSM_List_Clera.Owner.Tag
@@ -603,7 +603,7 @@ C:
         End Try
     End Sub
 
-    Private Sub cmb_StartTemp_PreviewKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs)
+    Private Sub cmb_StartTemp_PreviewKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles cmb_StartTemp.PreviewKeyDown
         ' Shift+Tab on the title goes back to the first visible row's temperature field.
         ' IsInputKey keeps the key out of normal dialog Tab handling, so the focus set here
         ' stands.
@@ -614,7 +614,7 @@ C:
 
     End Sub
 
-    Private Sub cmb_Exit_Syori_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmb_Exit_Syori_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_Exit_Syori.SelectedIndexChanged
         Try
             ' Only exit action 3 uses a program number and only action 2 uses NUD_ConNo; the
             ' others disable both.
@@ -663,7 +663,7 @@ C:
         End Try
     End Sub
 
-    Private Sub cmb_Count1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmb_Count1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_Count1.SelectedIndexChanged
         Try
             ' The SelectedIndex itself is stored. Index 0 is the only choice that enables the
             ' count and the From/To range.
@@ -684,7 +684,7 @@ C:
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
-    Private Sub NUD_Count1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NUD_Count1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NUD_Count1.ValueChanged
         Try
             ' BleNUDChanged suppresses one event: the first handler that sees it clears it and
             ' does nothing else.
@@ -710,7 +710,7 @@ C:
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
-    Private Sub NUD_Count1F_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NUD_Count1F_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NUD_Count1F.ValueChanged
         Try
             If (BleNUDChanged) Then
                 BleNUDChanged = False

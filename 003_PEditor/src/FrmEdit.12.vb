@@ -5,7 +5,7 @@ Partial Public Class FrmEdit
 
     'ｸﾞﾗﾌ用
 
-    Private Sub NUD_Count1T_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NUD_Count1T_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NUD_Count1T.ValueChanged
         Try
             ' One-shot skip. When BleNUDChanged is set, the next guarded ValueChanged handler only
             ' clears the flag and returns. Exactly one event is dropped for each time the flag is
@@ -40,7 +40,7 @@ Partial Public Class FrmEdit
         End Try
     End Sub
 
-    Private Sub cmb_Count2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmb_Count2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_Count2.SelectedIndexChanged
         Try
             g_PgmData1.DataIdxInf.Count(1).lngCountSet = cmb_Count2.SelectedIndex
             ' Only index 0 enables the count inputs. Any other index, including -1 with nothing
@@ -63,7 +63,7 @@ Partial Public Class FrmEdit
         End Try
     End Sub
 
-    Private Sub NUD_Count2_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NUD_Count2_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NUD_Count2.ValueChanged
         Try
             If BleNUDChanged = True Then
                 BleNUDChanged = False
@@ -85,7 +85,7 @@ Partial Public Class FrmEdit
         End Try
     End Sub
 
-    Private Sub NUD_Count2F_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NUD_Count2F_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NUD_Count2F.ValueChanged
         Try
             If BleNUDChanged = True Then
                 BleNUDChanged = False
@@ -110,7 +110,7 @@ Partial Public Class FrmEdit
         End Try
     End Sub
 
-    Private Sub NUD_Count2T_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NUD_Count2T_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NUD_Count2T.ValueChanged
         Try
             If BleNUDChanged = True Then
                 BleNUDChanged = False
@@ -134,7 +134,7 @@ Partial Public Class FrmEdit
         End Try
     End Sub
 
-    Private Sub cmb_StartTemp_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmb_StartTemp_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_StartTemp.SelectedIndexChanged
         Try
             g_PgmData1.DataIdxInf.lngStartInfTemp = cmb_StartTemp.SelectedIndex
             ' Only index 2 enables the start value box. Other indices, including -1, disable it,
@@ -164,7 +164,7 @@ Partial Public Class FrmEdit
         End Try
     End Sub
 
-    Private Sub NUD_StartTemp_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NUD_StartTemp_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NUD_StartTemp.Leave
         Try
             Dim ctl As NumericUpDown = CType(sender, NumericUpDown)
 
@@ -211,7 +211,7 @@ Partial Public Class FrmEdit
         End Try
     End Sub
 
-    Private Sub NUD_StartHumi_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NUD_StartHumi_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NUD_StartHumi.Leave
         Try
             Dim ctl As NumericUpDown = CType(sender, NumericUpDown)
 
@@ -370,7 +370,7 @@ Partial Public Class FrmEdit
         End Try
     End Sub
 
-    Private Sub NUD_WarnDevPressMin_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NUD_WarnDevPressMin_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NUD_WarnDevPressMin.Leave
         Try
             Dim ctl As NumericUpDown = CType(sender, NumericUpDown)
 
@@ -386,7 +386,7 @@ Partial Public Class FrmEdit
         End Try
     End Sub
 
-    Private Sub NUD_WarnDevPressMax_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NUD_WarnDevPressMax_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NUD_WarnDevPressMax.Leave
         Try
             Dim ctl As NumericUpDown = CType(sender, NumericUpDown)
 
@@ -402,7 +402,7 @@ Partial Public Class FrmEdit
         End Try
     End Sub
 
-    Private Sub NUD_GTempMin_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NUD_GTempMin_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NUD_GTempMin.ValueChanged
         Try
             If BleNUDChanged = True Then
                 BleNUDChanged = False
@@ -419,7 +419,7 @@ Partial Public Class FrmEdit
         End Try
     End Sub
 
-    Private Sub NUD_GTempMax_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NUD_GTempMax_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NUD_GTempMax.ValueChanged
         Try
             If BleNUDChanged = True Then
                 BleNUDChanged = False
@@ -466,7 +466,7 @@ Partial Public Class FrmEdit
         End Try
     End Sub
 
-    Private Sub cmd_Left_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_Left_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_Left.Click
 
         Try
             ' intGraphTopStep is zero-based and ListMove is given the one-based step, hence the +
@@ -479,7 +479,7 @@ Partial Public Class FrmEdit
         End Try
     End Sub
 
-    Private Sub cmd_Right_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_Right_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_Right.Click
         Try
             ' The top step stops at 99 - intGraphStepCount, so with 10 steps per screen, 89 is the
             ' last top step.
@@ -491,7 +491,7 @@ Partial Public Class FrmEdit
         End Try
     End Sub
 
-    Private Sub cmd_LeftP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_LeftP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_LeftP.Click
         Try
             If intGraphTopStep <= 0 Then Exit Sub
             ' A page moves 7 steps and is clamped at 0.
@@ -503,7 +503,7 @@ Partial Public Class FrmEdit
         End Try
     End Sub
 
-    Private Sub cmd_RightP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_RightP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_RightP.Click
         Try
             If intGraphTopStep >= (99 - intGraphStepCount) Then Exit Sub
             ' A page is clamped at the right limit, so with 10 steps per screen, top 85 goes to 92
@@ -516,7 +516,7 @@ Partial Public Class FrmEdit
         End Try
     End Sub
 
-    Private Sub cmd_GOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmd_GOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_GOK.Click
         Try
             ' Graph limits are kept as text in the header formats, and pressure only when lngPress
             ' is 1. This redraws the graph but does not mark the program changed.

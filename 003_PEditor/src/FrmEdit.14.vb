@@ -203,7 +203,7 @@ ecom:
 		MessageBox.Show(Err.Description, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 	End Sub
 	
-	Private Sub cmd_Graph_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub cmd_Graph_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmd_Graph.Click
 		Dim l_lngMaxT As Long
 		
 		On Error GoTo ecom
@@ -371,7 +371,7 @@ ecom:
 		MessageBox.Show(Err.Description, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 	End Sub
 	
-	Private Sub Rab_Temp_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub Rab_Temp_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Rab_Temp.CheckedChanged
 		On Error GoTo ecom
 		
 		' This handler also runs when the radio is unchecked. The kind then follows whichever
@@ -402,7 +402,7 @@ ecom:
 		MessageBox.Show(Err.Description, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 	End Sub
 	
-	Private Sub Rab_Humi_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub Rab_Humi_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Rab_Humi.CheckedChanged
 		On Error GoTo ecom
 		
 		If eventSender.Checked Then
@@ -425,7 +425,7 @@ ecom:
         MessageBox.Show(Err.Description, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Warning)
     End Sub
 	
-	Private Sub cmd_Ok_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub cmd_Ok_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmd_Ok.Click
 		On Error GoTo ecom
 		
 		' The graph is written back before the list is redrawn from the program.
@@ -447,7 +447,7 @@ ecom:
         MessageBox.Show(Err.Description, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Warning)
     End Sub
 	
-	Private Sub cmd_GECancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub cmd_GECancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmd_GECancel.Click
 		On Error GoTo ecom
 		
 		If g_bleUndoFlg = True Then
@@ -470,7 +470,7 @@ ecom:
         MessageBox.Show(Err.Description, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Warning)
     End Sub
 	
-	Private Sub Pic_GE_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+	Private Sub Pic_GE_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Pic_GE.MouseDown
 		Dim intDatNo As Integer
 		Dim sngTime As Single
 		Dim sngData As Single

@@ -5,7 +5,7 @@ Partial Public Class FrmEdit
     Inherits System.Windows.Forms.Form
 
 #Region "ｸﾞﾗﾌ部　ﾏｳｽｲﾍﾞﾝﾄ"
-    Private Sub Pic_GE_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub Pic_GE_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Pic_GE.MouseMove
         Try
 
             Dim sngTime As Single ' 秒
@@ -438,7 +438,7 @@ Partial Public Class FrmEdit
     End Function
 
 
-    Private Sub Pic_GE_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub Pic_GE_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Pic_GE.MouseUp
         Dim lng_X As Long
         Dim lng_Y As Integer
         Dim isChangedData As Boolean
@@ -534,7 +534,7 @@ Partial Public Class FrmEdit
         End Try
     End Sub
 
-    Private Sub Pic_GE_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Pic_GE_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Pic_GE.MouseLeave
         ' Leaving the graph removes any preview and hides the duration and cursor labels, so none
         ' of them stay behind.
         Dim G As Graphics = AutoGraphics(Me.Pic_GE)

@@ -75,7 +75,7 @@ Partial Public Class FrmEdit
 
     Private Sub cmd_GE_LeftP_Click( _
                 ByVal sender As System.Object, _
-                ByVal e As System.EventArgs)
+                ByVal e As System.EventArgs) Handles cmd_GE_LeftP.Click
 
         Try
             If g_GEI.GJTime.sng_Min <= 0 Then
@@ -102,7 +102,7 @@ Partial Public Class FrmEdit
 
     Private Sub cmd_GE_Left_Click( _
                 ByVal sender As System.Object, _
-                ByVal e As System.EventArgs)
+                ByVal e As System.EventArgs) Handles cmd_GE_Left.Click
 
         Try
             If g_GEI.GJTime.sng_Min <= 0 Then
@@ -125,7 +125,7 @@ Partial Public Class FrmEdit
 
     Private Sub cmd_GE_RightP_Click( _
                 ByVal sender As System.Object, _
-                ByVal e As System.EventArgs)
+                ByVal e As System.EventArgs) Handles cmd_GE_RightP.Click
 
         Try
             ' Right scrolling has no upper limit on Min.
@@ -141,7 +141,7 @@ Partial Public Class FrmEdit
 
     Private Sub cmd_GE_Right_Click( _
                 ByVal sender As System.Object, _
-                ByVal e As System.EventArgs)
+                ByVal e As System.EventArgs) Handles cmd_GE_Right.Click
 
         Try
 
@@ -157,7 +157,7 @@ Partial Public Class FrmEdit
 
     Private Sub cmd_PgmGraphInit_Click( _
                 ByVal sender As System.Object, _
-                ByVal e As System.EventArgs)
+                ByVal e As System.EventArgs) Handles cmd_PgmGraphInit.Click
 
         Try
             Dim frmPgmGraphInit As New frmPgmGraphInit
@@ -273,7 +273,7 @@ Partial Public Class FrmEdit
 
     Private Sub cmd_Print_Click( _
                 ByVal sender As System.Object, _
-                ByVal e As System.EventArgs)
+                ByVal e As System.EventArgs) Handles Cmd_Print.Click
 
         Try
 

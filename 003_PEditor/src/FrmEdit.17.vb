@@ -11,7 +11,7 @@ Partial Public Class FrmEdit
     '      e As System.Drawing.Printing.PrintPageEventArgs
     '[戻値]なし
     '------------------------------------------------------------------------------------
-    Private Sub PrintDocument1_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub PrintDocument1_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
 
         Dim strTitle1 As String
         Dim strTitle2 As String

@@ -314,7 +314,7 @@ Partial Public Class FrmEdit
     ''     機能説明 : 初期設定を行う
     ''     備    考 : なし
     ''************************************************
-    Public Sub TSM_Edit_Chang_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Public Sub TSM_Edit_Chang_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TSM_Edit_Chang.Click
         Dim MyDlg As FrmInit
 
         Try

@@ -146,6 +146,15 @@ Partial Public Class FrmEdit
         End Try
     End Sub
 
+    Private Sub FrmEdit_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        ' Only when the file navigator is hidden does closing the editor also close the start form
+        ' and end the application.
+        If frm_FileNavi.Visible = False Then
+            FrmStart.Close()
+            Application.Exit()
+        End If
+    End Sub
+
     ''' <summary>
     ''' Shows the editor owned by owner, and leaves it visible only when blnVisible is True. A
     ''' hidden editor has still run its Load, so a program can be loaded into it.

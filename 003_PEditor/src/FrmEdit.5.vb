@@ -7,7 +7,7 @@ Partial Public Class FrmEdit
     ''' <summary>
     ''' Overwrites the open file with the name, start values and warning limits from the form.
     ''' </summary>
-    Private Sub tsmFile_Update_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub tsmFile_Update_Click(sender As System.Object, e As System.EventArgs) Handles tsmFile_Update.Click
         '上書き保存
 
         Cursor.Current = Cursors.WaitCursor
@@ -116,7 +116,7 @@ Partial Public Class FrmEdit
     ''' <summary>
     ''' Asks for a file name and saves to it; a successful .pgm or .pgmx save becomes the open file.
     ''' </summary>
-    Private Sub tsmFile_Save_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub tsmFile_Save_Click(sender As System.Object, e As System.EventArgs) Handles tsmFile_Save.Click
         '名称を付けて保存
 
         Try
@@ -281,7 +281,7 @@ Partial Public Class FrmEdit
 
     End Sub
 
-    Private Sub cmd_Save_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub cmd_Save_Click(sender As System.Object, e As System.EventArgs) Handles cmd_Save.Click
 
         ' Overwrites when overwrite is available, otherwise asks for a new file name.
         If tsmFile_Update.Enabled Then

@@ -7,7 +7,7 @@ Partial Public Class FrmEdit
 #Region "コマンドボタンのクリック操作"
 
 #Region "プログラム終了"
-    Public Sub tsmFile_End_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Public Sub tsmFile_End_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmFile_End.Click
         Try
             txt_PrgName.Focus()
 
@@ -23,7 +23,7 @@ Partial Public Class FrmEdit
 #End Region
 
 #Region "キーイベント制御"
-    Private Sub txt_PrgName_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_PrgName_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_PrgName.KeyPress
 
         Select Case e.KeyChar
             Case "!", "#", "$", "%", "&", "'", "(", ")", "=", ";", ".", "+", "_", "-", " "
@@ -42,14 +42,14 @@ Partial Public Class FrmEdit
         End Select
         SetBleChagePrg(True)
     End Sub
-    Private Sub txt_PrgMemo_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txt_PrgMemo_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_PrgMemo.KeyPress
         SetBleChagePrg(True)
     End Sub
 
 
 #End Region
 
-    Private Sub cmd_Graph_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs)
+    Private Sub cmd_Graph_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles cmd_Graph.PreviewKeyDown
 
         If e.KeyCode = Keys.Tab And e.Shift = False Then
             txt_Temp(0).Focus()

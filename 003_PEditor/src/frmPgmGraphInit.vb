@@ -433,7 +433,7 @@ Public Class frmPgmGraphInit
         End Try
     End Sub
 
-    Private Sub NUD_PressMin_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub NUD_PressMin_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NUD_PressMin.ValueChanged
         Try
             If g_BleNUDChanged Then
                 g_BleNUDChanged = False
@@ -447,7 +447,7 @@ Public Class frmPgmGraphInit
         End Try
     End Sub
 
-    Private Sub NUD_PressMax_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub NUD_PressMax_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NUD_PressMax.ValueChanged
         Try
             If g_BleNUDChanged Then
                 g_BleNUDChanged = False
