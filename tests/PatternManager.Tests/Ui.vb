@@ -62,6 +62,24 @@ Public Module Ui
         Return texts
     End Function
 
+    ''' <summary>Runs action; when a form of type T shows (a dialog it opens), look is called on it once and must close it.</summary>
+    Public Sub Meeting(Of T As Form)(ByVal look As Action(Of T), ByVal action As Action)
+        Dim tm As New Windows.Forms.Timer With {.Interval = 20}
+        AddHandler tm.Tick, Sub()
+                                Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                                If f IsNot Nothing Then
+                                    tm.Stop()
+                                    look(f)
+                                End If
+                            End Sub
+        tm.Start()
+        Try
+            action()
+        Finally
+            tm.Dispose()
+        End Try
+    End Sub
+
     ''' <summary>Lets queued window messages and timers run for the given time.</summary>
     Public Sub Pump(ByVal milliseconds As Integer)
         Dim until As Date = Now.AddMilliseconds(milliseconds)
