@@ -263,7 +263,8 @@ Module JsonPxxAccessor
         End If
         str = str + vbTab + """pre_temp"": "
         st1 = jsonObj.pre_temp.ToString
-        str = str + st1 + "," + vbCr & vbLf
+        ' For TSA, pre_temp is the last member of the index object and takes no comma.
+        str = str + st1 + If(jsonObj.headder.style = "STD" OrElse jsonObj.headder.style = "VAC", ",", "") + vbCr & vbLf
 
         If jsonObj.headder.style = "STD" Then
             If jsonObj.headder.style <> "STD" Then

@@ -309,30 +309,32 @@ Public Class fbinJson
 
         Try
             ret = Load_Binnay_PRG(pgm, g_PgmData)
-            ' PG_READ_END is the only result that goes on to conversion without a message. Each
+            ' Success is the only result that goes on to conversion without a message. Each
             ' error result shows a warning and stops.
             Select Case ret
-                Case enmPGREAD.PG_READ_END
+                Case enmPGREAD.Success
                     'do nothing.
-                Case enmPGREAD.PG_FILE_ID_ERR
+                Case enmPGREAD.FileKindErr
                     MessageBox.Show(rm.getString("M_002_0130"), rm.getString("M_002_0118"), MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     bcanGo = False
                     Exit Sub
-                Case enmPGREAD.PG_FILE_VER_ERR
+                Case enmPGREAD.FileVerErr
                     MessageBox.Show(rm.getString("M_002_0130"), rm.getString("M_002_0118"), MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     bcanGo = False
                     Exit Sub
-                Case enmPGREAD.PG_FILE_STEP_CNT_ERR
+                Case enmPGREAD.FileSizeErr
                     MessageBox.Show(rm.getString("M_002_0131"), rm.getString("M_002_0118"), MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     bcanGo = False
                     Exit Sub
-                Case enmPGREAD.PG_FILE_FILE_CRC_ERR
+                Case enmPGREAD.Other
                     MessageBox.Show(rm.getString("M_002_0132"), rm.getString("M_002_0118"), MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     bcanGo = False
                     Exit Sub
             End Select
         Catch ex As Exception
+            MsgBox(ex.Message, 0, rm.getString("M_002_0118"))
             bcanGo = False
+            Exit Sub
         End Try
 
 

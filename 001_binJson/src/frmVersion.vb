@@ -13,6 +13,8 @@ Public Class frmVersion
     End Sub
 
     Private Sub btn_OK_Click(sender As System.Object, e As System.EventArgs) Handles btn_OK.Click
+        ' Ends ShowDialog: under Mono, hiding a modal form alone leaves the main window disabled.
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Hide()
     End Sub
 End Class

@@ -1543,7 +1543,7 @@ Partial Public Module Module1
                         End Select
                         If (.lngState And &H40) = &H40 Then
                             If (PgmData.HedDBInf.lngDefSet And &H400) = &H400 Then
-                                Select Case g_PgmData2.DataStepInf(i).lngSoakTime And 3
+                                Select Case .lngSoakTime And 3
                                     Case 0, 1
                                         PgmData.str_Data(i, 19) = rm.getString("ON_AIR")
                                     Case 2

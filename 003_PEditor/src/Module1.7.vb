@@ -411,6 +411,7 @@ Public Module Module1
         English
         Other
     End Enum
+#If Not BINJSON Then
     Public Sub SetLanguage(ByVal sender As Object, ByVal e As System.EventArgs, lngLang As enmLANG, frmNum As Integer)
         Try
             '書き込み
@@ -496,6 +497,7 @@ Public Module Module1
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
+#End If
 
 #Region "各項目のリザルト処理"
     '加湿器
