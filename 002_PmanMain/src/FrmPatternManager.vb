@@ -591,8 +591,8 @@ Public Class FrmPatternManager
             '起動に渡す引数の設定
             app.StartInfo.Arguments = g_PrgInit.PrgInit.lngLang.ToString
 
-            '起動するアプリケーションの設定
-            app.StartInfo.FileName = System.Windows.Forms.Application.StartupPath & "\binJson.exe"
+            '起動するアプリケーションの設定 (Mono reads binJson.exe.config by the name it is started by)
+            app.StartInfo.FileName = System.IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "binJson.exe")
 
             '起動を試みる
             If System.IO.File.Exists(app.StartInfo.FileName) Then
