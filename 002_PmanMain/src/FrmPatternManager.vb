@@ -33,7 +33,8 @@ Public Class FrmPatternManager
             app.StartInfo.Arguments = "P-man"
 
             '起動するアプリケーションの設定
-            app.StartInfo.FileName = gc_Path & "\P-Editor.exe"
+            ' Joined with the system's separator: Mono finds the program's .config only under the name it is started by.
+            app.StartInfo.FileName = System.IO.Path.Combine(gc_Path, "P-Editor.exe")
 
             '起動を試みる
             If System.IO.File.Exists(app.StartInfo.FileName) Then
@@ -591,7 +592,8 @@ Public Class FrmPatternManager
             '起動に渡す引数の設定
             app.StartInfo.Arguments = g_PrgInit.PrgInit.lngLang.ToString
 
-            '起動するアプリケーションの設定 (Mono reads binJson.exe.config by the name it is started by)
+            '起動するアプリケーションの設定
+            ' Joined with the system's separator: Mono finds the program's .config only under the name it is started by.
             app.StartInfo.FileName = System.IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "binJson.exe")
 
             '起動を試みる

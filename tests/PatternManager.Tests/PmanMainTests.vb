@@ -42,13 +42,15 @@ Public Class PmanMainTests
     End Function
 
     ''' <summary>
-    ''' Clicks with the stand-in beside the tests as name.exe and returns the arguments the started copy got.
+    ''' Clicks with name.exe beside the tests (the program built there, or else the stand-in copied under that
+    ''' name) and returns the arguments the started copy got.
     ''' With poll, the launcher keeps polling while the copy runs and stops when it has ended.
     ''' </summary>
     Private Shared Function Launch(ByVal click As Action, ByVal name As String, Optional ByVal poll As Timer = Nothing) As String
         Dim exe As String = IO.Path.Combine(Application.StartupPath, name & ".exe")
         Dim stop_ As Action = Sub() Started(name).Keys.ToList().ForEach(Sub(p) p.Kill())
-        IO.File.Copy(IO.Path.Combine(Application.StartupPath, "../../../../../bin/P-Viewer.exe"), exe, True)
+        Dim copied As Boolean = Not IO.File.Exists(exe)
+        If copied Then IO.File.Copy(IO.Path.Combine(Application.StartupPath, "../../../../../bin/P-Viewer.exe"), exe, True)
         Try
             Assert.Empty(Answering(DialogResult.OK, click))
             Pump(1500)
@@ -62,7 +64,7 @@ Public Class PmanMainTests
             Return args
         Finally
             stop_()
-            IO.File.Delete(exe)
+            If copied Then IO.File.Delete(exe)
         End Try
     End Function
 
@@ -168,12 +170,16 @@ Public Class PmanMainTests
         Run(Sub()
                 StartWithLanguage(1)
                 Dim frm As FrmPatternManager = Launcher()
+                Dim exe As String = IO.Path.Combine(Application.StartupPath, "binJson.exe")
                 Try
+                    IO.File.Move(exe, exe & ".away")
                     Assert.Equal({"The file converter (binJson.exe) was not found and cannot be started."},
                                  Answering(DialogResult.OK, AddressOf frm.tsmTool_Convert.PerformClick))
+                    IO.File.Move(exe & ".away", exe)
                     Assert.False(frm.showTimer_PM.Enabled)
                     Assert.Equal("1", Launch(AddressOf frm.tsmTool_Convert.PerformClick, "binJson", frm.showTimer_PM))
                 Finally
+                    If IO.File.Exists(exe & ".away") Then IO.File.Move(exe & ".away", exe)
                     frm.Dispose()
                     StartWithLanguage(0)
                 End Try
