@@ -438,5 +438,13 @@ Partial Public Class FrmEditTri
 #End Region
 
 
+    ''' <summary>
+    ''' Load_Binnay_PRG calls this before it reads a file: the program is cleared to its defaults,
+    ''' with its step arrays made, so the reader can fill them.
+    ''' </summary>
+    Public Sub NewPrg()
+        PgmClser(g_PgmData3)
+    End Sub
+
 End Class
 End Namespace
