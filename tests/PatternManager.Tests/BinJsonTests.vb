@@ -48,34 +48,6 @@ Public Class BinJsonTests
         Return frm
     End Function
 
-    ''' <summary>
-    ''' Runs action; each file dialog it opens is given the next of fileNames and confirmed, as a user
-    ''' types a name and clicks Open or Save (through Mono's dialog's own handler).
-    ''' </summary>
-    Private Shared Sub Choosing(ByVal fileNames As String(), ByVal action As Action)
-        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        Dim names As New Queue(Of String)(fileNames)
-        Dim seen As New HashSet(Of Form)
-        Dim t As New Windows.Forms.Timer With {.Interval = 20}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                   If f.GetType().Name = "DialogForm" AndAlso f.Visible AndAlso seen.Add(f) Then
-                                       Dim dlg As Object = f.GetType().GetField("owner", flags).GetValue(f)
-                                       CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = names.Dequeue()
-                                       GetType(FileDialog).GetMethod("OnClickOpenSaveButton", flags).Invoke(dlg, {Nothing, EventArgs.Empty})
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            action()
-        Finally
-            t.Stop()
-            t.Dispose()
-        End Try
-        Xunit.Assert.Empty(names)
-    End Sub
-
     <Xunit.Fact>
     Public Sub ConvertButton_ConvertsAPgmToJson()
         Run(Sub()

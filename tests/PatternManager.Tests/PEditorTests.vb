@@ -5,20 +5,6 @@ Imports P_Editor.Module1
 ''' <summary>The editor, P-Editor: its settings, its program files and its editors.</summary>
 Public Class PEditorTests
 
-    ''' <summary>A program of the given type with two steps, as the editors hold it before saving.</summary>
-    Friend Shared Function TwoStepProgram(ByVal type As enmPGDATA_TYPE, ByVal file As String) As g_StruPgmData
-        Dim pgm As New g_StruPgmData
-        PgmClser(pgm)
-        pgm.HedDBInf.lngType = type
-        pgm.strPgmNameFull = file
-        pgm.str_Data(1, enmPGDATA.Temp) = "25.0" : pgm.str_Data(1, enmPGDATA.Time) = "0:10:00"
-        pgm.str_Data(2, enmPGDATA.Temp) = "80.0" : pgm.str_Data(2, enmPGDATA.Time) = "1:30:00"
-        If type = enmPGDATA_TYPE.ThermoHygro Then
-            pgm.str_Data(1, enmPGDATA.Humi) = "50" : pgm.str_Data(2, enmPGDATA.Humi) = "85"
-        End If
-        Return pgm
-    End Function
-
     <Fact>
     Public Sub InitFile_SavesAndLoadsEveryValue()
         Run(Sub()
@@ -58,19 +44,15 @@ Public Class PEditorTests
     <Fact>
     Public Sub SaveProgramV_WritesStepsTheReaderReadsBack()
         Run(Sub()
-                Dim file As String = IO.Path.Combine(InitFolder(), "two-step.pgm")
-                Dim pgm = TwoStepProgram(enmPGDATA_TYPE.ThermoHygro, file)
-                Assert.True(SaveProgramV(pgm))
+                Dim file As String = WriteProgram(enmPGDATA_TYPE.ThermoHygro)
                 Assert.Equal(gc_lngPGFileSize, New IO.FileInfo(file).Length)
                 Using frm As New FrmEdit()
                     Assert.Equal(enmPGREAD.Success, Load_Binnay_PRG(frm, file, g_PgmData1, False))
                 End Using
                 Assert.Equal(2L, g_PgmData1.DataIdxInf.lngStepNum)
-                For stp As Integer = 1 To 2
-                    For Each col In {enmPGDATA.Temp, enmPGDATA.Humi, enmPGDATA.Time}
-                        Assert.Equal(CDbl(pgm.str_Data(stp, col).Replace(":", "")), CDbl(g_PgmData1.str_Data(stp, col).Replace(":", "")))
-                    Next
-                Next
+                Assert.Equal({"25.0", "50", "0000:10:00", "80.0", "85", "0001:30:00"},
+                             {g_PgmData1.str_Data(1, enmPGDATA.Temp), g_PgmData1.str_Data(1, enmPGDATA.Humi), g_PgmData1.str_Data(1, enmPGDATA.Time),
+                              g_PgmData1.str_Data(2, enmPGDATA.Temp), g_PgmData1.str_Data(2, enmPGDATA.Humi), g_PgmData1.str_Data(2, enmPGDATA.Time)})
             End Sub)
     End Sub
 End Class
