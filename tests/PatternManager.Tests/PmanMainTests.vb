@@ -201,7 +201,7 @@ Public Class PmanMainTests
                         Assert.Equal({If(c.Lang = 1, "表示言語を切り替えます。よろしいですか？", "The display language will be changed. Continue?")},
                                      Answering(DialogResult.OK, AddressOf c.Item.PerformClick))
                         For Each name In {"PmanMain", "P-Editor", "P-Viewer"}
-                            Assert.Equal("[LanguageInf]" & vbLf & "Language=" & c.Lang, ini(name).Replace(vbCrLf, vbLf))
+                            Assert.Equal(CLng(c.Lang), New InitFile(IniPath(name)).PrgInit.lngLang)
                         Next
                         Assert.Equal(c.Pgm, frm.cmdPgm.Text)
                         Assert.Equal(c.Title, frm.Text)
