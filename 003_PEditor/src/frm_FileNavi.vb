@@ -131,16 +131,16 @@ Public Class frm_FileNavi
                 FrmEdit.Show(Me, True)
                 blnLoadResult = FrmEdit.Load_PRGDATA(strOpenFile, True)
                 FrmEdit.tsmFileEnabled()
-                ' The same file is also loaded into the custom and Tri editors without showing
-                ' them, and they are hidden again.
-                FrmEditCustom.Show(Me, False)
-                FrmEditCustom.Load_PRGDATA(strOpenFile, False)
-                FrmEditCustom.Hide()
-                FrmEditTri.PGDataType = enmPGDATA_TYPE.ThermoHygro
-                FrmEditTri.Show(Me, False)
-                FrmEditTri.Load_PRGDATA(strOpenFile, False)
-                FrmEditTri.Hide()
                 If blnLoadResult Then
+                    ' A file that loaded is also loaded into the custom and Tri editors without
+                    ' showing them, and they are hidden again (a wrong file gives one message).
+                    FrmEditCustom.Show(Me, False)
+                    FrmEditCustom.Load_PRGDATA(strOpenFile, False)
+                    FrmEditCustom.Hide()
+                    FrmEditTri.PGDataType = enmPGDATA_TYPE.ThermoHygro
+                    FrmEditTri.Show(Me, False)
+                    FrmEditTri.Load_PRGDATA(strOpenFile, False)
+                    FrmEditTri.Hide()
                     g_PrgInit.PrgInit.strFileDialogDir = Path.GetDirectoryName(strOpenFile)
                     g_PrgInit.SaveInit_FileDialogInf("")
                     FrmEdit.TSM_Edit_Chang_Click(sender, e)
@@ -157,14 +157,14 @@ Public Class frm_FileNavi
                 FrmEdit.Show(Me, True)
                 blnLoadResult = FrmEdit.Load_PRGDATA(strOpenFile, True)
                 FrmEdit.tsmFileEnabled()
-                FrmEditCustom.Show(Me, False)
-                FrmEditCustom.Load_PRGDATA(strOpenFile, False)
-                FrmEditCustom.Hide()
-                FrmEditTri.PGDataType = enmPGDATA_TYPE.ThermoHygro
-                FrmEditTri.Show(Me, False)
-                FrmEditTri.Load_PRGDATA(strOpenFile, False)
-                FrmEditTri.Hide()
                 If blnLoadResult Then
+                    FrmEditCustom.Show(Me, False)
+                    FrmEditCustom.Load_PRGDATA(strOpenFile, False)
+                    FrmEditCustom.Hide()
+                    FrmEditTri.PGDataType = enmPGDATA_TYPE.ThermoHygro
+                    FrmEditTri.Show(Me, False)
+                    FrmEditTri.Load_PRGDATA(strOpenFile, False)
+                    FrmEditTri.Hide()
                     g_PrgInit.PrgInit.strFileDialogDir = Path.GetDirectoryName(strOpenFile)
                     g_PrgInit.SaveInit_FileDialogInf("")
                     FrmEdit.TSM_Edit_Chang_Click(sender, e)

@@ -83,6 +83,11 @@ Namespace My
 
                         g_Json = New clsJson
 
+                        ' Each editor starts with an empty, untitled program (its file name "").
+                        PgmClser(g_PgmData1)
+                        PgmClser(g_PgmData2)
+                        PgmClser(g_PgmData3)
+
                         FrmEdit.TopMost = True
                         FrmEdit.TopLevel = True
                         g_PrgInit.ActivateForm(FrmEdit)
