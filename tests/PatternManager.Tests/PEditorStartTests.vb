@@ -30,59 +30,48 @@ Public Class PEditorStartTests
         End Try
     End Sub
 
-    ''' <summary>
-    ''' Runs the Startup handler with the given command line and returns the texts of the message boxes it shows.
-    ''' START_UP_FAIL is followed by End, which would end the tests' process: that box is broken off by an
-    ''' exception from its message loop instead of being answered, so End is not reached and Startup's own
-    ''' Catch reports the exception (that second box is answered).
-    ''' </summary>
-    Private Shared Function Startup(ParamArray args As String()) As List(Of String)
-        Dim app As P_Editor.My.MyApplication = P_Editor.My.MyProject.Application
-        app.SplashScreen = New LogoForm
-        GetType(ConsoleApplicationBase).GetProperty("InternalCommandLine", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(app, New ObjectModel.ReadOnlyCollection(Of String)(args))
-        Dim texts As New List(Of String)
-        Dim tick As EventHandler = Sub()
-                                       For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                           If f.GetType().Name <> "MessageBoxForm" OrElse Not f.Visible Then Continue For
-                                           Dim s As String = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
-                                           If texts.Contains(s) Then Continue For
-                                           texts.Add(s)
-                                           If s = MsgStrAdjustment(rm.GetString("START_UP_FAIL")) Then Throw New OperationCanceledException("End")
-                                           f.DialogResult = DialogResult.OK
-                                       Next
-                                   End Sub
-        ' The timer whose tick throws stops there; the other one answers what follows.
-        Dim timers As Timer() = {New Timer With {.Interval = 20}, New Timer With {.Interval = 20}}
-        For Each t As Timer In timers
-            AddHandler t.Tick, tick
-            t.Start()
-        Next
-        Try
-            CallPrivate(app, "MyApplication_Startup", app, New StartupEventArgs(app.CommandLineArgs))
-        Finally
-            For Each t As Timer In timers
-                t.Dispose()
-            Next
-        End Try
-        Return texts
-    End Function
-
-    ''' <summary>Starts as the program does, with PGEDIT = 1, from the program data a new process has.</summary>
+    ''' <summary>Runs the Startup handler as the program starts (PGEDIT = 1, the given command line, the program data of a new process).</summary>
     Private Shared Sub Started(ParamArray args As String())
         g_PgmData1 = New g_StruPgmData : g_PgmData2 = New g_StruPgmData : g_PgmData3 = New g_StruPgmData
         Registry.CurrentUser.CreateSubKey(RegKey).SetValue("PGEDIT", 1)
-        Assert.Empty(Startup(args))
+        Dim app As P_Editor.My.MyApplication = P_Editor.My.MyProject.Application
+        app.SplashScreen = New LogoForm
+        GetType(ConsoleApplicationBase).GetProperty("InternalCommandLine", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(app, New ObjectModel.ReadOnlyCollection(Of String)(args))
+        Assert.Empty(Answering(DialogResult.OK, Sub() CallPrivate(app, "MyApplication_Startup", app, New StartupEventArgs(app.CommandLineArgs))))
     End Sub
 
+    ''' <summary>
+    ''' Without PGEDIT = 1 as a DWORD, Startup shows START_UP_FAIL and then ends the process (End), so here the program
+    ''' runs as its own process, as a user starts it (with Language=1); Mono's trace of MessageBox.Show tells what it
+    ''' shows, and the process is ended after that (or after a minute if nothing shows).
+    ''' </summary>
     <Theory>
     <InlineData(Nothing)>
     <InlineData(0)>
     <InlineData("1")>
-    Public Sub Startup_WithoutPGEDIT1AsADword_ShowsStartUpFail(ByVal value As Object)
+    Public Sub Start_WithoutPGEDIT1AsADword_ShowsStartUpFail(ByVal value As Object)
         Run(Sub()
                 Keeping(Sub()
-                            If value IsNot Nothing Then Registry.CurrentUser.CreateSubKey(RegKey).SetValue("PGEDIT", value)
-                            Assert.Equal({MsgStrAdjustment(rm.GetString("START_UP_FAIL")), "End"}, Startup("P-man"))
+                            IO.File.WriteAllText(IO.Path.Combine(InitFolder(), "P-Editor.ini"), "[LanguageInf]" & vbLf & "Language=1" & vbLf)
+                            If value IsNot Nothing Then
+                                Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(RegKey)
+                                    key.SetValue("PGEDIT", value)
+                                End Using
+                            End If
+                            Dim psi As New ProcessStartInfo("mono", """" & IO.Path.Combine(Application.StartupPath, "P-Editor.exe") & """") With {
+                                .UseShellExecute = False, .RedirectStandardOutput = True}
+                            psi.EnvironmentVariables("MONO_ENV_OPTIONS") = "--trace=M:System.Windows.Forms.MessageBox:Show"
+                            Dim shown As String
+                            Using p As Process = Process.Start(psi)
+                                Task.Delay(60000).ContinueWith(Sub() If Not p.HasExited Then p.Kill())
+                                Do
+                                    shown = p.StandardOutput.ReadLine()
+                                Loop Until shown Is Nothing OrElse shown.Contains("ENTER:")
+                                If Not p.HasExited Then p.Kill()
+                            End Using
+                            Dim en As New Resources.ResourceManager("P_Editor.P-Editor_en", GetType(FrmStart).Assembly)
+                            Assert.Contains(":" & MsgStrAdjustment(en.GetString("START_UP_FAIL")) & "], [STRING:", shown)
+                            Assert.Contains(":" & en.GetString("TAITL") & "], ", shown)
                         End Sub)
             End Sub)
     End Sub
@@ -146,6 +135,7 @@ Public Class PEditorStartTests
             End Sub)
     End Sub
 
+    ''' <summary>A wrong file chosen first after the start: one read-error message, and the navigator again.</summary>
     <Theory>
     <InlineData("size", "T_READ_ERR1")>
     <InlineData("version", "T_READ_ERR2")>
