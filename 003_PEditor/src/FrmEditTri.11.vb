@@ -816,6 +816,39 @@ Partial Public Class FrmEditTri
         End Try
     End Sub
 
+    Private Sub TSM_List_CopyIns_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSM_List_CopyIns.Click
+        'ｺﾋﾟｰした行を挿入
+        Try
+            Dim p As Integer = CType(TSM_List_Clera.Owner.Tag, Integer)
+            Dim i As Integer, j As Integer
+
+            ' As the insert: data in step 99 blocks it, and steps p to 98 move down by one.
+            For j = 1 To 28
+                If g_PgmData3.str_Data(99, j) <> "" Then
+                    MessageBox.Show(MsgStrAdjustment(rm.getString("ADD_MAX")), rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+                    Exit Sub
+                End If
+            Next
+            For i = 98 To p Step -1
+                For j = 1 To 28
+                    g_PgmData3.str_Data(i + 1, j) = g_PgmData3.str_Data(i, j)
+                Next
+            Next
+
+            ' The freed step takes the copied columns.
+            For j = 1 To 28
+                g_PgmData3.str_Data(p, j) = str_CopyData(j)
+            Next
+
+            '更新
+            ListMove(VSB_List.Value)
+            SetBleChagePrg(True)
+
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        End Try
+    End Sub
+
 #End Region
 
 End Class

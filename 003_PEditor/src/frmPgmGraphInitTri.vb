@@ -431,7 +431,7 @@ Public Class frmPgmGraphInitTri
         End Try
     End Sub
 
-    Private Sub NUD_PressMin_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub NUD_PressMin_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NUD_PressMin.ValueChanged
         Try
             If g_BleNUDChanged = True Then
                 g_BleNUDChanged = False
@@ -444,7 +444,7 @@ Public Class frmPgmGraphInitTri
     End Sub
 
 
-    Private Sub NUD_PressMax_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub NUD_PressMax_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NUD_PressMax.ValueChanged
         Try
             If g_BleNUDChanged = True Then
                 g_BleNUDChanged = False
