@@ -198,13 +198,13 @@ Partial Module Mdl_GraphEditTri
                             .bleIncl = -1
                             .bleNot = True
                         ElseIf intG = 1 AndAlso g_PrgInit.PrgInit.lngHumi = 1 AndAlso g_GD(0).GDI(g_GD(0).intCnt).bleNot Then
-                            .bleIncl = CInt(Not (g_PgmData3.str_Data(intS, intG + 11) = rm.getString("ON_F")))
+                            .bleIncl = CInt(Not (g_PgmData3.str_Data(intS, If(intG = 0, 11, intG + 12)) = rm.getString("ON_F")))
                             .bleNot = True
                         Else
-                            ' bleIncl is -1 only when the column (11, 12 or 13) holds the OFF
+                            ' bleIncl is -1 only when the slope column (11, 13 or 14) holds the OFF
                             ' text, otherwise 0. The point is not set when its data column is
                             ' empty or holds the NAS text.
-                            .bleIncl = CInt(Not (g_PgmData3.str_Data(intS, intG + 11) <> rm.getString("OFF_F")))
+                            .bleIncl = CInt(Not (g_PgmData3.str_Data(intS, If(intG = 0, 11, intG + 12)) <> rm.getString("OFF_F")))
                             .bleNot = CBool((g_PgmData3.str_Data(intS, intG + 1) = rm.getstring("NAS")) Or (g_PgmData3.str_Data(intS, intG + 1) = ""))
                         End If
 

@@ -443,7 +443,7 @@ Partial Public Class FrmEditTri
     End Function
 
     'ｽｸﾛｰﾙ秒数入力中マウスアップされたら秒数を更新する
-    Private Sub NumericUpDown_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub NumericUpDown_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles NUD_Count1.Leave, NUD_Count1F.Leave, NUD_Count1T.Leave, NUD_Count2.Leave, NUD_Count2F.Leave, NUD_Count2T.Leave
         Try
             'データ取りだし
             Dim obj As System.Windows.Forms.NumericUpDown = DirectCast(sender, System.Windows.Forms.NumericUpDown)

@@ -160,6 +160,8 @@ Public Class FrmEditTriTests
         Run(Sub()
                 Dim frm As FrmEditTri = OpenTri()
                 Try
+                    Dim slopes = Function() {g_PgmData3.str_Data(1, enmPGDATA.TempK), g_PgmData3.str_Data(1, enmPGDATA.HumiK), g_PgmData3.str_Data(2, enmPGDATA.HumiK)}
+                    Dim before = slopes()
                     Dim texts = Answering(DialogResult.OK, Sub() Meeting(Of frmPgmGraphInitTri)(Sub(f) f.OK_Button.PerformClick(), Sub() frm.cmd_Graph.PerformClick()))
                     Assert.Empty(texts)
                     Assert.True(frm.grb_GraphEdit.Visible)
@@ -168,6 +170,7 @@ Public Class FrmEditTriTests
                     Assert.Empty(texts)
                     Assert.False(frm.grb_GraphEdit.Visible)
                     Assert.True(frm.grb_List.Enabled)
+                    Assert.Equal(before, slopes())
                 Finally
                     frm.Hide()
                 End Try
