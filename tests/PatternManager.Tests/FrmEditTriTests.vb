@@ -6,22 +6,49 @@ Imports P_Editor.EditTri
 ''' <summary>The Tri editor, FrmEditTri: a Tri program opened from the navigator, its handlers and its jobs.</summary>
 Public Class FrmEditTriTests
 
-    Shared hooked As Boolean
     Public Sub New()
         ' Behind the editor's registry gate, as a user who may start it.
         Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\FENBENOR\P-Editor").SetValue("PGEDIT", 1, Microsoft.Win32.RegistryValueKind.DWord)
-        If Not hooked Then hooked = True : AddHandler AppDomain.CurrentDomain.FirstChanceException, Sub(s, e) IO.File.AppendAllText("/tmp/T7/fce.log", "----" & vbLf & e.Exception.ToString() & vbLf & Environment.StackTrace & vbLf)
     End Sub
 
-    ''' <summary>Opens a two-step Tri program from the navigator into the editor, FrmInit answered by Cancel.</summary>
+    ''' <summary>Opens a two-step Tri program (25.0 for 10 min, 80.0 for 90 min) from the navigator, FrmInit cancelled.</summary>
     Private Shared Function OpenTri(Optional ByVal name As String = "tri.pgm") As FrmEditTri
-        Dim file As String = WriteProgram(enmPGDATA_TYPE.Tri, name)
-        Assert.Equal(enmPGDATA_TYPE.Tri, OpenProgram(file))
+        Assert.Equal(enmPGDATA_TYPE.Tri, OpenProgram(WriteProgram(enmPGDATA_TYPE.Tri, name)))
         Return P_Editor.My.MyProject.Forms.FrmEditTri
     End Function
 
+    ''' <summary>Runs body on an opened Tri program and hides the editor after it.</summary>
+    Private Shared Sub WithTri(ByVal body As Action(Of FrmEditTri), Optional ByVal name As String = "tri.pgm")
+        Run(Sub()
+                Dim frm As FrmEditTri = OpenTri(name)
+                Try
+                    body(frm)
+                Finally
+                    P_Editor.My.MyProject.Forms.FrmEditTri.Hide()
+                End Try
+            End Sub)
+    End Sub
+
+    ''' <summary>Runs body and puts INIT\P-Editor.ini and the settings read from it back afterwards.</summary>
+    Private Shared Sub KeepingSettings(ByVal body As Action)
+        Dim ini As String = IO.Path.Combine(InitFolder(), "P-Editor.ini")
+        Dim saved As Byte() = If(IO.File.Exists(ini), IO.File.ReadAllBytes(ini), Nothing)
+        Try
+            body()
+        Finally
+            If saved Is Nothing Then IO.File.Delete(ini) Else IO.File.WriteAllBytes(ini, saved)
+            g_PrgInit = New InitFile(ini)
+            g_PrgInit.SetLanguage()
+        End Try
+    End Sub
+
+    ''' <summary>One of the rows' controls that MakeList builds (a private control array).</summary>
     Private Shared Function Row(Of T As Control)(ByVal frm As FrmEditTri, ByVal field As String, ByVal i As Integer) As T
         Return CType(CType(frm.GetType().GetField(field, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm), Control())(i), T)
+    End Function
+
+    Private Shared Function Cells(ByVal frm As FrmEditTri, ByVal field As String) As String()
+        Return Enumerable.Range(0, 3).Select(Function(i) Row(Of Control)(frm, field, i).Text).ToArray()
     End Function
 
     ''' <summary>Types text into a list cell as a user does: a key, the text, then focus leaves.</summary>
@@ -31,171 +58,33 @@ Public Class FrmEditTriTests
         CallPrivate(cell, "OnLeave", EventArgs.Empty)
     End Sub
 
-    Private Shared Function Cells(ByVal frm As FrmEditTri, ByVal field As String) As String()
-        Return CType(frm.GetType().GetField(field, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm), Control()).Select(Function(c) c.Text).ToArray()
-    End Function
-
-    <Fact>
-    Public Sub Open_RowsHoldTheSteps()
-        Run(Sub()
-                Dim frm As FrmEditTri = OpenTri()
-                Try
-                    Assert.True(frm.Visible)
-                    Assert.Equal({"1", "2", "3"}, Cells(frm, "cmd_Step").Take(3))
-                    Assert.Equal({"25.0", "80.0", ""}, Cells(frm, "txt_Temp").Take(3))
-                    Assert.Equal({"0000", "0001", ""}, Cells(frm, "txt_TimeH").Take(3))
-                    Assert.Equal({"10", "30", ""}, Cells(frm, "txt_TimeM").Take(3))
-                Finally
-                    frm.Hide()
-                End Try
-            End Sub)
+    ''' <summary>Right-clicks step row i and picks item from the row menu.</summary>
+    Private Shared Sub RowMenu(ByVal frm As FrmEditTri, ByVal i As Integer, ByVal item As ToolStripMenuItem)
+        Dim b As Button = Row(Of Button)(frm, "cmd_Step", i)
+        Dim at As Point = b.PointToScreen(New Point(2, 2))
+        Assert.Empty(Answering(DialogResult.OK, Sub()
+                                                     CallPrivate(b, "WndProc", Message.Create(b.Handle, &H7B, b.Handle, New IntPtr(at.X Or (at.Y << 16))))
+                                                     item.PerformClick()
+                                                     frm.CMS_List.Close()
+                                                 End Sub))
     End Sub
 
-    <Fact>
-    Public Sub EditStep_ClampsStoresSumsAndMarksChanged()
-        Run(Sub()
-                Dim frm As FrmEditTri = OpenTri()
-                Try
-                    Assert.False(frm.GetBleChagePrg())
-                    Type(Row(Of TextBox)(frm, "txt_Temp", 0), "999")
-                    Assert.Equal(CSng(g_PrgInit.PrgInit.lngTempMax).ToString("0.0"), g_PgmData3.str_Data(1, enmPGDATA.Temp))
-                    Type(Row(Of TextBox)(frm, "txt_TimeM", 1), "45")
-                    Assert.Equal("0001:45:00", g_PgmData3.str_Data(2, enmPGDATA.Time))
-                    Assert.StartsWith("1 ", frm.txt_SumTime.Text)
-                    Assert.Contains("55", frm.txt_SumTime.Text)
-                    Assert.True(frm.GetBleChagePrg())
-                Finally
-                    frm.Hide()
-                End Try
-            End Sub)
+    ''' <summary>Opens the graph view (its axes dialog confirmed).</summary>
+    Private Shared Sub OpenGraph(ByVal frm As FrmEditTri)
+        Assert.Empty(Answering(DialogResult.OK, Sub() Meeting(Of frmPgmGraphInitTri)(Sub(f) f.OK_Button.PerformClick(), AddressOf frm.cmd_Graph.PerformClick)))
     End Sub
 
-    <Fact>
-    Public Sub ListMenu_CopyInsertDeleteClearPaste()
-        Run(Sub()
-                Dim frm As FrmEditTri = OpenTri()
-                Try
-                    Dim menu As ContextMenuStrip = frm.CMS_List
-                    Dim onStep = Sub(i As Integer, item As ToolStripMenuItem)
-                                     Dim t = Answering(DialogResult.OK, Sub()
-                                                                            Dim b As Button = Row(Of Button)(frm, "cmd_Step", i)
-                                                                            Dim at As Point = b.PointToScreen(New Point(2, 2))
-                                                                            CallPrivate(b, "WndProc", Message.Create(b.Handle, &H7B, b.Handle, New IntPtr(at.X Or (at.Y << 16))))
-                                                                            item.PerformClick()
-                                                                            menu.Close()
-                                                                        End Sub)
-                                     Assert.Empty(t)
-                                 End Sub
-                    onStep(1, frm.TSM_List_Copy)
-                    onStep(0, frm.TSM_List_CopyIns)
-                    Assert.Equal({"80.0", "25.0", "80.0"}, Cells(frm, "txt_Temp").Take(3))
-                    onStep(0, frm.TSM_List_Del)
-                    Assert.Equal({"25.0", "80.0", ""}, Cells(frm, "txt_Temp").Take(3))
-                    onStep(0, frm.TSM_List_Add)
-                    Assert.Equal({"", "25.0", "80.0"}, Cells(frm, "txt_Temp").Take(3))
-                    onStep(0, frm.TSM_List_Pase)
-                    onStep(1, frm.TSM_List_Clera)
-                    Assert.Equal({"80.0", "", "80.0"}, Cells(frm, "txt_Temp").Take(3))
-                Finally
-                    frm.Hide()
-                End Try
-            End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub Save_WritesWhatReopens()
-        Run(Sub()
-                Dim frm As FrmEditTri = OpenTri("trisave.pgm")
-                Dim file As String = g_PgmData3.strPgmNameFull
-                Try
-                    frm.txt_PrgName.Text = "TRI 1"
-                    frm.txt_PrgMemo.Text = "memo"
-                    Type(Row(Of TextBox)(frm, "txt_Temp", 1), "60")
-                    frm.cmb_Exit_Syori.SelectedIndex = 1
-                    Dim texts = Answering(DialogResult.OK, Sub() frm.cmd_Save.PerformClick())
-                    Assert.Empty(texts)
-                    Assert.False(frm.GetBleChagePrg())
-                Finally
-                    frm.Hide()
-                End Try
-                frm = OpenTri("trisave.pgm".Replace("save", "x"))
-                frm.Hide()
-                OpenProgram(file)
-                frm = P_Editor.My.MyProject.Forms.FrmEditTri
-                Try
-                    Assert.Equal("TRI 1", frm.txt_PrgName.Text)
-                    Assert.Equal("memo", frm.txt_PrgMemo.Text)
-                    Assert.Equal(1, frm.cmb_Exit_Syori.SelectedIndex)
-                    Assert.Equal({"25.0", "60.0", ""}, Cells(frm, "txt_Temp").Take(3))
-                Finally
-                    frm.Hide()
-                End Try
-            End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub SaveAs_PgmAndJson()
-        Run(Sub()
-                Dim frm As FrmEditTri = OpenTri("trisaveas.pgm")
-                Try
-                    frm.txt_PrgName.Text = "TRI 2"
-                    If g_Json Is Nothing Then g_Json = New clsJson() ' as the program's Startup makes it
-                    Dim pgm As String = Scratch("trias.pgm"), json As String = Scratch("trias.json")
-                    Dim texts = Answering(DialogResult.OK, Sub() Choosing({pgm}, Sub() frm.tsmFile_Save.PerformClick()))
-                    Assert.Empty(texts)
-                    Assert.Equal(pgm, g_PgmData3.strPgmNameFull)
-                    Assert.Equal(gc_lngPGFileSize, New IO.FileInfo(pgm).Length)
-                    texts = Answering(DialogResult.OK, Sub() Choosing({json}, Sub() frm.tsmFile_Save.PerformClick()))
-                    Assert.Empty(texts)
-                    Assert.Equal(pgm, g_PgmData3.strPgmNameFull)
-                    Assert.Contains("TRI 2", IO.File.ReadAllText(json))
-                Finally
-                    frm.Hide()
-                End Try
-            End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub Graph_OpensAndReturns()
-        Run(Sub()
-                Dim frm As FrmEditTri = OpenTri()
-                Try
-                    Dim slopes = Function() {g_PgmData3.str_Data(1, enmPGDATA.TempK), g_PgmData3.str_Data(1, enmPGDATA.HumiK), g_PgmData3.str_Data(2, enmPGDATA.HumiK)}
-                    Dim before = slopes()
-                    Dim texts = Answering(DialogResult.OK, Sub() Meeting(Of frmPgmGraphInitTri)(Sub(f) f.OK_Button.PerformClick(), Sub() frm.cmd_Graph.PerformClick()))
-                    Assert.Empty(texts)
-                    Assert.True(frm.grb_GraphEdit.Visible)
-                    Assert.False(frm.grb_List.Enabled)
-                    texts = Answering(DialogResult.OK, Sub() frm.cmd_Ok.PerformClick())
-                    Assert.Empty(texts)
-                    Assert.False(frm.grb_GraphEdit.Visible)
-                    Assert.True(frm.grb_List.Enabled)
-                    Assert.Equal(before, slopes())
-                Finally
-                    frm.Hide()
-                End Try
-            End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub Print_DrawsPages()
-        Run(Sub()
-                Dim frm As FrmEditTri = OpenTri()
-                Try
-                    Dim texts = Answering(DialogResult.OK, Sub() frm.Cmd_Print.PerformClick())
-                    ' The print dialog finds no printer here; the pages are drawn without it.
-                    Assert.Single(texts)
-                    Dim pages = PrintPages(frm.PrintDocument1)
-                    Assert.Equal(3, pages.Count)
-                Finally
-                    frm.Hide()
-                End Try
-            End Sub)
+    ''' <summary>Clicks the graph at a time (s) and temperature, in the mode of graph button mode.</summary>
+    Private Shared Sub ClickGraph(ByVal frm As FrmEditTri, ByVal mode As Integer, ByVal time As Single, ByVal temp As Single)
+        Row(Of Button)(frm, "Cmd_GS", mode).PerformClick()
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, CInt(Mdl_GraphEditTri.GetGraphTime(time)), Mdl_GraphEditTri.GetGraphData(temp, 0), 0)
+        CallPrivate(frm.Pic_GE, "OnMouseDown", e)
+        CallPrivate(frm.Pic_GE, "OnMouseUp", e)
     End Sub
 
     ''' <summary>
     ''' Raises the document's PrintPage for each page on an A4 landscape bitmap at 100 dpi, as a print
-    ''' controller would: Mono's printing needs an installed printer, and there is none here.
+    ''' controller would: Mono prints only to an installed printer, and there is none here.
     ''' </summary>
     Private Shared Function PrintPages(ByVal doc As Printing.PrintDocument) As List(Of Bitmap)
         Dim pages As New List(Of Bitmap)
@@ -209,4 +98,300 @@ Public Class FrmEditTriTests
         Loop While e.HasMorePages AndAlso pages.Count < 20
         Return pages
     End Function
+
+    ' ---- issue 6: the editor opens laid out, and the handlers written for it ----
+
+    <Fact>
+    Public Sub Open_RowsHoldTheSteps()
+        WithTri(Sub(frm)
+                    Assert.True(frm.Visible)
+                    Assert.Equal(New Size(960, 720), frm.Size)
+                    Assert.Equal({"1", "2", "3"}, Cells(frm, "cmd_Step"))
+                    Assert.Equal({"25.0", "80.0", ""}, Cells(frm, "txt_Temp"))
+                    Assert.Equal({"50", "85", ""}, Cells(frm, "txt_Humi"))
+                    Assert.Equal({"0000", "0001", ""}, Cells(frm, "txt_TimeH"))
+                    Assert.Equal({"10", "30", ""}, Cells(frm, "txt_TimeM"))
+                    Assert.False(frm.TSM_Language_J.Enabled)
+                    Assert.Equal(rm.getString("PG_LIST"), frm.grb_List.Text)
+                    ' Resize: the graph bitmaps keep their size, so the form goes back to it.
+                    frm.Size = New Size(700, 500)
+                    Assert.Equal(New Size(960, 720), frm.Size)
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PanelHandlers_StoreStartCounterEndAndMarkChanged()
+        WithTri(Sub(frm)
+                    frm.cmb_StartTemp.SelectedIndex = 2
+                    frm.cmb_StartHumi.SelectedIndex = 2
+                    Assert.True(frm.NUD_StartTemp.Enabled AndAlso frm.NUD_StartHumi.Enabled)
+                    Assert.Equal({2L, 2L}, {g_PgmData3.DataIdxInf.lngStartInfTemp, g_PgmData3.DataIdxInf.lngStartInfHumi})
+                    frm.cmb_Count1.SelectedIndex = 0
+                    frm.NUD_Count1.Value = 3
+                    frm.NUD_Count1T.Value = 2
+                    frm.NUD_Count1F.Value = 2
+                    With g_PgmData3.DataIdxInf.Count(0)
+                        Assert.Equal({0L, 3L, 2L, 2L}, {.lngCountSet, .lngCount, .lngFrom, .lngTo})
+                    End With
+                    ' Step 2 (90 min) runs four times: 10 + 4 * 90 minutes.
+                    Assert.StartsWith("6 ", frm.txt_SumTime.Text)
+                    ' From above To pulls To up with it.
+                    frm.NUD_Count1F.Value = 1 : frm.NUD_Count1T.Value = 1 : frm.NUD_Count1F.Value = 2
+                    Assert.Equal(2D, frm.NUD_Count1T.Value)
+                    frm.cmb_Exit_Syori.SelectedIndex = 3
+                    Assert.True(frm.NUD_PGMNo.Enabled)
+                    Assert.Equal(256L, CLng(g_PgmData3.DataIdxInf.lngExit))
+                    frm.SetBleChagePrg(False)
+                    frm.NUD_WarnTempMax.Value = 70
+                    CallPrivate(frm.NUD_WarnTempMax, "OnLeave", EventArgs.Empty)
+                    Assert.Equal(70D, frm.NUD_WarnTempMax.Value)
+                    Assert.True(frm.GetBleChagePrg())
+                End Sub)
+    End Sub
+
+    ' ---- issue 7 jobs ----
+
+    <Fact>
+    Public Sub EditStep_ClampsStoresSumsAndMarksChanged()
+        WithTri(Sub(frm)
+                    Assert.False(frm.GetBleChagePrg())
+                    ' Out of range: the settings' upper limit is taken.
+                    Type(Row(Of TextBox)(frm, "txt_Temp", 0), "999")
+                    Assert.Equal(CSng(g_PrgInit.PrgInit.lngTempMax).ToString("0.0"), g_PgmData3.str_Data(1, enmPGDATA.Temp))
+                    Type(Row(Of TextBox)(frm, "txt_TimeM", 1), "45")
+                    Assert.Equal("0001:45:00", g_PgmData3.str_Data(2, enmPGDATA.Time))
+                    Assert.StartsWith("1 ", frm.txt_SumTime.Text)
+                    Assert.Contains("55", frm.txt_SumTime.Text)
+                    Assert.True(frm.GetBleChagePrg())
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RowMenu_CopyInsertDeleteAddPasteClear()
+        WithTri(Sub(frm)
+                    RowMenu(frm, 1, frm.TSM_List_Copy)
+                    RowMenu(frm, 0, frm.TSM_List_CopyIns)
+                    Assert.Equal({"80.0", "25.0", "80.0"}, Cells(frm, "txt_Temp"))
+                    RowMenu(frm, 0, frm.TSM_List_Del)
+                    Assert.Equal({"25.0", "80.0", ""}, Cells(frm, "txt_Temp"))
+                    RowMenu(frm, 0, frm.TSM_List_Add)
+                    Assert.Equal({"", "25.0", "80.0"}, Cells(frm, "txt_Temp"))
+                    RowMenu(frm, 0, frm.TSM_List_Pase)
+                    RowMenu(frm, 1, frm.TSM_List_Clera)
+                    Assert.Equal({"80.0", "", "80.0"}, Cells(frm, "txt_Temp"))
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Save_PanelAndStepsReopen()
+        Dim file As String = Nothing
+        WithTri(Sub(frm)
+                    file = g_PgmData3.strPgmNameFull
+                    frm.txt_PrgName.Text = "TRI 1"
+                    frm.txt_PrgMemo.Text = "memo"
+                    Type(Row(Of TextBox)(frm, "txt_Temp", 1), "60")
+                    frm.cmb_Exit_Syori.SelectedIndex = 1
+                    frm.cmb_StartTemp.SelectedIndex = 2
+                    frm.NUD_StartTemp.Value = 30
+                    Assert.Empty(Answering(DialogResult.OK, AddressOf frm.cmd_Save.PerformClick))
+                    Assert.False(frm.GetBleChagePrg())
+                End Sub, "trisave.pgm")
+        Run(Sub()
+                OpenProgram(file)
+                Dim frm As FrmEditTri = P_Editor.My.MyProject.Forms.FrmEditTri
+                Try
+                    Assert.Equal({"TRI 1", "memo", "30.0"}, {frm.txt_PrgName.Text, frm.txt_PrgMemo.Text, frm.NUD_StartTemp.Text})
+                    Assert.Equal({1, 2}, {frm.cmb_Exit_Syori.SelectedIndex, frm.cmb_StartTemp.SelectedIndex})
+                    Assert.Equal({"25.0", "60.0", ""}, Cells(frm, "txt_Temp"))
+                Finally
+                    frm.Hide()
+                End Try
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SaveCheck_RejectsWhatTheRulesForbid()
+        WithTri(Sub(frm)
+                    Dim before As Date = IO.File.GetLastWriteTime(g_PgmData3.strPgmNameFull)
+                    Dim save = Function() Answering(DialogResult.OK, AddressOf frm.cmd_Save.PerformClick).Single()
+                    ' No name, or one with a character a chamber cannot show.
+                    Assert.Equal(MsgStrAdjustment(rm.getString("T_NAME_ERR")), save())
+                    frm.txt_PrgName.Text = "TRI é"
+                    Assert.Equal(MsgStrAdjustment(rm.getString("T_NAME_ERR")), save())
+                    ' A step above the enabled warning limit, which narrows the settings' range.
+                    frm.txt_PrgName.Text = "TRI"
+                    g_PgmData3.HedDBInf.blnWarnMax(0) = True
+                    frm.NUD_WarnTempMax.Value = 50
+                    Assert.StartsWith(MsgStrAdjustment(rm.getString("T_STEP_TEMP_ERR")), save())
+                    Assert.Equal(before, IO.File.GetLastWriteTime(g_PgmData3.strPgmNameFull))
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Save_ProfileOnlyAsksFirst()
+        KeepingSettings(Sub()
+                            WithTri(Sub(frm)
+                                        frm.txt_PrgName.Text = "TRI"
+                                        g_PrgInit.PrgInit.lngPrgDataType = 1
+                                        Dim before As Date = IO.File.GetLastWriteTime(g_PgmData3.strPgmNameFull)
+                                        Assert.Equal({rm.getString("T_SET_PROFILE")}, Answering(DialogResult.Cancel, AddressOf frm.cmd_Save.PerformClick))
+                                        Assert.Equal(before, IO.File.GetLastWriteTime(g_PgmData3.strPgmNameFull))
+                                        Assert.True(frm.tsmFile_Update.Enabled)
+                                    End Sub)
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SaveAs_WritesThePgmAndExportsJson()
+        WithTri(Sub(frm)
+                    If g_Json Is Nothing Then g_Json = New clsJson() ' as the program's Startup makes it
+                    frm.txt_PrgName.Text = "TRI 2"
+                    Dim pgm As String = Scratch("trias.pgm"), json As String = Scratch("trias.json")
+                    Assert.Empty(Answering(DialogResult.OK, Sub() Choosing({pgm}, AddressOf frm.tsmFile_Save.PerformClick)))
+                    Assert.Equal(pgm, g_PgmData3.strPgmNameFull)
+                    Assert.EndsWith("trias.pgm", frm.Text)
+                    Dim back As New g_StruPgmData
+                    PgmClser(back)
+                    Assert.Equal(enmPGREAD.Success, Load_Binnay_PRG(frm, pgm, back, True))
+                    Assert.StartsWith("TRI 2", back.DataIdxInf.strPgmName)
+                    ' A .json name exports and leaves the editor on its .pgm.
+                    Assert.Empty(Answering(DialogResult.OK, Sub() Choosing({json}, AddressOf frm.tsmFile_Save.PerformClick)))
+                    Assert.True(IO.File.Exists(json))
+                    Assert.Equal(pgm, g_PgmData3.strPgmNameFull)
+                End Sub, "trisaveas.pgm")
+    End Sub
+
+    <Fact>
+    Public Sub InitRefAndTimeSignal_DialogsApplyToTheProgram()
+        KeepingSettings(Sub()
+                            WithTri(Sub(frm)
+                                        ' Initial settings without humidity: the steps lose theirs.
+                                        Assert.Single(Answering(DialogResult.OK, Sub() Meeting(Of FrmInit)(Sub(f)
+                                                                                                               f.chk_Humi.Checked = False
+                                                                                                               f.cmd_Ok.PerformClick()
+                                                                                                           End Sub, AddressOf frm.TSM_Edit_Chang.PerformClick)))
+                                        Assert.Equal(0L, g_PrgInit.PrgInit.lngHumi)
+                                        Assert.Equal(rm.getString("NAS"), g_PgmData3.str_Data(1, enmPGDATA.Humi))
+                                        Assert.Equal({"", "", ""}, Cells(frm, "txt_Humi"))
+                                        ' The refrigerator of step 2, set by hand.
+                                        Meeting(Of FrmRefSet)(Sub(f)
+                                                                  f.opt_RefSet_Manu.Checked = True
+                                                                  f.OK_Button.PerformClick()
+                                                              End Sub, Sub() CallPrivate(Row(Of TextBox)(frm, "txt_Ref", 1), "OnDoubleClick", EventArgs.Empty))
+                                        Assert.NotEqual(rm.getString("AUTO_F"), g_PgmData3.str_Data(2, enmPGDATA.Ref))
+                                        ' Time signals of step 1, stored in columns 27 and 28.
+                                        Meeting(Of FrmTimeSig)(Sub(f) f.OK_Button.PerformClick(), Sub() CallPrivate(Row(Of TextBox)(frm, "txt_TSON", 0), "OnDoubleClick", EventArgs.Empty))
+                                        Assert.True(frm.GetBleChagePrg())
+                                    End Sub)
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Graph_RoundTripKeepsTheSlopes()
+        WithTri(Sub(frm)
+                    Dim slopes = Function() {g_PgmData3.str_Data(1, enmPGDATA.TempK), g_PgmData3.str_Data(1, enmPGDATA.HumiK), g_PgmData3.str_Data(2, enmPGDATA.HumiK)}
+                    Dim before = slopes()
+                    OpenGraph(frm)
+                    Assert.True(frm.grb_GraphEdit.Visible)
+                    Assert.False(frm.grb_List.Enabled)
+                    Assert.Empty(Answering(DialogResult.OK, AddressOf frm.cmd_Ok.PerformClick))
+                    Assert.False(frm.grb_GraphEdit.Visible)
+                    Assert.True(frm.grb_List.Enabled)
+                    Assert.Equal(before, slopes())
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Graph_AddedPointBecomesAStep()
+        WithTri(Sub(frm)
+                    OpenGraph(frm)
+                    ' Add mode, at 45 degrees 30 min into step 2 (10 to 100 min).
+                    ClickGraph(frm, 6, 600 + 1800, 45)
+                    Assert.Empty(Answering(DialogResult.OK, AddressOf frm.cmd_Ok.PerformClick))
+                    Assert.Equal({"25.0", "45.0", "80.0"}, Cells(frm, "txt_Temp"))
+                    Assert.Equal({"0000:30:00", "0001:00:00"}, {g_PgmData3.str_Data(2, enmPGDATA.Time), g_PgmData3.str_Data(3, enmPGDATA.Time)})
+                    Assert.True(frm.GetBleChagePrg())
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Graph_ChangeRateSetsTheStepTime_CancelAsksFirst()
+        WithTri(Sub(frm)
+                    ' Step 2 runs at a change rate (1 degree/min from 25 to 80: 55 min).
+                    Row(Of ComboBox)(frm, "cmb_Temp", 1).SelectedItem = rm.getString("ON_CR")
+                    Assert.Equal("0000:55:00", g_PgmData3.str_Data(2, enmPGDATA.Time))
+                    OpenGraph(frm)
+                    Meeting(Of frmPgmGraphRate)(Sub(f)
+                                                    f.RateUpDown.Value = 5
+                                                    f.OK_Button.PerformClick()
+                                                End Sub, Sub() ClickGraph(frm, 4, 600 + 3300, 80))
+                    Assert.Empty(Answering(DialogResult.OK, AddressOf frm.cmd_Ok.PerformClick))
+                    Assert.Equal({"5", "0000:11:00"}, {g_PgmData3.str_Data(2, enmPGDATA.CngRate), g_PgmData3.str_Data(2, enmPGDATA.Time)})
+                    ' An edit on the graph, then Back: asked, and Cancel stays on the graph.
+                    OpenGraph(frm)
+                    ClickGraph(frm, 6, 600 + 660 + 1800, 45)
+                    Assert.Equal({MsgStrAdjustment(rm.getString("T_GRAPH_DEL_Q"))}, Answering(DialogResult.Cancel, AddressOf frm.cmd_GECancel.PerformClick))
+                    Assert.True(frm.grb_GraphEdit.Visible)
+                    Assert.Single(Answering(DialogResult.OK, AddressOf frm.cmd_GECancel.PerformClick))
+                    Assert.Equal({"25.0", "80.0", ""}, Cells(frm, "txt_Temp"))
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Print_DrawsListSimulationAndGraphPages()
+        WithTri(Sub(frm)
+                    ' The print dialog finds no printer here; the pages are drawn without it.
+                    Assert.Single(Answering(DialogResult.OK, AddressOf frm.Cmd_Print.PerformClick))
+                    Assert.Equal(3, PrintPages(frm.PrintDocument1).Count)
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Language_SwitchesTheCaptionsAndReopens()
+        KeepingSettings(Sub()
+                            Dim file As String = Nothing
+                            Dim switch = Sub(item As Func(Of FrmEditTri, ToolStripMenuItem))
+                                             Dim frm As FrmEditTri = P_Editor.My.MyProject.Forms.FrmEditTri
+                                             Answering(DialogResult.OK, Sub() Choosing({file}, Sub() Meeting(Of FrmInit)(Sub(f) f.cmd_Cancel.PerformClick(), AddressOf item(frm).PerformClick)))
+                                         End Sub
+                            WithTri(Sub(frm)
+                                        file = g_PgmData3.strPgmNameFull
+                                        switch(Function(f) f.TSM_Language_E)
+                                        frm = P_Editor.My.MyProject.Forms.FrmEditTri
+                                        Assert.Equal({"Steps", "Start condition"}, {frm.grb_List.Text, frm.grb_Start.Text})
+                                        Assert.Equal({"25.0", "80.0", ""}, Cells(frm, "txt_Temp"))
+                                        Assert.Equal(enmLANG.English, CType(g_PrgInit.PrgInit.lngLang, enmLANG))
+                                        switch(Function(f) f.TSM_Language_J)
+                                        Assert.Equal(rm.getString("PG_LIST"), P_Editor.My.MyProject.Forms.FrmEditTri.grb_List.Text)
+                                        Assert.Equal(enmLANG.Japanese, CType(g_PrgInit.PrgInit.lngLang, enmLANG))
+                                    End Sub)
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Version_ShowsTheDialog()
+        WithTri(Sub(frm)
+                    Dim seen As String = Nothing
+                    Meeting(Of FrmVersion)(Sub(v)
+                                               seen = v.Text
+                                               v.Close()
+                                           End Sub, AddressOf frm.TSM_Help_Ver.PerformClick)
+                    Assert.False(String.IsNullOrEmpty(seen))
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingAndExit_EndTheProgram()
+        Run(Sub()
+                Dim frm As FrmEditTri = OpenTri()
+                P_Editor.My.MyProject.Forms.frm_FileNavi.Hide()
+                frm.Close()
+                Pump(100)
+                Assert.True(frm.IsDisposed)
+                frm = OpenTri()
+                frm.tsmFile_End.PerformClick()
+                Pump(100)
+                Assert.True(frm.IsDisposed)
+            End Sub)
+    End Sub
 End Class
