@@ -5,10 +5,15 @@ Imports P_Editor.EditTri
 
 ''' <summary>The Tri editor, FrmEditTri: a Tri program opened from the navigator, its handlers and its jobs.</summary>
 Public Class FrmEditTriTests
+    Implements IDisposable
 
     Public Sub New()
         ' Behind the editor's registry gate, as a user who may start it.
         Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\FENBENOR\P-Editor").SetValue("PGEDIT", 1, Microsoft.Win32.RegistryValueKind.DWord)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\FENBENOR\P-Editor", False)
     End Sub
 
     ''' <summary>Opens a two-step Tri program (25.0 for 10 min, 80.0 for 90 min) from the navigator, FrmInit cancelled.</summary>
@@ -163,6 +168,10 @@ Public Class FrmEditTriTests
                     Assert.StartsWith("1 ", frm.txt_SumTime.Text)
                     Assert.Contains("55", frm.txt_SumTime.Text)
                     Assert.True(frm.GetBleChagePrg())
+                    ' The scroll bar shows the last seven of the 99 steps.
+                    frm.VSB_List.Value = 93
+                    CallPrivate(frm.VSB_List, "OnScroll", New ScrollEventArgs(ScrollEventType.EndScroll, 93))
+                    Assert.Equal({"93", "94", "95"}, Cells(frm, "cmd_Step"))
                 End Sub)
     End Sub
 
@@ -218,6 +227,9 @@ Public Class FrmEditTriTests
                     Assert.Equal(MsgStrAdjustment(rm.getString("T_NAME_ERR")), save())
                     frm.txt_PrgName.Text = "TRI é"
                     Assert.Equal(MsgStrAdjustment(rm.getString("T_NAME_ERR")), save())
+                    frm.txt_PrgMemo.Text = New String("m"c, 64)
+                    Assert.Equal(MsgStrAdjustment(rm.getString("T_MEMO_ERR")), save())
+                    frm.txt_PrgMemo.Text = ""
                     ' A step above the enabled warning limit, which narrows the settings' range.
                     frm.txt_PrgName.Text = "TRI"
                     g_PgmData3.HedDBInf.blnWarnMax(0) = True
@@ -254,7 +266,7 @@ Public Class FrmEditTriTests
                     PgmClser(back)
                     Assert.Equal(enmPGREAD.Success, Load_Binnay_PRG(frm, pgm, back, True))
                     Assert.StartsWith("TRI 2", back.DataIdxInf.strPgmName)
-                    ' A .json name exports and leaves the editor on its .pgm.
+                    ' A .json name goes to clsJson's export and leaves the editor on its .pgm.
                     Assert.Empty(Answering(DialogResult.OK, Sub() Choosing({json}, AddressOf frm.tsmFile_Save.PerformClick)))
                     Assert.True(IO.File.Exists(json))
                     Assert.Equal(pgm, g_PgmData3.strPgmNameFull)
