@@ -652,7 +652,7 @@ Partial Module Mdl_GraphEditTri
         If intskNum <= 0 Then Exit Function   '先端の開始は削除できない
 
         SetUndo()
-        For intKind = enmKind.kindHumi To enmKind.kindTemp Step -1
+        For intKind = enmKind.kindPress To enmKind.kindTemp Step -1
             With g_GD(intKind)
                 Dim intCntA As Integer
                 For intCntA = intskNum To .intCnt - 1

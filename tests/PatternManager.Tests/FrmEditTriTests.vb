@@ -79,12 +79,12 @@ Public Class FrmEditTriTests
         Assert.Empty(Answering(DialogResult.OK, Sub() Meeting(Of frmPgmGraphInitTri)(Sub(f) f.OK_Button.PerformClick(), AddressOf frm.cmd_Graph.PerformClick)))
     End Sub
 
-    ''' <summary>Clicks the graph at a time (s) and temperature, in the mode of graph button mode.</summary>
-    Private Shared Sub ClickGraph(ByVal frm As FrmEditTri, ByVal mode As Integer, ByVal time As Single, ByVal temp As Single)
+    ''' <summary>Clicks the graph at a time (s) and temperature (released at toTime), in the mode of graph button mode.</summary>
+    Private Shared Sub ClickGraph(ByVal frm As FrmEditTri, ByVal mode As Integer, ByVal time As Single, ByVal temp As Single, Optional ByVal toTime As Single = -1)
         Row(Of Button)(frm, "Cmd_GS", mode).PerformClick()
-        Dim e As New MouseEventArgs(MouseButtons.Left, 1, CInt(Mdl_GraphEditTri.GetGraphTime(time)), Mdl_GraphEditTri.GetGraphData(temp, 0), 0)
-        CallPrivate(frm.Pic_GE, "OnMouseDown", e)
-        CallPrivate(frm.Pic_GE, "OnMouseUp", e)
+        Dim at = Function(t As Single) New MouseEventArgs(MouseButtons.Left, 1, CInt(Mdl_GraphEditTri.GetGraphTime(t)), Mdl_GraphEditTri.GetGraphData(temp, 0), 0)
+        CallPrivate(frm.Pic_GE, "OnMouseDown", at(time))
+        CallPrivate(frm.Pic_GE, "OnMouseUp", at(If(toTime < 0, time, toTime)))
     End Sub
 
     ''' <summary>
@@ -327,6 +327,26 @@ Public Class FrmEditTriTests
     End Sub
 
     <Fact>
+    Public Sub Graph_DeleteUndoAndTimeMove()
+        WithTri(Sub(frm)
+                    OpenGraph(frm)
+                    ClickGraph(frm, 7, 6000, 80)
+                    Assert.Equal(1, Mdl_GraphEditTri.g_GD(0).intCnt)
+                    Row(Of Button)(frm, "Cmd_GS", 9).PerformClick()
+                    Assert.Equal(2, Mdl_GraphEditTri.g_GD(0).intCnt)
+                    ' Step 1 dragged to end at 30 min; step 2 keeps its 90 min.
+                    ClickGraph(frm, 2, 600, 25, 1800)
+                    Assert.Empty(Answering(DialogResult.OK, AddressOf frm.cmd_Ok.PerformClick))
+                    Assert.Equal({"0000:30:00", "0001:30:00"}, {g_PgmData3.str_Data(1, enmPGDATA.Time), g_PgmData3.str_Data(2, enmPGDATA.Time)})
+                    ' A deleted step leaves the program.
+                    OpenGraph(frm)
+                    ClickGraph(frm, 7, 7200, 80)
+                    Assert.Empty(Answering(DialogResult.OK, AddressOf frm.cmd_Ok.PerformClick))
+                    Assert.Equal({"25.0", "", ""}, Cells(frm, "txt_Temp"))
+                End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Graph_ChangeRateSetsTheStepTime_CancelAsksFirst()
         WithTri(Sub(frm)
                     ' Step 2 runs at a change rate (1 degree/min from 25 to 80: 55 min).
@@ -352,9 +372,14 @@ Public Class FrmEditTriTests
     <Fact>
     Public Sub Print_DrawsListSimulationAndGraphPages()
         WithTri(Sub(frm)
+                    ' Step 2 repeated twice, so the simulation page unrolls it.
+                    frm.cmb_Count1.SelectedIndex = 0
+                    frm.NUD_Count1.Value = 2 : frm.NUD_Count1T.Value = 2 : frm.NUD_Count1F.Value = 2
                     ' The print dialog finds no printer here; the pages are drawn without it.
                     Assert.Single(Answering(DialogResult.OK, AddressOf frm.Cmd_Print.PerformClick))
-                    Assert.Equal(3, PrintPages(frm.PrintDocument1).Count)
+                    Dim pages As List(Of Bitmap) = Nothing
+                    Assert.Empty(Answering(DialogResult.OK, Sub() pages = PrintPages(frm.PrintDocument1)))
+                    Assert.Equal(3, pages.Count)
                 End Sub)
     End Sub
 
@@ -406,4 +431,5 @@ Public Class FrmEditTriTests
                 Assert.True(frm.IsDisposed)
             End Sub)
     End Sub
+
 End Class
