@@ -177,6 +177,7 @@ Partial Public Class FrmEditTri
                 Cmd_GS(enmMode.ModeIncl).Enabled = True
                 Cmd_GS(enmMode.ModeNot).Enabled = True '保留
                 Cmd_GS(enmMode.ModeRate).Enabled = True 'レート
+                Cmd_GS(enmMode.ModeInfo).Enabled = True '詳細
             Else    'データがなければ
                 ' With no data only Add can act, so any other active mode is cleared and its
                 ' button colour reset. Mode 0 means nothing is selected, so there is nothing to

@@ -314,12 +314,18 @@ Public Class FrmEditTriTests
     End Sub
 
     <Fact>
-    Public Sub Graph_AddedPointBecomesAStep()
+    Public Sub Graph_AddAndDetailsBecomeSteps()
         WithTri(Sub(frm)
                     OpenGraph(frm)
                     ' Add mode, at 45 degrees 30 min into step 2 (10 to 100 min).
                     ClickGraph(frm, 6, 600 + 1800, 45)
+                    ' Details of step 1: soak on.
+                    Meeting(Of frmPgmGraphInfoTri)(Sub(f)
+                                                       f.cmb_Soak.SelectedItem = rm.getString("ON_F")
+                                                       f.OK_Button.PerformClick()
+                                                   End Sub, Sub() ClickGraph(frm, 5, 600, 25))
                     Assert.Empty(Answering(DialogResult.OK, AddressOf frm.cmd_Ok.PerformClick))
+                    Assert.Equal(rm.getString("ON_F"), g_PgmData3.str_Data(1, enmPGDATA.Soak))
                     Assert.Equal({"25.0", "45.0", "80.0"}, Cells(frm, "txt_Temp"))
                     Assert.Equal({"0000:30:00", "0001:00:00"}, {g_PgmData3.str_Data(2, enmPGDATA.Time), g_PgmData3.str_Data(3, enmPGDATA.Time)})
                     Assert.True(frm.GetBleChagePrg())
