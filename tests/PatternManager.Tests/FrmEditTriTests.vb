@@ -116,7 +116,7 @@ Public Class FrmEditTriTests
                     Assert.Equal({"50", "85", ""}, Cells(frm, "txt_Humi"))
                     Assert.Equal({"0000", "0001", ""}, Cells(frm, "txt_TimeH"))
                     Assert.Equal({"10", "30", ""}, Cells(frm, "txt_TimeM"))
-                    Assert.False(frm.TSM_Language_J.Enabled)
+                    Assert.Equal(g_PrgInit.PrgInit.lngLang <> enmLANG.Japanese, frm.TSM_Language_J.Enabled)
                     Assert.Equal(rm.getString("PG_LIST"), frm.grb_List.Text)
                     ' Resize: the graph bitmaps keep their size, so the form goes back to it.
                     frm.Size = New Size(700, 500)
