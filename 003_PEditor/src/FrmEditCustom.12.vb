@@ -715,9 +715,9 @@ FOCUS:
                     ' value changed from 4 to 8388608
                     g_PgmData2.DataIdxInf.lngExit = 8388608
                     ' >>
-                Case 6      ''パターン連続
+                Case 5      ''パターン連続
                     g_PgmData2.DataIdxInf.lngExit = 8
-                ' Index 5, and -1 when nothing is selected, store the same code as index 0.
+                ' -1, when nothing is selected, stores the same code as index 0.
                 Case Else
                     g_PgmData2.DataIdxInf.lngExit = 1
             End Select

@@ -96,8 +96,8 @@ Partial Public Class FrmEditCustom
                             cmb_Exit_Syori.SelectedIndex = 4
                         Case 8
                             ' The list index depends on lngType: 0 selects PowOff, and any other
-                            ' type selects AtReturn.
-                            cmb_Exit_Syori.SelectedIndex = IIf(g_PrgInit.PrgInit.lngType = 0, enmPGDATA_EXIT.PowOff, enmPGDATA_EXIT.AtReturn)
+                            ' type selects AT_RETURN, the list's last item (5).
+                            cmb_Exit_Syori.SelectedIndex = IIf(g_PrgInit.PrgInit.lngType = 0, enmPGDATA_EXIT.PowOff, 5)
                         Case Else
                             cmb_Exit_Syori.SelectedIndex = 0
                             ' Unknown exit codes are written back into the loaded data as 1, so

@@ -987,9 +987,9 @@ Partial Public Class FrmEditCustom
                 End If
             End If
 
-            ' Exit choice 6 is allowed only when lngAtReturn is not 0.
+            ' Exit choice 5 is allowed only when lngAtReturn is not 0.
             If g_PrgInit.PrgInit.lngAtReturn = 0 Then
-                If cmb_Exit_Syori.SelectedIndex = 6 Then
+                If cmb_Exit_Syori.SelectedIndex = 5 Then
                     MessageBox.Show(MsgStrAdjustment(rm.getString("ERROR_ATRETURN")), rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
                     SaveCheck = False
                     Exit Function

@@ -495,7 +495,6 @@ Partial Class FrmEditCustom
         Me.NUD_StartTemp.Size = New System.Drawing.Size(64, 19)
         Me.NUD_StartTemp.Minimum = New Decimal(New Integer() {100, 0, 0, -2147483648})
         Me.NUD_StartTemp.Maximum = New Decimal(New Integer() {800, 0, 0, 0})
-        Me.NUD_StartTemp.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.lbl_StartHumi.Location = New System.Drawing.Point(6, 45)
         Me.lbl_StartHumi.Name = "lbl_StartHumi"
         Me.lbl_StartHumi.Size = New System.Drawing.Size(72, 16)
@@ -508,7 +507,6 @@ Partial Class FrmEditCustom
         Me.NUD_StartHumi.Size = New System.Drawing.Size(64, 19)
         Me.NUD_StartHumi.Minimum = New Decimal(New Integer() {0, 0, 0, 0})
         Me.NUD_StartHumi.Maximum = New Decimal(New Integer() {100, 0, 0, 0})
-        Me.NUD_StartHumi.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.lbl_StartPress.Location = New System.Drawing.Point(6, 69)
         Me.lbl_StartPress.Name = "lbl_StartPress"
         Me.lbl_StartPress.Size = New System.Drawing.Size(72, 16)
@@ -521,7 +519,6 @@ Partial Class FrmEditCustom
         Me.NUD_StartPress.Size = New System.Drawing.Size(64, 19)
         Me.NUD_StartPress.Minimum = New Decimal(New Integer() {0, 0, 0, 0})
         Me.NUD_StartPress.Maximum = New Decimal(New Integer() {110, 0, 0, 0})
-        Me.NUD_StartPress.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.lbl_StartWallTemp.Location = New System.Drawing.Point(6, 93)
         Me.lbl_StartWallTemp.Name = "lbl_StartWallTemp"
         Me.lbl_StartWallTemp.Size = New System.Drawing.Size(72, 16)
@@ -534,7 +531,6 @@ Partial Class FrmEditCustom
         Me.NUD_StartWallTemp.Size = New System.Drawing.Size(64, 19)
         Me.NUD_StartWallTemp.Minimum = New Decimal(New Integer() {100, 0, 0, -2147483648})
         Me.NUD_StartWallTemp.Maximum = New Decimal(New Integer() {800, 0, 0, 0})
-        Me.NUD_StartWallTemp.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'grb_Count
         '
@@ -567,7 +563,6 @@ Partial Class FrmEditCustom
         Me.NUD_Count1F.Name = "NUD_Count1F"
         Me.NUD_Count1F.Size = New System.Drawing.Size(45, 19)
         Me.NUD_Count1F.Maximum = New Decimal(New Integer() {99, 0, 0, 0})
-        Me.NUD_Count1F.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.Label12.Location = New System.Drawing.Point(227, 31)
         Me.Label12.Name = "Label12"
         Me.Label12.Size = New System.Drawing.Size(22, 16)
@@ -576,7 +571,6 @@ Partial Class FrmEditCustom
         Me.NUD_Count1T.Name = "NUD_Count1T"
         Me.NUD_Count1T.Size = New System.Drawing.Size(45, 19)
         Me.NUD_Count1T.Maximum = New Decimal(New Integer() {99, 0, 0, 0})
-        Me.NUD_Count1T.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.Label8.Location = New System.Drawing.Point(298, 31)
         Me.Label8.Name = "Label8"
         Me.Label8.Size = New System.Drawing.Size(60, 16)
@@ -584,7 +578,6 @@ Partial Class FrmEditCustom
         Me.NUD_Count1.Name = "NUD_Count1"
         Me.NUD_Count1.Size = New System.Drawing.Size(52, 19)
         Me.NUD_Count1.Maximum = New Decimal(New Integer() {999, 0, 0, 0})
-        Me.NUD_Count1.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.cmb_Count2.Location = New System.Drawing.Point(8, 68)
         Me.cmb_Count2.Name = "cmb_Count2"
         Me.cmb_Count2.Size = New System.Drawing.Size(56, 20)
@@ -596,7 +589,6 @@ Partial Class FrmEditCustom
         Me.NUD_Count2F.Name = "NUD_Count2F"
         Me.NUD_Count2F.Size = New System.Drawing.Size(45, 19)
         Me.NUD_Count2F.Maximum = New Decimal(New Integer() {99, 0, 0, 0})
-        Me.NUD_Count2F.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.Label13.Location = New System.Drawing.Point(227, 71)
         Me.Label13.Name = "Label13"
         Me.Label13.Size = New System.Drawing.Size(22, 16)
@@ -605,7 +597,6 @@ Partial Class FrmEditCustom
         Me.NUD_Count2T.Name = "NUD_Count2T"
         Me.NUD_Count2T.Size = New System.Drawing.Size(45, 19)
         Me.NUD_Count2T.Maximum = New Decimal(New Integer() {99, 0, 0, 0})
-        Me.NUD_Count2T.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.Label9.Location = New System.Drawing.Point(298, 71)
         Me.Label9.Name = "Label9"
         Me.Label9.Size = New System.Drawing.Size(60, 16)
@@ -613,7 +604,6 @@ Partial Class FrmEditCustom
         Me.NUD_Count2.Name = "NUD_Count2"
         Me.NUD_Count2.Size = New System.Drawing.Size(52, 19)
         Me.NUD_Count2.Maximum = New Decimal(New Integer() {999, 0, 0, 0})
-        Me.NUD_Count2.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'grb_Exit
         '
@@ -644,7 +634,6 @@ Partial Class FrmEditCustom
         Me.NUD_PGMNo.Maximum = New Decimal(New Integer() {40, 0, 0, 0})
         Me.NUD_PGMNo.Value = New Decimal(New Integer() {1, 0, 0, 0})
         Me.NUD_PGMNo.Enabled = False
-        Me.NUD_PGMNo.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.lblConNo.Location = New System.Drawing.Point(6, 91)
         Me.lblConNo.Name = "lblConNo"
         Me.lblConNo.Size = New System.Drawing.Size(120, 16)
@@ -655,7 +644,6 @@ Partial Class FrmEditCustom
         Me.NUD_ConNo.Maximum = New Decimal(New Integer() {3, 0, 0, 0})
         Me.NUD_ConNo.Value = New Decimal(New Integer() {1, 0, 0, 0})
         Me.NUD_ConNo.Enabled = False
-        Me.NUD_ConNo.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'grb_Warn
         '
@@ -686,7 +674,6 @@ Partial Class FrmEditCustom
         Me.NUD_WarnTempMax.Size = New System.Drawing.Size(54, 19)
         Me.NUD_WarnTempMax.Minimum = New Decimal(New Integer() {110, 0, 0, -2147483648})
         Me.NUD_WarnTempMax.Maximum = New Decimal(New Integer() {810, 0, 0, 0})
-        Me.NUD_WarnTempMax.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.lblWarnTempMin.Location = New System.Drawing.Point(4, 47)
         Me.lblWarnTempMin.Name = "lblWarnTempMin"
         Me.lblWarnTempMin.Size = New System.Drawing.Size(36, 16)
@@ -695,7 +682,6 @@ Partial Class FrmEditCustom
         Me.NUD_WarnTempMin.Size = New System.Drawing.Size(54, 19)
         Me.NUD_WarnTempMin.Minimum = New Decimal(New Integer() {110, 0, 0, -2147483648})
         Me.NUD_WarnTempMin.Maximum = New Decimal(New Integer() {810, 0, 0, 0})
-        Me.NUD_WarnTempMin.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'grb_WarnHumi
         '
@@ -715,7 +701,6 @@ Partial Class FrmEditCustom
         Me.NUD_WarnHumiMax.Size = New System.Drawing.Size(54, 19)
         Me.NUD_WarnHumiMax.Minimum = New Decimal(New Integer() {0, 0, 0, 0})
         Me.NUD_WarnHumiMax.Maximum = New Decimal(New Integer() {100, 0, 0, 0})
-        Me.NUD_WarnHumiMax.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.lblWarnHumiMin.Location = New System.Drawing.Point(4, 47)
         Me.lblWarnHumiMin.Name = "lblWarnHumiMin"
         Me.lblWarnHumiMin.Size = New System.Drawing.Size(36, 16)
@@ -724,7 +709,6 @@ Partial Class FrmEditCustom
         Me.NUD_WarnHumiMin.Size = New System.Drawing.Size(54, 19)
         Me.NUD_WarnHumiMin.Minimum = New Decimal(New Integer() {0, 0, 0, 0})
         Me.NUD_WarnHumiMin.Maximum = New Decimal(New Integer() {100, 0, 0, 0})
-        Me.NUD_WarnHumiMin.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'grb_WarnPress
         '
@@ -744,7 +728,6 @@ Partial Class FrmEditCustom
         Me.NUD_WarnPressMax.Size = New System.Drawing.Size(54, 19)
         Me.NUD_WarnPressMax.Minimum = New Decimal(New Integer() {0, 0, 0, 0})
         Me.NUD_WarnPressMax.Maximum = New Decimal(New Integer() {110, 0, 0, 0})
-        Me.NUD_WarnPressMax.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.lblWarnPressMin.Location = New System.Drawing.Point(4, 47)
         Me.lblWarnPressMin.Name = "lblWarnPressMin"
         Me.lblWarnPressMin.Size = New System.Drawing.Size(36, 16)
@@ -753,7 +736,6 @@ Partial Class FrmEditCustom
         Me.NUD_WarnPressMin.Size = New System.Drawing.Size(54, 19)
         Me.NUD_WarnPressMin.Minimum = New Decimal(New Integer() {0, 0, 0, 0})
         Me.NUD_WarnPressMin.Maximum = New Decimal(New Integer() {110, 0, 0, 0})
-        Me.NUD_WarnPressMin.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'grb_WarnWallTemp
         '
@@ -773,7 +755,6 @@ Partial Class FrmEditCustom
         Me.NUD_WarnWallTempMax.Size = New System.Drawing.Size(54, 19)
         Me.NUD_WarnWallTempMax.Minimum = New Decimal(New Integer() {110, 0, 0, -2147483648})
         Me.NUD_WarnWallTempMax.Maximum = New Decimal(New Integer() {810, 0, 0, 0})
-        Me.NUD_WarnWallTempMax.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.lblWarnWallTempMin.Location = New System.Drawing.Point(4, 47)
         Me.lblWarnWallTempMin.Name = "lblWarnWallTempMin"
         Me.lblWarnWallTempMin.Size = New System.Drawing.Size(36, 16)
@@ -782,7 +763,6 @@ Partial Class FrmEditCustom
         Me.NUD_WarnWallTempMin.Size = New System.Drawing.Size(54, 19)
         Me.NUD_WarnWallTempMin.Minimum = New Decimal(New Integer() {110, 0, 0, -2147483648})
         Me.NUD_WarnWallTempMin.Maximum = New Decimal(New Integer() {810, 0, 0, 0})
-        Me.NUD_WarnWallTempMin.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'grb_WarnDev
         '
@@ -813,7 +793,6 @@ Partial Class FrmEditCustom
         Me.NUD_WarnDevTempMax.Size = New System.Drawing.Size(54, 19)
         Me.NUD_WarnDevTempMax.Minimum = New Decimal(New Integer() {0, 0, 0, 0})
         Me.NUD_WarnDevTempMax.Maximum = New Decimal(New Integer() {100, 0, 0, 0})
-        Me.NUD_WarnDevTempMax.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.lblWarnDevTempMin.Location = New System.Drawing.Point(4, 47)
         Me.lblWarnDevTempMin.Name = "lblWarnDevTempMin"
         Me.lblWarnDevTempMin.Size = New System.Drawing.Size(36, 16)
@@ -822,7 +801,6 @@ Partial Class FrmEditCustom
         Me.NUD_WarnDevTempMin.Size = New System.Drawing.Size(54, 19)
         Me.NUD_WarnDevTempMin.Minimum = New Decimal(New Integer() {0, 0, 0, 0})
         Me.NUD_WarnDevTempMin.Maximum = New Decimal(New Integer() {100, 0, 0, 0})
-        Me.NUD_WarnDevTempMin.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'grb_WarnDevHumi
         '
@@ -842,7 +820,6 @@ Partial Class FrmEditCustom
         Me.NUD_WarnDevHumiMax.Size = New System.Drawing.Size(54, 19)
         Me.NUD_WarnDevHumiMax.Minimum = New Decimal(New Integer() {0, 0, 0, 0})
         Me.NUD_WarnDevHumiMax.Maximum = New Decimal(New Integer() {100, 0, 0, 0})
-        Me.NUD_WarnDevHumiMax.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.lblWarnDevHumiMin.Location = New System.Drawing.Point(4, 47)
         Me.lblWarnDevHumiMin.Name = "lblWarnDevHumiMin"
         Me.lblWarnDevHumiMin.Size = New System.Drawing.Size(36, 16)
@@ -851,7 +828,6 @@ Partial Class FrmEditCustom
         Me.NUD_WarnDevHumiMin.Size = New System.Drawing.Size(54, 19)
         Me.NUD_WarnDevHumiMin.Minimum = New Decimal(New Integer() {0, 0, 0, 0})
         Me.NUD_WarnDevHumiMin.Maximum = New Decimal(New Integer() {100, 0, 0, 0})
-        Me.NUD_WarnDevHumiMin.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'grb_WarnDevPress
         '
@@ -871,7 +847,6 @@ Partial Class FrmEditCustom
         Me.NUD_WarnDevPressMax.Size = New System.Drawing.Size(54, 19)
         Me.NUD_WarnDevPressMax.Minimum = New Decimal(New Integer() {0, 0, 0, 0})
         Me.NUD_WarnDevPressMax.Maximum = New Decimal(New Integer() {100, 0, 0, 0})
-        Me.NUD_WarnDevPressMax.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.lblWarnDevPressMin.Location = New System.Drawing.Point(4, 47)
         Me.lblWarnDevPressMin.Name = "lblWarnDevPressMin"
         Me.lblWarnDevPressMin.Size = New System.Drawing.Size(36, 16)
@@ -880,7 +855,6 @@ Partial Class FrmEditCustom
         Me.NUD_WarnDevPressMin.Size = New System.Drawing.Size(54, 19)
         Me.NUD_WarnDevPressMin.Minimum = New Decimal(New Integer() {0, 0, 0, 0})
         Me.NUD_WarnDevPressMin.Maximum = New Decimal(New Integer() {100, 0, 0, 0})
-        Me.NUD_WarnDevPressMin.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'grb_WarnDevWallTemp
         '
@@ -900,7 +874,6 @@ Partial Class FrmEditCustom
         Me.NUD_WarnDevWallTempMax.Size = New System.Drawing.Size(54, 19)
         Me.NUD_WarnDevWallTempMax.Minimum = New Decimal(New Integer() {0, 0, 0, 0})
         Me.NUD_WarnDevWallTempMax.Maximum = New Decimal(New Integer() {100, 0, 0, 0})
-        Me.NUD_WarnDevWallTempMax.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.lblWarnDevWallTempMin.Location = New System.Drawing.Point(4, 47)
         Me.lblWarnDevWallTempMin.Name = "lblWarnDevWallTempMin"
         Me.lblWarnDevWallTempMin.Size = New System.Drawing.Size(36, 16)
@@ -909,7 +882,6 @@ Partial Class FrmEditCustom
         Me.NUD_WarnDevWallTempMin.Size = New System.Drawing.Size(54, 19)
         Me.NUD_WarnDevWallTempMin.Minimum = New Decimal(New Integer() {0, 0, 0, 0})
         Me.NUD_WarnDevWallTempMin.Maximum = New Decimal(New Integer() {100, 0, 0, 0})
-        Me.NUD_WarnDevWallTempMin.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'grb_Graph
         '
@@ -983,7 +955,6 @@ Partial Class FrmEditCustom
         Me.NUD_GTempMin.Size = New System.Drawing.Size(60, 19)
         Me.NUD_GTempMin.Minimum = New Decimal(New Integer() {110, 0, 0, -2147483648})
         Me.NUD_GTempMin.Maximum = New Decimal(New Integer() {800, 0, 0, 0})
-        Me.NUD_GTempMin.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Label1
         '
@@ -999,7 +970,6 @@ Partial Class FrmEditCustom
         Me.NUD_GTempMax.Size = New System.Drawing.Size(60, 19)
         Me.NUD_GTempMax.Minimum = New Decimal(New Integer() {100, 0, 0, -2147483648})
         Me.NUD_GTempMax.Maximum = New Decimal(New Integer() {810, 0, 0, 0})
-        Me.NUD_GTempMax.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'cmd_GOK
         '
