@@ -138,6 +138,8 @@ Partial Public Class FrmEditCold
 
     Private Sub FrmEditCold_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
 
+        ' Shown comes once per form; Mono raises it again from the Visible = True below unless it is let go.
+        RemoveHandler Me.Shown, AddressOf FrmEditCold_Shown
         Select Case g_PrgInit.PrgInit.lngLang
             Case 0
                 Me.TSM_Language_J.Enabled = False

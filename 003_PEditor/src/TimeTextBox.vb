@@ -229,21 +229,21 @@ Public Class TimeTextBox
             Select Case _Format
                 Case "hh:mm:ss"
                     Dim tmp_h As Integer = sec \ 3600
-                    Dim tmp_m As Integer = sec Mod 3600 \ 60
+                    Dim tmp_m As Integer = (sec Mod 3600) \ 60
                     Dim tmp_s As Integer = sec Mod 60
                     txt = tmp_h.ToString("D2") & ":" & tmp_m.ToString("D2") & ":" & tmp_s.ToString("D2")
                 Case "h:mm:ss"
                     Dim tmp_h As Integer = sec \ 3600
-                    Dim tmp_m As Integer = sec Mod 3600 \ 60
+                    Dim tmp_m As Integer = (sec Mod 3600) \ 60
                     Dim tmp_s As Integer = sec Mod 60
                     txt = tmp_h & ":" & tmp_m.ToString("D2") & ":" & tmp_s.ToString("D2")
                 Case "hh:mm"
                     Dim tmp_h As Integer = sec \ 3600
-                    Dim tmp_m As Integer = sec Mod 3600 \ 60
+                    Dim tmp_m As Integer = (sec Mod 3600) \ 60
                     txt = tmp_h.ToString("D2") & ":" & tmp_m.ToString("D2")
                 Case "h:mm"
                     Dim tmp_h As Integer = sec \ 3600
-                    Dim tmp_m As Integer = sec Mod 3600 \ 60
+                    Dim tmp_m As Integer = (sec Mod 3600) \ 60
                     txt = tmp_h & ":" & tmp_m.ToString("D2")
                 Case "mm:ss"
                     Dim tmp_m As Integer = sec \ 60
