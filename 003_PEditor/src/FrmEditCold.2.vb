@@ -87,6 +87,17 @@ Partial Public Class FrmEditCold
 
     End Sub
 
+    ''' <summary>
+    ''' Nothing in the program disables this form: Mono does, while any modal dialog shows. Its controls then
+    ''' blank and restore themselves in turn, which must not reach their handlers as edits.
+    ''' </summary>
+    Protected Overrides Sub OnEnabledChanged(ByVal e As System.EventArgs)
+        Dim setting As Boolean = IsSetUpgmValue
+        IsSetUpgmValue = True
+        MyBase.OnEnabledChanged(e)
+        IsSetUpgmValue = setting
+    End Sub
+
     Public Overloads Sub Show(ByVal owner As System.Windows.Forms.IWin32Window, ByVal fileName As String)
 
         ' Assigned before MyBase.Show, because the Shown handler reads it when the file is loaded.

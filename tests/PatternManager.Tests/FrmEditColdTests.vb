@@ -61,37 +61,109 @@ Public Class FrmEditColdTests
         Return file
     End Function
 
-    ''' <summary>Opens the file through the file navigator; the FrmInitCold that follows is answered by answer (OK when none is given).</summary>
+    ''' <summary>The editor (the default instance, as the navigator opens it) with the file opened through the navigator, its FrmInitCold answered by answer (OK when none is given).</summary>
     Private Shared Function OpenCold(ByVal file As String, Optional ByVal answer As Action(Of FrmInitCold) = Nothing) As FrmEditCold
         Dim frm As FrmEditCold = P_Editor.My.MyProject.Forms.FrmEditCold
-        Dim answered As Boolean = False
-        ' The file is read when the editor is first shown (its Shown event), which the message loop raises.
-        Meeting(Of FrmInitCold)(Sub(d)
-                                    answered = True
-                                    If answer Is Nothing Then d.cmd_Ok.PerformClick() Else answer(d)
-                                End Sub,
-                                Sub()
-                                    Assert.Equal(enmPGDATA_TYPE.Cold, P_Editor.My.MyProject.Forms.frm_FileNavi.fileOpen(Nothing, EventArgs.Empty, file))
-                                    Dim until As Date = Now.AddSeconds(10)
-                                    Do : Pump(50) : Loop Until answered OrElse frm.IsDisposed OrElse Now > until
-                                End Sub)
+        Meeting(Of FrmInitCold)(If(answer, Sub(d) d.cmd_Ok.PerformClick()),
+                                Sub() Assert.Equal(enmPGDATA_TYPE.Cold, P_Editor.My.MyProject.Forms.frm_FileNavi.fileOpen(Nothing, EventArgs.Empty, file)))
         Return frm
+    End Function
+
+    ''' <summary>Runs body on the editor with the file open, then disposes the editor.</summary>
+    Private Shared Sub Editing(ByVal file As String, ByVal body As Action(Of FrmEditCold), Optional ByVal answer As Action(Of FrmInitCold) = Nothing)
+        Dim frm As FrmEditCold = Nothing
+        Assert.Empty(Answering(DialogResult.OK, Sub() frm = OpenCold(file, answer)))
+        Try
+            body(frm)
+        Finally
+            frm.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>The program file as UpgmFile reads it (Nothing when it refuses it); texts gets the messages it showed.</summary>
+    Private Shared Function Read(ByVal file As String, Optional ByRef texts As List(Of String) = Nothing) As UpgmFile
+        Dim u As New UpgmFile
+        Dim ok As Boolean
+        texts = Answering(DialogResult.OK, Sub() ok = CBool(u.ReadFile(file)))
+        Return If(ok, u, Nothing)
     End Function
 
     <Fact>
     Public Sub Open_ShowsTheColdProgram()
         Run(Sub()
-                Dim frm As FrmEditCold = Nothing
-                Assert.Empty(Answering(DialogResult.OK, Sub() frm = OpenCold(WriteCold(0))))
+                Editing(WriteCold(0), Sub(frm)
+                                          Assert.True(frm.Visible)
+                                          Assert.Equal("COLDTSA", frm.Etxt_パターン名称.Text.TrimEnd(ChrW(0)))
+                                          Assert.Equal({"150", "120", "01:30", "00:00", "-40", "01:00", "20", "-50"},
+                                                       {frm.Ntxt_予熱温度.Text, frm.Ntxt_高温さらし温度.Text, frm.Ttxt_高温さらし時間.Text, frm.Ttxt_常温さらし時間.Text,
+                                                        frm.Ntxt_低温さらし温度.Text, frm.Ttxt_低温さらし時間.Text, frm.Ntxt_サイクル数.Text, frm.Ntxt_予冷温度.Text})
+                                      End Sub)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Open_WrongFile_ShowsTheReadErrorAndOpensNothing()
+        Run(Sub()
+                Dim file As String = WriteCold(0, "short.pgm")
+                Using fs As New IO.FileStream(file, IO.FileMode.Open)
+                    fs.SetLength(3000)
+                End Using
+                Dim navi As frm_FileNavi = P_Editor.My.MyProject.Forms.frm_FileNavi
+                navi.Show()
                 Try
-                    Assert.True(frm.Visible)
-                    Assert.Equal("COLDTSA", frm.Etxt_パターン名称.Text.TrimEnd(ChrW(0)))
-                    Assert.Equal({"150", "120", "01:30", "00:00", "-40", "01:00", "20", "-50"},
-                                 {frm.Ntxt_予熱温度.Text, frm.Ntxt_高温さらし温度.Text, frm.Ttxt_高温さらし時間.Text, frm.Ttxt_常温さらし時間.Text,
-                                  frm.Ntxt_低温さらし温度.Text, frm.Ttxt_低温さらし時間.Text, frm.Ntxt_サイクル数.Text, frm.Ntxt_予冷温度.Text})
+                    Dim frm As FrmEditCold = Nothing
+                    Assert.Equal({MsgStrAdjustment(rm.getString("T_READ_ERR1"))}, Answering(DialogResult.OK, Sub() frm = OpenCold(file)))
+                    Assert.True(frm.IsDisposed)
+                    Assert.True(navi.Visible)
                 Finally
-                    frm.Dispose()
+                    navi.Hide()
                 End Try
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ReadFile_ChecksSizeHeaderAndPatternType()
+        Run(Sub()
+                Dim texts As List(Of String) = Nothing
+                Dim u As UpgmFile = Read(WriteCold(1), texts)
+                Assert.Empty(texts)
+                Assert.Equal({3024, 1180, 1, 16, 2, 1}, {u.r.header.f_size, u.r.header.f_head_size, CInt(u.r.header.f_ver), u.r.header.f_type, u.r.header.d_chamber_type, u.r.header.d_pattern_type})
+                Assert.True(u.TSAinit AndAlso u.TSDinit AndAlso u.TSEinit AndAlso u.TSBinit)
+                ' A wrong size, then a wrong version (the Short at byte 8): the read error; a pattern type (byte 148) above 3: its own.
+                Dim bad As String = Scratch("bad.pgm")
+                For Each c In {Tuple.Create(3020L, 8, 1, "T_READ_ERR1"), Tuple.Create(3024L, 8, 2, "T_READ_ERR1"), Tuple.Create(3024L, 148, 4, "T_READ_ERR_CUSTOM")}
+                    IO.File.Copy(WriteCold(0), bad, True)
+                    Using fs As New IO.FileStream(bad, IO.FileMode.Open)
+                        fs.SetLength(c.Item1)
+                        fs.Position = c.Item2
+                        fs.WriteByte(CByte(c.Item3))
+                    End Using
+                    Assert.Null(Read(bad, texts))
+                    Assert.Equal({MsgStrAdjustment(rm.getString(c.Item4))}, texts)
+                Next
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SaveButton_SavesAsTheEditsWithinTheRanges()
+        Run(Sub()
+                Dim saved As String = Scratch("coldSaved.pgm")
+                Editing(WriteCold(0), Sub(frm)
+                                          frm.Etxt_パターン名称.Text = "EDITED"
+                                          frm.txt_備考.Text = "second"
+                                          frm.Ntxt_高温さらし温度.Text = "300"   ' above the settings' 200: held at 200
+                                          frm.Ttxt_低温さらし時間.Text = "02:15"
+                                          frm.Ntxt_サイクル数.Text = "5"
+                                          frm.Ecmb_タイムシグナル1.SelectedItem = frm.Ecmb_タイムシグナル1.Items(3)  ' high exposure
+                                          Assert.Equal("200", frm.Ntxt_高温さらし温度.Text)
+                                          Choosing({saved}, AddressOf frm.cmd_Save.PerformClick)
+                                          Assert.EndsWith("coldSaved.pgm", frm.Text)
+                                      End Sub)
+                Dim u As UpgmFile = Read(saved)
+                Assert.Equal("EDITED", Text.Encoding.ASCII.GetString(u.r.pgm_index.para.pgm_name).TrimEnd(ChrW(0)))
+                Assert.Equal("second", Text.Encoding.ASCII.GetString(u.r.pgm_index.cmmt).TrimEnd(ChrW(0)))
+                Assert.Equal({200000, 5400, 8100, 5, &H100}, {BE(u.r.pgm_step(0).para.sv(0)), BE(u.r.pgm_step(0).para.sv_time), BE(u.r.pgm_step(2).para.sv_time),
+                                                            BE(u.r.pgm_index.para.cycle), BE(u.r.pgm_index.para.time_sig(0)) And &H707})
             End Sub)
     End Sub
 End Class
