@@ -88,6 +88,10 @@ Public Class FrmEditColdTests
         Return If(ok, u, Nothing)
     End Function
 
+    Private Shared Function Items(ByVal cmb As ExComboBox) As String()
+        Return cmb.Items.Cast(Of Object).Select(Function(i) CStr(i.ToString())).ToArray()
+    End Function
+
     <Fact>
     Public Sub Open_ShowsTheColdProgram()
         Run(Sub()
@@ -164,6 +168,132 @@ Public Class FrmEditColdTests
                 Assert.Equal("second", Text.Encoding.ASCII.GetString(u.r.pgm_index.cmmt).TrimEnd(ChrW(0)))
                 Assert.Equal({200000, 5400, 8100, 5, &H100}, {BE(u.r.pgm_step(0).para.sv(0)), BE(u.r.pgm_step(0).para.sv_time), BE(u.r.pgm_step(2).para.sv_time),
                                                             BE(u.r.pgm_index.para.cycle), BE(u.r.pgm_index.para.time_sig(0)) And &H707})
+            End Sub)
+    End Sub
+    <Fact>
+    Public Sub Edit_AmbientExposureSetsTheZones_AndStaysWhileASignalUsesIt()
+        Run(Sub()
+                Editing(WriteCold(0), Sub(frm)
+                                          Dim amb As String = rm.getString("C_AMB_EXP")
+                                          ' 2-zone: no ambient signal; an ambient time makes the program 3-zone, which offers it.
+                                          Assert.DoesNotContain(amb, Items(frm.Ecmb_タイムシグナル1))
+                                          CallPrivate(frm, "Ttxt_常温さらし時間_Enter", frm.Ttxt_常温さらし時間, EventArgs.Empty)
+                                          frm.Ttxt_常温さらし時間.Text = "00:05"
+                                          CallPrivate(frm, "Ttxt_常温さらし時間_Leave", frm.Ttxt_常温さらし時間, EventArgs.Empty)
+                                          frm.Ecmb_タイムシグナル1.SetSelectedItem(amb)
+                                          Assert.Equal(amb, frm.Ecmb_タイムシグナル1.Text)
+                                          Assert.Equal(rm.getString("C_OFF_AMB"), frm.Ecmb_テストエリア制御.Text)
+                                          ' While the signal uses the ambient exposure its time may not go back to zero.
+                                          CallPrivate(frm, "Ttxt_常温さらし時間_Enter", frm.Ttxt_常温さらし時間, EventArgs.Empty)
+                                          frm.Ttxt_常温さらし時間.Text = "00:00"
+                                          CallPrivate(frm, "Ttxt_常温さらし時間_Leave", frm.Ttxt_常温さらし時間, EventArgs.Empty)
+                                          Assert.Equal("00:05", frm.Ttxt_常温さらし時間.Text)
+                                      End Sub)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Save_ProfileOnlyAsksFirst_ThenOverwrites()
+        Run(Sub()
+                Dim file As String = WriteCold(0, "profile.pgm")
+                Editing(file, Sub(frm)
+                                  frm.Etxt_パターン名称.Text = "PROFILE"
+                                  Dim before As Byte() = IO.File.ReadAllBytes(file)
+                                  Assert.Equal({rm.getString("T_SET_PROFILE")}, Answering(DialogResult.Cancel, AddressOf frm.tsmFile_Update.PerformClick))
+                                  Assert.Equal(before, IO.File.ReadAllBytes(file))
+                                  Assert.Equal({rm.getString("T_SET_PROFILE")}, Answering(DialogResult.OK, AddressOf frm.tsmFile_Update.PerformClick))
+                              End Sub, Sub(d)
+                                           d.rdb_プロファイルのみ.PerformClick()
+                                           d.cmd_Ok.PerformClick()
+                                       End Sub)
+                Dim u As UpgmFile = Read(file)
+                Assert.Equal("PROFILE", Text.Encoding.ASCII.GetString(u.r.pgm_index.para.pgm_name).TrimEnd(ChrW(0)))
+                Assert.Equal(1, u.r.header.d_type)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub InitialSettings_ScheduleAndLimits_AppliedToTheEditorAndSaved()
+        Run(Sub()
+                Dim file As String = WriteCold(0, "settings.pgm")
+                Editing(file, Sub(frm)
+                                  Assert.False(frm.Pnl_試験中断.Enabled)
+                                  Meeting(Of FrmInitCold)(Sub(d)
+                                                              d.rdb_TSD.PerformClick()
+                                                              d.Ntxt_高温さらし温度上限.Text = "100"
+                                                              d.cmd_Ok.PerformClick()
+                                                          End Sub, AddressOf frm.TSM_Edit_Chang.PerformClick)
+                                  ' TSD: test interruption and the product temperature trigger; the high exposure held to the new limit.
+                                  Assert.True(frm.Pnl_試験中断.Enabled AndAlso frm.grb_試料温度トリガー.Enabled)
+                                  Assert.Contains(rm.getString("C_PRODUCT_TEMP_TRIGGER"), Items(frm.Ecmb_さらし制御))
+                                  Assert.Equal("100", frm.Ntxt_高温さらし温度.Text)
+                                  ' Cancel puts the dialog back as it was.
+                                  Meeting(Of FrmInitCold)(Sub(d)
+                                                              d.rdb_TSE.PerformClick()
+                                                              d.cmd_Cancel.PerformClick()
+                                                          End Sub, AddressOf frm.TSM_Edit_Chang.PerformClick)
+                                  Assert.True(frm.grb_試料温度トリガー.Enabled)
+                                  frm.tsmFile_Update.PerformClick()
+                              End Sub)
+                Dim u As UpgmFile = Read(file)
+                Assert.Equal({1, 100000, 100000}, {u.r.header.d_pattern_type, u.r.header.base_sv_max(0, 0), BE(u.r.pgm_step(0).para.sv(0)) \ 1})
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Print_DrawsThePage()
+        Run(Sub()
+                Editing(WriteCold(0), Sub(frm)
+                                          ' No printer here (Mono's PrintDocument.Print wants one): the page the program's
+                                          ' PrintPage handler draws goes to a bitmap of an A4 page at 100 dpi, as PrintDocument raises it.
+                                          Dim page As New Drawing.Bitmap(827, 1169)
+                                          Using g As Drawing.Graphics = Drawing.Graphics.FromImage(page)
+                                              g.Clear(Drawing.Color.White)
+                                              Dim args As New Drawing.Printing.PrintPageEventArgs(g, New Drawing.Rectangle(25, 25, 777, 1119), New Drawing.Rectangle(0, 0, 827, 1169), Nothing)
+                                              CallPrivate(frm.PrintDocument1, "OnPrintPage", args)
+                                              Assert.False(args.HasMorePages)
+                                          End Using
+                                          ' The page holds its lines of text, down to the options (below the middle of the page).
+                                          Dim inked As Integer = 0, lowest As Integer = 0
+                                          For y As Integer = 0 To page.Height - 1 Step 2
+                                              For x As Integer = 0 To page.Width - 1 Step 2
+                                                  If page.GetPixel(x, y).R < 128 Then inked += 1 : lowest = y
+                                              Next
+                                          Next
+                                          Assert.InRange(inked, 500, 100000)
+                                          Assert.InRange(lowest, 500, 1169)
+                                          If Environment.GetEnvironmentVariable("COLD_PAGE") IsNot Nothing Then page.Save(Environment.GetEnvironmentVariable("COLD_PAGE"))
+                                      End Sub)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Language_AsksFirst_CancelKeepsTheLanguage()
+        Run(Sub()
+                Editing(WriteCold(0), Sub(frm)
+                                          Dim lang As Long = g_PrgInit.PrgInit.lngLang
+                                          Dim item = If(lang = 0, frm.TSM_Language_E, frm.TSM_Language_J)
+                                          Assert.Equal({rm.getString("T_LANGUAGE_CHG")}, Answering(DialogResult.Cancel, AddressOf item.PerformClick))
+                                          Assert.Equal(lang, CLng(g_PrgInit.PrgInit.lngLang))
+                                          Assert.True(frm.Visible)
+                                      End Sub)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Version_ShowsFrmVersion_AndExitCloses()
+        Run(Sub()
+                Editing(WriteCold(0), Sub(frm)
+                                          Dim shown As Boolean = False
+                                          Meeting(Of FrmVersion)(Sub(v)
+                                                                     shown = True
+                                                                     v.Close()
+                                                                 End Sub, AddressOf frm.TSM_Help_Ver.PerformClick)
+                                          Assert.True(shown)
+                                          frm.tsmFile_End.PerformClick()
+                                          Pump(100)
+                                          Assert.True(frm.IsDisposed)
+                                      End Sub)
             End Sub)
     End Sub
 End Class
