@@ -92,7 +92,7 @@ Partial Public Class FrmEditCold
             End If
         End If
 
-        If frmInitCold.rdb_プロファイルのみ.Checked = True Then
+        If _FrmInitCold.rdb_プロファイルのみ.Checked = True Then
             If ConvSec(Ttxt_常温さらし時間.Text, Ttxt_常温さらし時間.Format, setTime) = False Then
                 Exit Sub
             End If

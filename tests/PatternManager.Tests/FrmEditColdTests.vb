@@ -93,7 +93,7 @@ Public Class FrmEditColdTests
     End Function
 
     <Fact>
-    Public Sub Open_ShowsTheColdProgram()
+    Public Sub Open_ShowsTheColdProgram_OfEachSchedule()
         Run(Sub()
                 Editing(WriteCold(0), Sub(frm)
                                           Assert.True(frm.Visible)
@@ -102,6 +102,10 @@ Public Class FrmEditColdTests
                                                        {frm.Ntxt_予熱温度.Text, frm.Ntxt_高温さらし温度.Text, frm.Ttxt_高温さらし時間.Text, frm.Ttxt_常温さらし時間.Text,
                                                         frm.Ntxt_低温さらし温度.Text, frm.Ttxt_低温さらし時間.Text, frm.Ntxt_サイクル数.Text, frm.Ntxt_予冷温度.Text})
                                       End Sub)
+                ' TSD and TSE as hours and minutes, TSB as minutes and seconds.
+                For Each c In {Tuple.Create(1, "01:30"), Tuple.Create(2, "01:30"), Tuple.Create(3, "90:00")}
+                    Editing(WriteCold(c.Item1), Sub(frm) Assert.Equal(c.Item2, frm.Ttxt_高温さらし時間.Text))
+                Next
             End Sub)
     End Sub
 
@@ -170,6 +174,24 @@ Public Class FrmEditColdTests
                                                             BE(u.r.pgm_index.para.cycle), BE(u.r.pgm_index.para.time_sig(0)) And &H707})
             End Sub)
     End Sub
+    <Fact>
+    Public Sub SaveAs_TimesWithSeconds_MoveTheScheduleToTSB()
+        Run(Sub()
+                ' A profile-only TSD program shows its times with seconds; seconds in the ambient exposure make it TSB.
+                Dim saved As String = Scratch("coldTSB.pgm")
+                Editing(WriteCold(1, zones:=3), Sub(frm)
+                                                    frm.Ttxt_常温さらし時間.Text = "00:05:30"
+                                                    Dim texts As List(Of String) = Answering(DialogResult.OK, Sub() Choosing({saved}, AddressOf frm.tsmFile_Save.PerformClick))
+                                                    Assert.Equal({rm.getString("T_SET_PROFILE"), rm.getString("CHANGE_TSB")}, texts)
+                                                End Sub, Sub(d)
+                                                             d.rdb_プロファイルのみ.PerformClick()
+                                                             d.cmd_Ok.PerformClick()
+                                                         End Sub)
+                Dim u As UpgmFile = Read(saved)
+                Assert.Equal({3, 330}, {u.r.header.d_pattern_type, BE(u.r.pgm_step(1).para.sv_time)})
+            End Sub)
+    End Sub
+
     <Fact>
     Public Sub Edit_AmbientExposureSetsTheZones_AndStaysWhileASignalUsesIt()
         Run(Sub()
