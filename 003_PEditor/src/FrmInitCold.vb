@@ -21,7 +21,28 @@ Public Class FrmInitCold
 
     'ラベルの名称設定
     Private Sub LoadLabelText()
-
+        ' 表示中の言語の文字
+        Me.grb_装置種別.Text = rm.getString("C_CHAMBER_TYPE")
+        Me.grb_方式.Text = rm.getString("C_SYSTEM")
+        Me.rdb_2ゾーン.Text = rm.getString("C_2ZONE")
+        Me.rdb_3ゾーン.Text = rm.getString("C_3ZONE")
+        Me.grb_プログラムデータ種別.Text = rm.getString("PRG_DATA_TYPE")
+        Me.rdb_全項目.Text = rm.getString("C_ALL_ITEMS")
+        Me.rdb_プロファイルのみ.Text = rm.getString("C_PROFILE_ONLY")
+        Me.grb_オプション設定.Text = rm.getString("C_OPTION_SETTING")
+        Me.Echk_試料温度制御.Text = rm.getString("C_CONTROL_PRODUCT_TEMP")
+        Me.Echk_試料温度モニタ.Text = rm.getString("C_MONITOR_PRODUCT_TEMP")
+        Me.lab_試料温度モニター3点増設.Text = rm.getString("C_MONITOR_PRODUCT_TEMP_3POINT_EXPANSION")
+        Me.Echk_補助冷却.Text = rm.getString("C_AUX_COOL")
+        Me.grb_温度.Text = rm.getString("C_TEMPTURE")
+        Me.lab_下限.Text = rm.getString("C_LOWER_LIMIT")
+        Me.lab_上限.Text = rm.getString("C_UPPER_LIMIT")
+        Me.lab_予熱.Text = rm.getString("C_PREHEAT")
+        Me.lab_高温さらし.Text = rm.getString("C_HI_TEMP_EXP")
+        Me.lab_低温さらし.Text = rm.getString("C_LOW_TEMP_EXP")
+        Me.lab_予冷.Text = rm.getString("C_PRECOOL")
+        Me.cmd_Ok.Text = rm.getString("OK_F")
+        Me.cmd_Cancel.Text = rm.getString("CANCEL")
     End Sub
 
     'フォームの表示

@@ -290,15 +290,27 @@ Public Class FrmEditColdTests
     End Sub
 
     <Fact>
-    Public Sub Language_AsksFirst_CancelKeepsTheLanguage()
+    Public Sub Language_AsksFirst_AndTheRestartedEditorShowsIt()
         Run(Sub()
+                Dim lang As Long = g_PrgInit.PrgInit.lngLang
                 Editing(WriteCold(0), Sub(frm)
-                                          Dim lang As Long = g_PrgInit.PrgInit.lngLang
-                                          Dim item = If(lang = 0, frm.TSM_Language_E, frm.TSM_Language_J)
+                                          Dim item As ToolStripMenuItem = If(lang = 0, frm.TSM_Language_E, frm.TSM_Language_J)
                                           Assert.Equal({rm.getString("T_LANGUAGE_CHG")}, Answering(DialogResult.Cancel, AddressOf item.PerformClick))
                                           Assert.Equal(lang, CLng(g_PrgInit.PrgInit.lngLang))
                                           Assert.True(frm.Visible)
                                       End Sub)
+                ' OK restarts the program, which reads the language before it opens the file: captions and choices follow it.
+                g_PrgInit.PrgInit.lngLang = 1 : g_PrgInit.SetLanguage()
+                Try
+                    Editing(WriteCold(0), Sub(frm) Assert.Equal({"Program Editor - coldTSA.pgm", "Pattern name", "Basic conditions", "Manual"},
+                                                                {frm.Text, frm.lab_パターン名称.Text, frm.grb_基本条件.Text, frm.Ecmb_予熱.Text}),
+                            Sub(d)
+                                Assert.Equal("Chamber type", d.grb_装置種別.Text)
+                                d.cmd_Ok.PerformClick()
+                            End Sub)
+                Finally
+                    g_PrgInit.PrgInit.lngLang = lang : g_PrgInit.SetLanguage()
+                End Try
             End Sub)
     End Sub
 
