@@ -227,12 +227,14 @@ Partial Public Class FrmEditCold
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub SaveFormValue()
-        ' Code page 932 is Shift-JIS, so Japanese pattern names keep their characters; the array
-        ' length follows the text.
+        ' Code page 932 is Shift-JIS, so Japanese pattern names keep their characters; the arrays
+        ' are cut or padded to the file's fixed lengths (16 and 64 bytes), as FilePut requires.
         _UpgmFile.r.pgm_index.para.pgm_name = System.Text.Encoding.GetEncoding(932).GetBytes(Etxt_パターン名称.Text)
+        ReDim Preserve _UpgmFile.r.pgm_index.para.pgm_name(15)
         Ntxt_パターン番号.Save(_UpgmFile.r.pgm_index.pgm_no)
         ' ASCII encoding turns non-ASCII comment characters into "?".
         _UpgmFile.r.pgm_index.cmmt = System.Text.Encoding.ASCII.GetBytes(txt_備考.Text)
+        ReDim Preserve _UpgmFile.r.pgm_index.cmmt(63)
 
         If _FrmInitCold.rdb_2ゾーン.Checked = True Then
             If rdb_高温開始.Checked = True Then

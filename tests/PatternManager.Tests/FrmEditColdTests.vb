@@ -157,7 +157,7 @@ Public Class FrmEditColdTests
         Run(Sub()
                 Dim saved As String = Scratch("coldSaved.pgm")
                 Editing(WriteCold(0), Sub(frm)
-                                          frm.Etxt_パターン名称.Text = "EDITED"
+                                          frm.Etxt_パターン名称.Text = "EDITED-NAME-LONGER"   ' the file holds 16 bytes of name
                                           frm.txt_備考.Text = "second"
                                           frm.Ntxt_高温さらし温度.Text = "300"   ' above the settings' 200: held at 200
                                           frm.Ttxt_低温さらし時間.Text = "02:15"
@@ -168,7 +168,7 @@ Public Class FrmEditColdTests
                                           Assert.EndsWith("coldSaved.pgm", frm.Text)
                                       End Sub)
                 Dim u As UpgmFile = Read(saved)
-                Assert.Equal("EDITED", Text.Encoding.ASCII.GetString(u.r.pgm_index.para.pgm_name).TrimEnd(ChrW(0)))
+                Assert.Equal("EDITED-NAME-LONG", Text.Encoding.ASCII.GetString(u.r.pgm_index.para.pgm_name).TrimEnd(ChrW(0)))
                 Assert.Equal("second", Text.Encoding.ASCII.GetString(u.r.pgm_index.cmmt).TrimEnd(ChrW(0)))
                 Assert.Equal({200000, 5400, 8100, 5, &H100}, {BE(u.r.pgm_step(0).para.sv(0)), BE(u.r.pgm_step(0).para.sv_time), BE(u.r.pgm_step(2).para.sv_time),
                                                             BE(u.r.pgm_index.para.cycle), BE(u.r.pgm_index.para.time_sig(0)) And &H707})
