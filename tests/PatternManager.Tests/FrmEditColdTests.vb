@@ -102,6 +102,14 @@ Public Class FrmEditColdTests
                                                        {frm.Ntxt_予熱温度.Text, frm.Ntxt_高温さらし温度.Text, frm.Ttxt_高温さらし時間.Text, frm.Ttxt_常温さらし時間.Text,
                                                         frm.Ntxt_低温さらし温度.Text, frm.Ttxt_低温さらし時間.Text, frm.Ntxt_サイクル数.Text, frm.Ntxt_予冷温度.Text})
                                       End Sub)
+                ' File > Open in the editor reads the next Cold program into it.
+                Editing(WriteCold(0), Sub(frm)
+                                          Dim tsd As String = WriteCold(1)
+                                          Meeting(Of FrmInitCold)(Sub(d) d.cmd_Ok.PerformClick(), Sub() Choosing({tsd}, AddressOf frm.tsmFile_Open.PerformClick))
+                                          Assert.True(frm.Visible)
+                                          Assert.Equal("COLDTSD", frm.Etxt_パターン名称.Text.TrimEnd(ChrW(0)))
+                                          Assert.EndsWith("coldTSD.pgm", frm.Text)
+                                      End Sub)
                 ' TSD and TSE as hours and minutes, TSB as minutes and seconds.
                 For Each c In {Tuple.Create(1, "01:30"), Tuple.Create(2, "01:30"), Tuple.Create(3, "90:00")}
                     Editing(WriteCold(c.Item1), Sub(frm) Assert.Equal(c.Item2, frm.Ttxt_高温さらし時間.Text))
