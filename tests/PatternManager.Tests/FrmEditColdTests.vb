@@ -5,6 +5,7 @@ Imports P_Editor.Module1
 
 ''' <summary>The Cold editor, FrmEditCold: its program file (UpgmFile), its settings dialog FrmInitCold and its jobs.</summary>
 Public Class FrmEditColdTests
+    Implements IDisposable
 
     Public Sub New()
         ' The editor starts only behind its registry gate (in the tests' scratch HOME).
@@ -13,8 +14,12 @@ Public Class FrmEditColdTests
         Dim init As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(UpgmFile).Assembly.Location), "INIT")
         IO.Directory.CreateDirectory(init)
         For Each t As String In IO.Directory.GetFiles(InitFolder(), "pgm_index_ini_*.bin")
-            IO.File.Copy(t, IO.Path.Combine(init, IO.Path.GetFileName(t)), True)
+            If IO.Path.GetDirectoryName(t) <> init Then IO.File.Copy(t, IO.Path.Combine(init, IO.Path.GetFileName(t)), True)
         Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Registry.CurrentUser.DeleteSubKeyTree("Software\FENBENOR\P-Editor", False)
     End Sub
 
     Private Shared Function BE(ByVal v As Integer) As Integer
