@@ -87,6 +87,17 @@ Partial Public Class FrmEditCold
 
     End Sub
 
+    ''' <summary>
+    ''' Nothing in the program disables this form: Mono does, while any modal dialog shows. Its controls then
+    ''' blank and restore themselves in turn, which must not reach their handlers as edits.
+    ''' </summary>
+    Protected Overrides Sub OnEnabledChanged(ByVal e As System.EventArgs)
+        Dim setting As Boolean = IsSetUpgmValue
+        IsSetUpgmValue = True
+        MyBase.OnEnabledChanged(e)
+        IsSetUpgmValue = setting
+    End Sub
+
     Public Overloads Sub Show(ByVal owner As System.Windows.Forms.IWin32Window, ByVal fileName As String)
 
         ' Assigned before MyBase.Show, because the Shown handler reads it when the file is loaded.
@@ -122,7 +133,7 @@ Partial Public Class FrmEditCold
 
         ' The base title is kept on the first call only, so repeated calls do not stack file
         ' names.
-        If strTaitol = String.Empty Then strTaitol = Me.Text
+        If strTaitol = String.Empty Then strTaitol = rm.getString("C_PROGRAM_EDITOR")
         Me.Text = strTaitol & " - " & IO.Path.GetFileName(Me._fileName)
 
         Dim bmpImage As Object
@@ -134,10 +145,79 @@ Partial Public Class FrmEditCold
         bmpImage.MakeTransparent(ColorTranslator.FromOle(RGB(255, 255, 153)))
         Me.cmd_Save.Image = bmpImage
 
+        ' 表示中の言語の文字
+        Me.tsmFile.Text = rm.getString("C_FILE")
+        Me.tsmFile_Open.Text = rm.getString("C_OPEN")
+        Me.tsmFile_Update.Text = rm.getString("C_SAVE")
+        Me.tsmFile_Save.Text = rm.getString("C_SAVE_AS")
+        Me.tsmFile_End.Text = rm.getString("C_EXIT")
+        Me.tsmEdit.Text = rm.getString("M_EDIT")
+        Me.TSM_Edit_Chang.Text = rm.getString("M_CHANG")
+        Me.TSM_HELP.Text = rm.getString("C_HELP")
+        Me.TSM_Help_Ver.Text = rm.getString("C_VERSION")
+        Me.TSM_LANGUAGE.Text = rm.getString("LANGUAGE_M")
+        Me.TSM_Language_J.Text = rm.getString("LANGUAGE_J_M")
+        Me.TSM_Language_E.Text = rm.getString("LANGUAGE_E_M")
+        Me.cmd_Save.Text = rm.getString("GR_SAVE")
+        Me.cmd_Print.Text = rm.getString("GR_PRINT")
+        Me.lab_パターン名称.Text = rm.getString("C_PATTERN_NAME")
+        Me.lab_パターン番号.Text = rm.getString("C_PATTERN_SLOT")
+        Me.lab_備考.Text = rm.getString("C_REMARKS")
+        Me.grb_基本条件.Text = rm.getString("C_BASIC_PROFILES")
+        Me.lab_予熱.Text = rm.getString("C_PREHEAT")
+        Me.rdb_高温開始.Text = rm.getString("C_HI_START")
+        Me.rdb_低温開始.Text = rm.getString("C_LOW_START")
+        Me.lab_高温さらし.Text = rm.getString("C_HI_TEMP_EXP")
+        Me.lab_常温さらし.Text = rm.getString("C_AMB_EXP")
+        Me.lab_低温さらし.Text = rm.getString("C_LOW_TEMP_EXP")
+        Me.lab_サイクル数.Text = rm.getString("C_CYCLE_COUNT")
+        Me.lab_予冷.Text = rm.getString("C_PRECOOL")
+        Me.grb_詳細条件.Text = rm.getString("C_DETAILS")
+        Me.lab_センサー位置.Text = rm.getString("C_SELECT_SENSOR")
+        Me.lab_エコ運転.Text = rm.getString("C_ECO_MODE")
+        Me.Echk_エコ運転予熱.Text = rm.getString("C_PREHEAT")
+        Me.Echk_エコ運転予冷.Text = rm.getString("C_PRECOOL")
+        Me.lab_節約運転.Text = rm.getString("C_ECO_MODE_")
+        Me.lab_さらし制御.Text = rm.getString("C_EXP_CTRL")
+        Me.lab_参照センサー.Text = rm.getString("C_REFER_SENSOR")
+        Me.lab_終了条件.Text = rm.getString("C_END_MODE")
+        Me.lab_試験中断.Text = rm.getString("C_TEST_SUSPEND")
+        Me.lab_試験中断サイクル数.Text = rm.getString("C_TEST_SUSPEND_CYCLE")
+        Me.lab_試験中断時の常温戻し.Text = rm.getString("C_TEST_SUSPEND_AMB")
+        Me.grb_除霜.Text = rm.getString("C_DEFROST")
+        Me.lab_除霜モード.Text = rm.getString("C_DEF_MODE")
+        Me.lab_除霜サイクル数.Text = rm.getString("C_DEF_CYCLE_COUNT")
+        Me.lab_テストエリア制御.Text = rm.getString("C_TEST_AREA_CTRL___VBNEWLINE___TO_DEFROST_END")
+        Me.grb_出力.Text = rm.getString("C_OUTPUT")
+        Me.lab_タイムシグナル.Text = rm.getString("C_TIME_SIGNAL")
+        Me.grb_全般.Text = rm.getString("C_OVERALL")
+        Me.lab_温度過昇防止.Text = rm.getString("C_OVER_HEAT_PRV")
+        Me.lab_温度過冷防止.Text = rm.getString("C_OVER_COOL_PRV")
+        Me.lab_前処理.Text = rm.getString("C_PRE_PROC")
+        Me.lab_後処理.Text = rm.getString("C_POST_PROC")
+        Me.grb_オプション.Text = rm.getString("C_OPTION")
+        Me.lab_補助冷却.Text = rm.getString("C_AUX_COOL")
+        Me.grb_試料温度モニター.Text = rm.getString("C_MONITOR_PRODUCT_TEMP")
+        Me.grb_試料温度トリガー.Text = rm.getString("C_PRODUCT_TEMP_TRIGGER")
+        Me.lab_トリガー機能.Text = rm.getString("C_TRIGGER_FUNCTION")
+        Me.lab_センサー_TSA.Text = rm.getString("C_SENSOR")
+        Me.lab_センサー_TSD.Text = rm.getString("C_SENSOR")
+        Me.lab_強制さらし移行時間_TSA.Text = rm.getString("C_FORCED_EXP_SHIFT_TIME")
+        Me.lab_強制さらし移行時間_TSD.Text = rm.getString("C_FORCED_EXP_SHIFT_TIME")
+        Me.lab_分_TSA.Text = rm.getString("C_MINS")
+        Me.lab_分_TSD.Text = rm.getString("C_MINS")
+        Me.lab_秒1.Text = rm.getString("C_SEC")
+        Me.lab_秒2.Text = rm.getString("C_SEC")
+        Me.lab_サイクル数_回.Text = rm.getString("C_TIMES")
+        Me.lab_試験中断サイクル数_回.Text = rm.getString("C_TIMES")
+        Me.lab_除霜サイクル数_回.Text = rm.getString("C_TIMES")
+
     End Sub
 
     Private Sub FrmEditCold_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
 
+        ' Shown comes once per form; Mono raises it again from the Visible = True below unless it is let go.
+        RemoveHandler Me.Shown, AddressOf FrmEditCold_Shown
         Select Case g_PrgInit.PrgInit.lngLang
             Case 0
                 Me.TSM_Language_J.Enabled = False
