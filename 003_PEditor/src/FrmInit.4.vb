@@ -10,8 +10,8 @@ Partial Public Class FrmInit
     ''' </summary>
     Private Sub cmd_Ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_Ok.Click
 
-        Dim max As Single
-        Dim min As Single
+        Dim max As Decimal
+        Dim min As Decimal
 
         ' A blank warning limit is taken as the set limit widened by 10. For example, a set range
         ' of 0 to 100 gives a warning range of -10 to 110, a width of 120.

@@ -315,9 +315,8 @@ Partial Public Class FrmInit
             End If
 
             If chk_Humi.Checked = True Then
-                ' Assigning True to a Long gives -1 in VB, so lngHumi is compared as -1/0 here.
-                ' Pressure and wall temperature are compared against the enum values instead.
-                lngTemp = True
+                ' The settings store each option as 1 or 0, as GetDispInit writes it.
+                lngTemp = 1
             Else
                 lngTemp = False
             End If
@@ -328,7 +327,7 @@ Partial Public Class FrmInit
 
             ' Humidity limits are compared only when humidity is on and the form is not in profile
             ' mode.
-            If lngTemp = True Then
+            If lngTemp = 1 Then
                 If optProfile.Checked = False Then
                     If NUD_HumiMax.Text = "" Then
                         sngTemp = g_PrgInit.PrgInitOrign.lngHumiMax
@@ -391,21 +390,21 @@ Partial Public Class FrmInit
 PASS:
             If optProfile.Checked = False Then
                 If chk_Ref.Checked = True Then
-                    lngTemp = True
+                    lngTemp = 1
                 Else
                     lngTemp = False
                 End If
                 If g_PrgInit.PrgInit.lngRef <> lngTemp Then
                     Exit Function
                 Else
-                    ' SelectedIndex is -1 when nothing is selected, and it is compared directly
-                    ' with the stored count.
-                    If g_PrgInit.PrgInit.lngRefCnt <> cmb_Ref.SelectedIndex Then
+                    ' The count is compared only while the refrigerators are on: with them off
+                    ' nothing is selected (-1) and the stored count is kept.
+                    If lngTemp = 1 AndAlso g_PrgInit.PrgInit.lngRefCnt <> cmb_Ref.SelectedIndex Then
                         Exit Function
                     End If
                 End If
                 If chk_Sample.Checked = True Then
-                    lngTemp = True
+                    lngTemp = 1
                 Else
                     lngTemp = False
                 End If
@@ -413,7 +412,7 @@ PASS:
                     Exit Function
                 End If
                 If chk_Wind.Checked = True Then
-                    lngTemp = True
+                    lngTemp = 1
                 Else
                     lngTemp = False
                 End If
@@ -424,7 +423,7 @@ PASS:
                 '追加項目
                 If chk_Heater.Enabled = True Then
                     If chk_Heater.Checked = True Then
-                        lngTemp = True
+                        lngTemp = 1
                     Else
                         lngTemp = False
                     End If
@@ -434,7 +433,7 @@ PASS:
                 End If
                 If chk_Dehu.Enabled = True Then
                     If chk_Dehu.Checked = True Then
-                        lngTemp = True
+                        lngTemp = 1
                     Else
                         lngTemp = False
                     End If
@@ -444,7 +443,7 @@ PASS:
                 End If
                 If chk_SubHu.Enabled = True Then
                     If chk_SubHu.Checked = True Then
-                        lngTemp = True
+                        lngTemp = 1
                     Else
                         lngTemp = False
                     End If
