@@ -1084,6 +1084,8 @@ Partial Class FrmEdit
         'NUD_WarnTempMax
         Me.NUD_WarnTempMax.Location = New System.Drawing.Point(84, 21)
         Me.NUD_WarnTempMax.Name = "NUD_WarnTempMax"
+        Me.NUD_WarnTempMax.Minimum = New Decimal(New Integer() {110, 0, 0, -2147483648})
+        Me.NUD_WarnTempMax.Maximum = New Decimal(New Integer() {810, 0, 0, 0})
         Me.NUD_WarnTempMax.Size = New System.Drawing.Size(80, 19)
         Me.NUD_WarnTempMax.TabIndex = 0
         'lblWarnTempMin
@@ -1093,6 +1095,8 @@ Partial Class FrmEdit
         'NUD_WarnTempMin
         Me.NUD_WarnTempMin.Location = New System.Drawing.Point(84, 49)
         Me.NUD_WarnTempMin.Name = "NUD_WarnTempMin"
+        Me.NUD_WarnTempMin.Minimum = New Decimal(New Integer() {110, 0, 0, -2147483648})
+        Me.NUD_WarnTempMin.Maximum = New Decimal(New Integer() {810, 0, 0, 0})
         Me.NUD_WarnTempMin.Size = New System.Drawing.Size(80, 19)
         Me.NUD_WarnTempMin.TabIndex = 1
         'grb_WarnHumi
@@ -1137,6 +1141,8 @@ Partial Class FrmEdit
         'NUD_WarnPressMax
         Me.NUD_WarnPressMax.Location = New System.Drawing.Point(84, 21)
         Me.NUD_WarnPressMax.Name = "NUD_WarnPressMax"
+        Me.NUD_WarnPressMax.Minimum = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.NUD_WarnPressMax.Maximum = New Decimal(New Integer() {2026, 0, 0, 0})
         Me.NUD_WarnPressMax.Size = New System.Drawing.Size(80, 19)
         Me.NUD_WarnPressMax.TabIndex = 0
         'lblWarnPressMin
@@ -1146,6 +1152,8 @@ Partial Class FrmEdit
         'NUD_WarnPressMin
         Me.NUD_WarnPressMin.Location = New System.Drawing.Point(84, 49)
         Me.NUD_WarnPressMin.Name = "NUD_WarnPressMin"
+        Me.NUD_WarnPressMin.Minimum = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.NUD_WarnPressMin.Maximum = New Decimal(New Integer() {2026, 0, 0, 0})
         Me.NUD_WarnPressMin.Size = New System.Drawing.Size(80, 19)
         Me.NUD_WarnPressMin.TabIndex = 1
         'grb_WarnDevTemp
