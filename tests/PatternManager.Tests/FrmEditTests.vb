@@ -12,6 +12,8 @@ Public Class FrmEditTests
 
     ''' <summary>Opens a two-step program of the type from the navigator into FrmEdit, FrmInit answered by Cancel.</summary>
     Private Shared Function OpenEdit(Optional ByVal type As enmPGDATA_TYPE = enmPGDATA_TYPE.ThermoHygro, Optional ByVal name As String = "edit.pgm") As FrmEdit
+        ' The file carries the settings it was written with: humidity for ThermoHygro and Mta.
+        g_PrgInit.PrgInit.lngHumi = 1 : g_PrgInit.PrgInit.lngPress = 0
         Dim file As String = WriteProgram(type, name)
         Assert.Empty(Answering(DialogResult.OK, Sub() Assert.Equal(type, OpenProgram(file))))
         Return P_Editor.My.MyProject.Forms.FrmEdit
@@ -165,6 +167,8 @@ Public Class FrmEditTests
         Run(Sub()
                 Dim frm As FrmEdit = OpenEdit()
                 Try
+                    ' The JSON writer, as Startup makes it.
+                    If g_Json Is Nothing Then g_Json = New clsJson
                     frm.txt_PrgName.Text = "SAVEAS"
                     Dim pgm As String = Scratch("saveas.pgm"), json As String = Scratch("saveas.json")
                     Assert.Empty(Answering(DialogResult.OK, Sub() Choosing({pgm}, AddressOf frm.tsmFile_Save.PerformClick)))
@@ -238,13 +242,76 @@ Public Class FrmEditTests
         Run(Sub()
                 Dim frm As FrmEdit = OpenEdit()
                 Try
-                    Dim preview As New Drawing.Printing.PreviewPrintController()
-                    frm.PrintDocument1.PrintController = preview
-                    Dim messages As List(Of String) = Answering(DialogResult.OK, AddressOf frm.Cmd_Print.PerformClick)
-                    Assert.Empty(messages)
-                    Assert.NotEmpty(preview.GetPreviewPageInfo())
+                    ' Mono's print dialog, and Mono's PrintDocument.Print with any controller, stop
+                    ' without a printer; the pages cmd_Print asks for are drawn here on A4 landscape
+                    ' bitmaps through the document's PrintPage handler.
+                    Assert.Equal({"No printers are installed."}, Answering(DialogResult.OK, AddressOf frm.Cmd_Print.PerformClick))
+                    GetType(FrmEdit).GetField("PrintMode", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(frm, 1)
+                    Dim pages As Integer = 0
+                    Dim more As Boolean = True
+                    While more AndAlso pages < 5
+                        Using page As New Bitmap(1169, 827), g As Graphics = Graphics.FromImage(page)
+                            g.Clear(Color.White)
+                            Dim e As New Drawing.Printing.PrintPageEventArgs(g, New Rectangle(100, 100, 969, 627), New Rectangle(0, 0, 1169, 827), frm.PrintDocument1.DefaultPageSettings)
+                            Assert.Empty(Answering(DialogResult.OK, Sub() CallPrivate(frm, "PrintDocument1_PrintPage", frm.PrintDocument1, e)))
+                            more = e.HasMorePages
+                            pages += 1
+                            Dim ink As Integer = 0
+                            For x As Integer = 0 To 1168 Step 3
+                                For y As Integer = 0 To 826 Step 3
+                                    If page.GetPixel(x, y).R < 128 Then ink += 1
+                                Next
+                            Next
+                            Assert.InRange(ink, 100, 100000)
+                        End Using
+                    End While
+                    Assert.InRange(pages, 1, 4)
                 Finally
                     frm.Hide()
+                End Try
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub InitSettings_AppliedAndRefAndTimeSignalCellsOpenTheirDialogs()
+        Run(Sub()
+                Dim ini As String = IO.Path.Combine(InitFolder(), "P-Editor.ini")
+                Dim saved As String = If(IO.File.Exists(ini), IO.File.ReadAllText(ini), Nothing)
+                Dim before As PRG_Init = g_PrgInit.PrgInit.Clone()
+                Dim frm As FrmEdit = Nothing
+                Try
+                    ' The settings that follow the open switch on the refrigerator.
+                    Assert.Equal(1, Answering(DialogResult.OK, Sub() OpenProgram(WriteProgram(enmPGDATA_TYPE.ThermoHygro, "refts.pgm"),
+                        Sub(f)
+                            f.chk_Ref.Checked = True
+                            f.cmd_Ok.PerformClick()
+                        End Sub)).Count)
+                    frm = P_Editor.My.MyProject.Forms.FrmEdit
+                    Dim refCell As TextBox = CType(Cells(frm, "txt_Ref")(0), TextBox), tsCell As TextBox = CType(Cells(frm, "txt_TSON")(0), TextBox)
+                    Assert.True(refCell.Enabled)
+                    Assert.False(tsCell.Enabled)
+                    ' Time signal 1 as FrmInit stores it, applied as after its OK.
+                    g_PrgInit.PrgInit.strTS = "1"
+                    frm.FrmInitResult(Nothing, EventArgs.Empty)
+                    Assert.True(tsCell.Enabled)
+                    Meeting(Of FrmRefSet)(Sub(f)
+                                              f.opt_RefSet_Manu.Checked = True
+                                              f.cmb_Ref1.SelectedIndex = 3
+                                              f.OK_Button.PerformClick()
+                                          End Sub, Sub() CallPrivate(frm, "Txt_Ref_DoubleClick", refCell, EventArgs.Empty))
+                    ' Unit 1 at its second level, the others off; the cell shows manual.
+                    Assert.Equal({"2,OFF,OFF,OFF", "MANU"}, {g_PgmData1.str_Data(1, 22), refCell.Text})
+                    Dim title As String = Nothing
+                    Meeting(Of FrmTimeSig)(Sub(f)
+                                               title = f.Text
+                                               f.OK_Button.PerformClick()
+                                           End Sub, Sub() CallPrivate(frm, "Txt_TS_DoubleClick", tsCell, EventArgs.Empty))
+                    Assert.EndsWith("1)", title)
+                    Assert.True(frm.GetBleChagePrg())
+                Finally
+                    g_PrgInit.PrgInit = before
+                    If saved Is Nothing Then IO.File.Delete(ini) Else IO.File.WriteAllText(ini, saved)
+                    If frm IsNot Nothing Then frm.Hide()
                 End Try
             End Sub)
     End Sub
