@@ -317,6 +317,27 @@ Public Class FrmEditTests
     End Sub
 
     <Fact>
+    Public Sub CloseAndExit_EndTheProgram()
+        Run(Sub()
+                ' Closed while the navigator shows, the editor goes and the navigator stays.
+                Dim navi As frm_FileNavi = P_Editor.My.MyProject.Forms.frm_FileNavi
+                Dim frm As FrmEdit = OpenEdit()
+                navi.Show()
+                frm.Close()
+                Assert.True(frm.IsDisposed)
+                Assert.True(navi.Visible)
+                navi.Hide()
+                For Each ending As Action(Of FrmEdit) In {Sub(f As FrmEdit) f.Close(), Sub(f As FrmEdit) f.tsmFile_End.PerformClick()}
+                    frm = OpenEdit()
+                    ending(frm)
+                    Pump(100)
+                    Assert.True(frm.IsDisposed)
+                    Assert.Empty(Application.OpenForms.Cast(Of Form)())
+                Next
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Version_Shows()
         Run(Sub()
                 Dim frm As FrmEdit = OpenEdit()
