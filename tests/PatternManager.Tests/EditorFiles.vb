@@ -15,11 +15,13 @@ Friend Module EditorFiles
 
     ''' <summary>
     ''' A two-step program of the chamber type (25.0 for 0000:10:00, then 80.0 for 0001:30:00, with humidity
-    ''' 50 and 85), saved by SaveProgramV as the editors save it: the chamber type is the settings'.
+    ''' 50 and 85), saved by SaveProgramV as the editors save it, with a new user's settings of that chamber type.
     ''' </summary>
     Function WriteProgram(ByVal type As enmPGDATA_TYPE, Optional ByVal name As String = Nothing) As String
         Dim pgm As New g_StruPgmData
         PgmClser(pgm)
+        ' A new user's settings, as the editor that saves the program has them (other tests change them).
+        g_PrgInit.PrgInit = New PRG_Init(New String() {})
         g_PrgInit.PrgInit.lngType = type
         pgm.strPgmNameFull = Scratch(If(name, "type" & CInt(type) & ".pgm"))
         ' Times as the editors show them, the hours padded to the longest time the file allows.
