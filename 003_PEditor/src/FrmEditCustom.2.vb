@@ -76,7 +76,8 @@ Partial Public Class FrmEditCustom
     ''' Load_PRGDATA's blnVisible does for the program it loads.
     ''' </summary>
     Public Overloads Sub Show(ByVal owner As System.Windows.Forms.IWin32Window, ByVal blnVisible As Boolean)
-        MyBase.Show(owner)
+        ' Shown already (FrmInit shows it on a change of type): it stays as it is.
+        If Not Me.Visible Then MyBase.Show(owner)
         Me.Visible = blnVisible
     End Sub
 

@@ -272,7 +272,8 @@ Partial Public Class FrmEditTri
     ''' owner を親にして表示する。blnVisible が False のときはロードだけ行い、表示しない。
     ''' </summary>
     Public Overloads Sub Show(ByVal owner As IWin32Window, ByVal blnVisible As Boolean)
-        MyBase.Show(owner)
+        ' Shown already (FrmInit shows it on a change of type): it stays as it is.
+        If Not Me.Visible Then MyBase.Show(owner)
         Me.Visible = blnVisible
     End Sub
 
