@@ -27,6 +27,7 @@ Partial Public Class FrmEditCold
 			Dim pre_s As Object = .rdb_TSA.Checked
 			Dim pre_d As Object = .rdb_TSD.Checked
 			Dim pre_e As Object = .rdb_TSE.Checked
+			Dim pre_b As Object = .rdb_TSB.Checked
 			Dim pre_all As Object = .rdb_全項目.Checked
 			Dim pre_pro As Object = .rdb_プロファイルのみ.Checked
 			Dim pre_2z As Object = .rdb_2ゾーン.Checked
@@ -60,6 +61,7 @@ Partial Public Class FrmEditCold
 				.rdb_TSA.Checked = pre_s
 				.rdb_TSD.Checked = pre_d
 				.rdb_TSE.Checked = pre_e
+				.rdb_TSB.Checked = pre_b
 				.rdb_全項目.Checked = pre_all
 				.rdb_プロファイルのみ.Checked = pre_pro
 				.rdb_2ゾーン.Checked = pre_2z

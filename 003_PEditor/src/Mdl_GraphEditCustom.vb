@@ -280,7 +280,7 @@ Public g_bleCntAreaPaintFlag As Boolean = True
                             'Ver1.5.6.0 END 2021/02/05
                         Else
                             '通常
-                            .bleIncl = Not (g_PgmData2.str_Data(j, i + 11) = rm.GetString("ON_F"))
+                            .bleIncl = Not (g_PgmData2.str_Data(j, If(i = 0, 11, i + 12)) = rm.GetString("ON_F"))
 
                             'Ver1.5.3.1 START 2020/08/20
                             .bleNot = (g_PgmData2.str_Data(j, i + 1) = rm.getstring("NAS")) Or (g_PgmData2.str_Data(j, i + 1) = "")

@@ -16,7 +16,7 @@ Public Class DialogTests
 
     ''' <summary>Behind the registry gate, from the settings as they were; Dispose puts them back.</summary>
     Public Sub New()
-        Registry.CurrentUser.CreateSubKey("Software\FENBENOR\P-Editor").SetValue("PGEDIT", 1, RegistryValueKind.DWord)
+        SetRegistryValue("Software\FENBENOR\P-Editor", "PGEDIT", 1, RegistryValueKind.DWord)
         If IO.File.Exists(ini) Then iniText = IO.File.ReadAllText(ini)
         before = g_PrgInit.PrgInit.Clone
     End Sub

@@ -9,7 +9,7 @@ Public Class FrmEditColdTests
 
     Public Sub New()
         ' The editor starts only behind its registry gate (in the tests' scratch HOME).
-        Registry.CurrentUser.CreateSubKey("Software\FENBENOR\P-Editor").SetValue("PGEDIT", 1, RegistryValueKind.DWord)
+        SetRegistryValue("Software\FENBENOR\P-Editor", "PGEDIT", 1, RegistryValueKind.DWord)
         ' UpgmFile reads its templates from INIT beside the editor's assembly (xunit runs a shadow copy of it).
         Dim init As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(UpgmFile).Assembly.Location), "INIT")
         IO.Directory.CreateDirectory(init)
@@ -272,6 +272,27 @@ Public Class FrmEditColdTests
                               End Sub)
                 Dim u As UpgmFile = Read(file)
                 Assert.Equal({1, 100000, 100000}, {u.r.header.d_pattern_type, u.r.header.base_sv_max(0, 0), BE(u.r.pgm_step(0).para.sv(0)) \ 1})
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub InitialSettings_Cancel_KeepsTheTsbSchedule()
+        Run(Sub()
+                Editing(WriteCold(3), Sub(frm)
+                                          Assert.False(frm.grb_除霜.Enabled)
+                                          Meeting(Of FrmInitCold)(Sub(d)
+                                                                      d.rdb_TSA.PerformClick()
+                                                                      d.cmd_Cancel.PerformClick()
+                                                                  End Sub, AddressOf frm.TSM_Edit_Chang.PerformClick)
+                                          Assert.False(frm.grb_除霜.Enabled)
+                                          ' The dialog opened again still has TSB chosen.
+                                          Dim tsb As Boolean = False
+                                          Meeting(Of FrmInitCold)(Sub(d)
+                                                                      tsb = d.rdb_TSB.Checked
+                                                                      d.cmd_Cancel.PerformClick()
+                                                                  End Sub, AddressOf frm.TSM_Edit_Chang.PerformClick)
+                                          Assert.True(tsb)
+                                      End Sub)
             End Sub)
     End Sub
 

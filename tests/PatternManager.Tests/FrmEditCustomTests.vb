@@ -9,7 +9,7 @@ Public Class FrmEditCustomTests
 
     ''' <summary>The two-step Custom program (25.0/50 for 10 min, 80.0/85 for 90 min) opened from the navigator.</summary>
     Private Shared Function OpenCustom(Optional ByVal answer As Action(Of FrmInit) = Nothing) As FrmEditCustom
-        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\FENBENOR\P-Editor").SetValue("PGEDIT", 1, Microsoft.Win32.RegistryValueKind.DWord)
+        SetRegistryValue("Software\FENBENOR\P-Editor", "PGEDIT", 1, Microsoft.Win32.RegistryValueKind.DWord)
         If g_Json Is Nothing Then g_Json = New clsJson   ' as the editor's Startup makes it
         Assert.Equal(enmPGDATA_TYPE.Custom, OpenProgram(WriteProgram(enmPGDATA_TYPE.Custom, "custom.pgm"), answer))
         Return P_Editor.My.MyProject.Forms.FrmEditCustom
@@ -292,6 +292,40 @@ Public Class FrmEditCustomTests
                     click(6000, 60, 60)
                     Assert.Equal({MsgStrAdjustment(rm.getString("T_GRAPH_DEL_Q"))}, Answering(DialogResult.OK, AddressOf frm.cmd_GECancel.PerformClick))
                     Assert.Equal("60.0", g_PgmData2.str_Data(3, 1))
+                Finally
+                    frm.Dispose()
+                End Try
+            End Sub)
+    End Sub
+
+    ''' <summary>Graph edit OK keeps the ramp flags of the steps it did not change (humidity in column 13).</summary>
+    <Fact>
+    Public Sub GraphEdit_KeepsTheHumidityRamp()
+        Run(Sub()
+                Dim frm As FrmEditCustom = OpenCustom()
+                Try
+                    CType(Cell(frm, "cmb_Humi", 1), ComboBox).SelectedItem = rm.getString("ON_F")
+                    Assert.Equal(rm.getString("ON_F"), g_PgmData2.str_Data(2, 13))
+                    Meeting(Of frmPgmGraphInitCustom)(Sub(f) f.OK_Button.PerformClick(), AddressOf frm.cmd_Graph.PerformClick)
+                    frm.cmd_Ok.PerformClick()
+                    Assert.Equal(rm.getString("ON_F"), g_PgmData2.str_Data(2, 13))
+                Finally
+                    frm.Dispose()
+                End Try
+            End Sub)
+    End Sub
+
+    ''' <summary>Each counter row reads "from ～ to, count 回", as in FrmEdit.</summary>
+    <Fact>
+    Public Sub CounterRows_ReadFromToCountTimes()
+        Run(Sub()
+                Dim frm As FrmEditCustom = OpenCustom()
+                Try
+                    For Each row As Control() In {New Control() {frm.NUD_Count1F, frm.Label8, frm.NUD_Count1T, frm.NUD_Count1, frm.Label12},
+                                                  New Control() {frm.NUD_Count2F, frm.Label9, frm.NUD_Count2T, frm.NUD_Count2, frm.Label13}}
+                        Assert.Equal(row, row.OrderBy(Function(c) c.Left))
+                        Assert.Equal({rm.getString("PG_CNT3"), rm.getString("PG_CNT4")}, {row(1).Text, row(4).Text})
+                    Next
                 Finally
                     frm.Dispose()
                 End Try

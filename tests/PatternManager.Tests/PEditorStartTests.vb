@@ -33,7 +33,7 @@ Public Class PEditorStartTests
     ''' <summary>Runs the Startup handler as the program starts (PGEDIT = 1, the given command line, the program data of a new process).</summary>
     Private Shared Sub Started(ParamArray args As String())
         g_PgmData1 = New g_StruPgmData : g_PgmData2 = New g_StruPgmData : g_PgmData3 = New g_StruPgmData
-        Registry.CurrentUser.CreateSubKey(RegKey).SetValue("PGEDIT", 1)
+        SetRegistryValue(RegKey, "PGEDIT", 1)
         Dim app As P_Editor.My.MyApplication = P_Editor.My.MyProject.Application
         app.SplashScreen = New LogoForm
         GetType(ConsoleApplicationBase).GetProperty("InternalCommandLine", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(app, New ObjectModel.ReadOnlyCollection(Of String)(args))
@@ -53,21 +53,23 @@ Public Class PEditorStartTests
         Run(Sub()
                 Keeping(Sub()
                             IO.File.WriteAllText(IO.Path.Combine(InitFolder(), "P-Editor.ini"), "[LanguageInf]" & vbLf & "Language=1" & vbLf)
-                            If value IsNot Nothing Then
-                                Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(RegKey)
-                                    key.SetValue("PGEDIT", value)
-                                End Using
-                            End If
+                            If value IsNot Nothing Then SetRegistryValue(RegKey, "PGEDIT", value)
                             Dim psi As New ProcessStartInfo("mono", """" & IO.Path.Combine(Application.StartupPath, "P-Editor.exe") & """") With {
                                 .UseShellExecute = False, .RedirectStandardOutput = True}
                             psi.EnvironmentVariables("MONO_ENV_OPTIONS") = "--trace=M:System.Windows.Forms.MessageBox:Show"
                             Dim shown As String
                             Using p As Process = Process.Start(psi)
-                                Task.Delay(60000).ContinueWith(Sub() If Not p.HasExited Then p.Kill())
-                                Do
-                                    shown = p.StandardOutput.ReadLine()
-                                Loop Until shown Is Nothing OrElse shown.Contains("ENTER:")
+                                ' Read on another thread and waited for, not guarded by a timer: no timer is left for the runner's unload.
+                                Dim reading As Task(Of String) = Task.Run(Function()
+                                                                              Dim line As String
+                                                                              Do
+                                                                                  line = p.StandardOutput.ReadLine()
+                                                                              Loop Until line Is Nothing OrElse line.Contains("ENTER:")
+                                                                              Return line
+                                                                          End Function)
+                                reading.Wait(60000)
                                 If Not p.HasExited Then p.Kill()
+                                shown = reading.Result
                             End Using
                             Dim en As New Resources.ResourceManager("P_Editor.P-Editor_en", GetType(FrmStart).Assembly)
                             Assert.Contains(":" & MsgStrAdjustment(en.GetString("START_UP_FAIL")) & "], [STRING:", shown)

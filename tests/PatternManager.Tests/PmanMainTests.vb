@@ -27,7 +27,7 @@ Public Class PmanMainTests
     ''' <summary>Sets the value (Nothing: no key) and reads it as Startup does.</summary>
     Private Shared Sub SetRegistry(ByVal key As String, ByVal name As String, ByVal value As Object, ByVal cmd As enmCMD)
         Registry.CurrentUser.DeleteSubKeyTree(key, False)
-        If value IsNot Nothing Then Registry.CurrentUser.CreateSubKey(key).SetValue(name, value)
+        If value IsNot Nothing Then SetRegistryValue(key, name, value)
         CallPrivate(PmanMain.My.MyProject.Application, "getRegistry", key, name, cmd)
     End Sub
 

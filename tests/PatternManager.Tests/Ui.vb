@@ -1,6 +1,7 @@
 Imports System.Collections.Concurrent
 Imports System.Reflection
 Imports System.Threading
+Imports Microsoft.Win32
 
 <Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
 
@@ -106,6 +107,26 @@ Public Module Ui
             t.Dispose()
         End Try
         Xunit.Assert.Empty(names)
+    End Sub
+
+    Private registrySaved As Date
+
+    ''' <summary>
+    ''' Sets a value under HKCU. Mono saves a written key 3 s later on a System.Threading.Timer that nothing can
+    ''' stop, and one that fires while the runner unloads the test domain can hang the unload; so the unload
+    ''' first waits until the last of those saves has run.
+    ''' </summary>
+    Public Sub SetRegistryValue(ByVal key As String, ByVal name As String, ByVal value As Object, Optional ByVal kind As RegistryValueKind = RegistryValueKind.Unknown)
+        Using k As RegistryKey = Registry.CurrentUser.CreateSubKey(key)
+            If kind = RegistryValueKind.Unknown Then k.SetValue(name, value) Else k.SetValue(name, value, kind)
+        End Using
+        If registrySaved = Date.MinValue Then
+            AddHandler AppDomain.CurrentDomain.DomainUnload, Sub()
+                                                                 Dim left As TimeSpan = registrySaved - Now
+                                                                 If left > TimeSpan.Zero Then Thread.Sleep(left)
+                                                             End Sub
+        End If
+        registrySaved = Now.AddSeconds(4)
     End Sub
 
     ''' <summary>Lets queued window messages and timers run for the given time.</summary>
