@@ -1,5 +1,4 @@
 Imports Xunit
-Imports Microsoft.Win32
 Imports P_Editor
 Imports P_Editor.Module1
 
@@ -16,7 +15,7 @@ Public Class DialogTests
 
     ''' <summary>Behind the registry gate, from the settings as they were; Dispose puts them back.</summary>
     Public Sub New()
-        SetRegistryValue("Software\FENBENOR\P-Editor", "PGEDIT", 1, RegistryValueKind.DWord)
+        SetRegistryValue("Software\FENBENOR\P-Editor", "PGEDIT", 1)
         If IO.File.Exists(ini) Then iniText = IO.File.ReadAllText(ini)
         before = g_PrgInit.PrgInit.Clone
     End Sub

@@ -9,7 +9,7 @@ Public Class FrmEditColdTests
 
     Public Sub New()
         ' The editor starts only behind its registry gate (in the tests' scratch HOME).
-        SetRegistryValue("Software\FENBENOR\P-Editor", "PGEDIT", 1, RegistryValueKind.DWord)
+        SetRegistryValue("Software\FENBENOR\P-Editor", "PGEDIT", 1)
         ' UpgmFile reads its templates from INIT beside the editor's assembly (xunit runs a shadow copy of it).
         Dim init As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(UpgmFile).Assembly.Location), "INIT")
         IO.Directory.CreateDirectory(init)

@@ -9,7 +9,7 @@ Public Class FrmEditCustomTests
 
     ''' <summary>The two-step Custom program (25.0/50 for 10 min, 80.0/85 for 90 min) opened from the navigator.</summary>
     Private Shared Function OpenCustom(Optional ByVal answer As Action(Of FrmInit) = Nothing) As FrmEditCustom
-        SetRegistryValue("Software\FENBENOR\P-Editor", "PGEDIT", 1, Microsoft.Win32.RegistryValueKind.DWord)
+        SetRegistryValue("Software\FENBENOR\P-Editor", "PGEDIT", 1)
         If g_Json Is Nothing Then g_Json = New clsJson   ' as the editor's Startup makes it
         Assert.Equal(enmPGDATA_TYPE.Custom, OpenProgram(WriteProgram(enmPGDATA_TYPE.Custom, "custom.pgm"), answer))
         Return P_Editor.My.MyProject.Forms.FrmEditCustom

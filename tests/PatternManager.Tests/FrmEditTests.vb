@@ -7,7 +7,7 @@ Public Class FrmEditTests
 
     Public Sub New()
         ' Behind the editor's registry gate, as a user who may start it.
-        SetRegistryValue("Software\FENBENOR\P-Editor", "PGEDIT", 1, Microsoft.Win32.RegistryValueKind.DWord)
+        SetRegistryValue("Software\FENBENOR\P-Editor", "PGEDIT", 1)
     End Sub
 
     ''' <summary>Opens a two-step program of the type from the navigator into FrmEdit, FrmInit answered by Cancel.</summary>

@@ -9,7 +9,7 @@ Public Class FrmEditTriTests
 
     Public Sub New()
         ' Behind the editor's registry gate, as a user who may start it.
-        SetRegistryValue("Software\FENBENOR\P-Editor", "PGEDIT", 1, Microsoft.Win32.RegistryValueKind.DWord)
+        SetRegistryValue("Software\FENBENOR\P-Editor", "PGEDIT", 1)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

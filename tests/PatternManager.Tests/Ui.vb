@@ -112,13 +112,13 @@ Public Module Ui
     Private registrySaved As Date
 
     ''' <summary>
-    ''' Sets a value under HKCU. Mono saves a written key 3 s later on a System.Threading.Timer that nothing can
+    ''' Sets a value under HKCU (an Integer is a DWORD). Mono saves a written key 3 s later on a System.Threading.Timer that nothing can
     ''' stop, and one that fires while the runner unloads the test domain can hang the unload; so the unload
     ''' first waits until the last of those saves has run.
     ''' </summary>
-    Public Sub SetRegistryValue(ByVal key As String, ByVal name As String, ByVal value As Object, Optional ByVal kind As RegistryValueKind = RegistryValueKind.Unknown)
+    Public Sub SetRegistryValue(ByVal key As String, ByVal name As String, ByVal value As Object)
         Using k As RegistryKey = Registry.CurrentUser.CreateSubKey(key)
-            If kind = RegistryValueKind.Unknown Then k.SetValue(name, value) Else k.SetValue(name, value, kind)
+            k.SetValue(name, value)
         End Using
         If registrySaved = Date.MinValue Then
             AddHandler AppDomain.CurrentDomain.DomainUnload, Sub()
