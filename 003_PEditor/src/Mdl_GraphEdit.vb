@@ -216,12 +216,12 @@ Partial Module Mdl_GraphEdit
                         If i = 1 AndAlso g_PrgInit.PrgInit.lngHumi = 1 AndAlso
                             g_GD(0).GDI(g_GD(0).intCnt).bleNot = True Then
                             '温度が制御なしの場合は湿度も制御なし
-                            .bleIncl = Not (g_PgmData1.str_Data(n, i + 11) = rm.getString("ON_F"))  '前設定制御範囲を含む
+                            .bleIncl = Not (g_PgmData1.str_Data(n, If(i = 0, 11, i + 12)) = rm.getString("ON_F"))  '前設定制御範囲を含む
                             .bleNot = True      '制御なし
                         Else
-                            ' Column 11 + i is the include flag for this curve. ON clears bleIncl,
+                            ' Column 11, 13 or 14 is the include flag for this curve. ON clears bleIncl,
                             ' and any other text, including empty, sets it.
-                            .bleIncl = Not (g_PgmData1.str_Data(n, i + 11) = rm.getString("ON_F"))  '前設定制御範囲を含む
+                            .bleIncl = Not (g_PgmData1.str_Data(n, If(i = 0, 11, i + 12)) = rm.getString("ON_F"))  '前設定制御範囲を含む
                             .bleNot = (g_PgmData1.str_Data(n, i + 1) = rm.getstring("NAS") Or
                                         g_PgmData1.str_Data(n, i + 1) = "")      '制御なし
                         End If

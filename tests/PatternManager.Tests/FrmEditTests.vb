@@ -237,6 +237,23 @@ Public Class FrmEditTests
             End Sub)
     End Sub
 
+    ''' <summary>Graph edit OK keeps the humidity ramp of a step that was not edited.</summary>
+    <Fact>
+    Public Sub Graph_KeepsTheHumidityRamp()
+        Run(Sub()
+                Dim frm As FrmEdit = OpenEdit()
+                Try
+                    CType(Cells(frm, "cmb_Humi")(1), ComboBox).SelectedItem = rm.getString("ON_F")
+                    Assert.Equal(rm.getString("ON_F"), g_PgmData1.str_Data(2, 13))
+                    Meeting(Of frmPgmGraphInit)(Sub(f) f.OK_Button.PerformClick(), AddressOf frm.cmd_Graph.PerformClick)
+                    frm.cmd_Ok.PerformClick()
+                    Assert.Equal(rm.getString("ON_F"), g_PgmData1.str_Data(2, 13))
+                Finally
+                    frm.Hide()
+                End Try
+            End Sub)
+    End Sub
+
     <Fact>
     Public Sub Print_PagesAreDrawn()
         Run(Sub()
