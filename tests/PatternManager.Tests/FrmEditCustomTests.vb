@@ -341,17 +341,7 @@ Public Class FrmEditCustomTests
         Run(Sub()
                 Dim frm As FrmEditCustom = OpenCustom()
                 Try
-                    Dim pages As New List(Of Drawing.Bitmap)
-                    Dim more As Boolean = True
-                    While more AndAlso pages.Count < 10
-                        pages.Add(New Drawing.Bitmap(1169, 827))
-                        Using g As Drawing.Graphics = Drawing.Graphics.FromImage(pages.Last())
-                            g.Clear(Drawing.Color.White)
-                            Dim e As New Drawing.Printing.PrintPageEventArgs(g, New Drawing.Rectangle(25, 25, 1119, 777), New Drawing.Rectangle(0, 0, 1169, 827), Nothing)
-                            CallPrivate(frm.PrintDocument1, "OnPrintPage", e)
-                            more = e.HasMorePages
-                        End Using
-                    End While
+                    Dim pages As List(Of Drawing.Bitmap) = PrintPages(frm.PrintDocument1)
                     Assert.Equal(3, pages.Count)
                     For Each page In pages   ' each page carries a drawing, not just its title
                         Assert.InRange(Enumerable.Range(0, 78 * 110).Count(Function(k) page.GetPixel(10 + (k Mod 110) * 10, 40 + (k \ 110) * 10).ToArgb() <> -1), 30, 78 * 110)

@@ -87,23 +87,6 @@ Public Class FrmEditTriTests
         CallPrivate(frm.Pic_GE, "OnMouseUp", at(If(toTime < 0, time, toTime)))
     End Sub
 
-    ''' <summary>
-    ''' Raises the document's PrintPage for each page on an A4 landscape bitmap at 100 dpi, as a print
-    ''' controller would: Mono prints only to an installed printer, and there is none here.
-    ''' </summary>
-    Private Shared Function PrintPages(ByVal doc As Printing.PrintDocument) As List(Of Bitmap)
-        Dim pages As New List(Of Bitmap)
-        Dim e As Printing.PrintPageEventArgs
-        Do
-            pages.Add(New Bitmap(1169, 827))
-            Dim g As Graphics = Graphics.FromImage(pages(pages.Count - 1))
-            g.Clear(Color.White)
-            e = New Printing.PrintPageEventArgs(g, New Rectangle(25, 25, 1119, 777), New Rectangle(0, 0, 1169, 827), Nothing)
-            CallPrivate(doc, "OnPrintPage", e)
-        Loop While e.HasMorePages AndAlso pages.Count < 20
-        Return pages
-    End Function
-
     ' ---- issue 6: the editor opens laid out, and the handlers written for it ----
 
     <Fact>
