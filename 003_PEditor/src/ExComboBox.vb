@@ -120,6 +120,7 @@ Public Class ExComboBox : Inherits ComboBox
         If Me.Items.Count <> 0 Then
             If Me.Enabled Then
                 Me.SelectedIndex = 0
+                _selected = Me.Items(0).ToString()
             Else
                 old_SelectedIndex = 0
             End If
@@ -192,10 +193,10 @@ Public Class ExComboBox : Inherits ComboBox
         edit = edit And Not IIf(_isBigEndian, ntohl(mask), mask)
 
         Dim send As Integer = 0
-        ' The DisabledValue entry is masked but not byte-swapped; without one, the cleared field
-        ' stays zero.
-        If Not IsNothing(_DisabledValue) AndAlso 0 < _DisabledValue.Length Then send = mask And _DisabledValue(0)
-        If Me.Enabled AndAlso Not IsNothing(_selected) Then
+        ' The DisabledValue entry is a word in its stored byte order, so it is masked with the swapped
+        ' mask; without one, the cleared field stays zero.
+        If Not IsNothing(_DisabledValue) AndAlso 0 < _DisabledValue.Length Then send = IIf(_isBigEndian, ntohl(mask), mask) And _DisabledValue(0)
+        If Me.Enabled AndAlso Not IsNothing(MyBase.SelectedItem) Then
             send = mask And Me.SelectedItem.Value(0)
             send = IIf(_isBigEndian, ntohl(send), send)
         End If
@@ -216,7 +217,7 @@ Public Class ExComboBox : Inherits ComboBox
         Dim send As Integer = 0
         If "OFF" <> _selected AndAlso "" <> _selected AndAlso "無効" <> _selected Then
             If Not IsNothing(_DisabledValue) AndAlso 0 < _DisabledValue.Length Then send = mask And _DisabledValue(0)
-            If Me.Enabled AndAlso Not IsNothing(Me.SelectedItem) Then
+            If Me.Enabled AndAlso Not IsNothing(MyBase.SelectedItem) Then
                 send = mask And Me.SelectedItem.Value(0)
                 send = IIf(_isBigEndian, ntohl(send), send)
             End If
@@ -238,7 +239,7 @@ Public Class ExComboBox : Inherits ComboBox
 
         Dim send As Integer = 0
         If Not IsNothing(_DisabledValue) AndAlso 0 < _DisabledValue.Length Then send = mask And _DisabledValue(0)
-        If Me.Enabled AndAlso Not IsNothing(Me.SelectedItem) Then
+        If Me.Enabled AndAlso Not IsNothing(MyBase.SelectedItem) Then
             send = mask And Me.SelectedItem.Value(0)
             send = IIf(_isBigEndian, ntohl(send), send)
         End If
@@ -251,7 +252,7 @@ Public Class ExComboBox : Inherits ComboBox
 
         send = 0
         If Not IsNothing(_DisabledValue) AndAlso 1 < _DisabledValue.Length Then send = mask And _DisabledValue(1)
-        If Me.Enabled AndAlso Not IsNothing(Me.SelectedItem) Then
+        If Me.Enabled AndAlso Not IsNothing(MyBase.SelectedItem) Then
             send = mask And Me.SelectedItem.Value(1)
             send = IIf(_isBigEndian, ntohl(send), send)
         End If
@@ -271,7 +272,7 @@ Public Class ExComboBox : Inherits ComboBox
         Dim send As Integer = 0
         If "OFF" <> _selected AndAlso "" <> _selected AndAlso "無効" <> _selected Then
             If Not IsNothing(_DisabledValue) AndAlso 0 < _DisabledValue.Length Then send = mask And _DisabledValue(0)
-            If Me.Enabled AndAlso Not IsNothing(Me.SelectedItem) Then
+            If Me.Enabled AndAlso Not IsNothing(MyBase.SelectedItem) Then
                 send = mask And Me.SelectedItem.Value(0)
                 send = IIf(_isBigEndian, ntohl(send), send)
             End If
@@ -285,7 +286,7 @@ Public Class ExComboBox : Inherits ComboBox
         send = 0
         If "OFF" <> _selected AndAlso "" <> _selected AndAlso "無効" <> _selected Then
             If Not IsNothing(_DisabledValue) AndAlso 1 < _DisabledValue.Length Then send = mask And _DisabledValue(1)
-            If Me.Enabled AndAlso Not IsNothing(Me.SelectedItem) Then
+            If Me.Enabled AndAlso Not IsNothing(MyBase.SelectedItem) Then
                 send = mask And Me.SelectedItem.Value(1)
                 send = IIf(_isBigEndian, ntohl(send), send)
             End If
