@@ -532,8 +532,6 @@ C:
             ' row.
             str_CopyData(0) = intRow
 
-            SetBleChagePrg(True)
-
         Catch ex As Exception
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
