@@ -103,8 +103,8 @@ Partial Public Class FrmEdit
                     ' Pressure is drawn first, then humidity, then temperature, so temperature
                     ' lies on top where traces cross.
                     bleSetStartPoint = True
-                    ' The pressure trace is drawn when lngPress is 1, or when lngType is 0 or 5.
-                    If Not (g_PrgInit.PrgInit.lngPress <> 1 And (g_PrgInit.PrgInit.lngType <> 0 And 5 <> g_PrgInit.PrgInit.lngType)) Then
+                    ' The pressure trace is drawn when lngPress is 1 and lngType is neither 0 nor 5.
+                    If g_PrgInit.PrgInit.lngPress = 1 And (g_PrgInit.PrgInit.lngType <> 0 And 5 <> g_PrgInit.PrgInit.lngType) Then
 
                         ' Steps whose column 5 is air exposure, vacuuming, inert or off get no
                         ' pressure line. A previous step in one of these modes is treated like a
@@ -355,7 +355,15 @@ Partial Public Class FrmEdit
             cmd_LeftP.Enabled = intTopStep > 0
             cmd_RightP.Enabled = intTopStep < 99 - intStepCnt
         Catch ex As Exception
+            pic_Graph.Visible = True
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Finally
+            If grpWORK IsNot Nothing Then grpWORK.Dispose()
+            If txtFont IsNot Nothing Then txtFont.Dispose()
+            If penTemp IsNot Nothing Then penTemp.Dispose()
+            If penHumi IsNot Nothing Then penHumi.Dispose()
+            If linePen IsNot Nothing Then linePen.Dispose()
+            If penPress IsNot Nothing Then penPress.Dispose()
         End Try
     End Sub
 
