@@ -38,6 +38,7 @@ Partial Public Class FrmEdit
         Dim prFontSmall As New System.Drawing.Font(rm.GetString("FONT").ToString(), 6)
         Dim prpenTbl As New System.Drawing.Pen(Color.Black, 0.75)
         Dim prpenLine As New System.Drawing.Pen(Color.Black, 0.25)
+        Try
         ' The table starts 30 units left of the margin to gain width for the columns.
         Dim sngMarginBoundsLeft As Single = e.MarginBounds.Left - 30
         Dim sngMarginBoundsTop As Single = e.MarginBounds.Top
@@ -337,7 +338,7 @@ Partial Public Class FrmEdit
                 sngMarginBoundsTop = e.MarginBounds.Top
                 sngMarginBoundsRight = e.MarginBounds.Right
                 sngMarginBoundsBottom = e.MarginBounds.Bottom
-                Dim bakTime As New Mdl_GraphEdit.g_GraphJiku
+                Static bakTime As New Mdl_GraphEdit.g_GraphJiku
 
                 ' Only the first graph page saves the axis and starts the time window at 0.
                 If PrintPageCnt = 0 Then
@@ -415,7 +416,7 @@ Partial Public Class FrmEdit
 
                 Dim round As Integer = e.MarginBounds.Top \ 2
 
-                Dim title1Width As Integer = e.Graphics.MeasureString(strTitle2, prFont, c_MaxPixel).Width \ 2
+                Dim title1Width As Integer = e.Graphics.MeasureString(strTitle1, prFont, c_MaxPixel).Width \ 2
                 e.Graphics.DrawString(strTitle1, prFont, Brushes.Black, (sngMarginBoundsLeft + sngMarginBoundsRight) \ 2 - title1Width, round)
 
                 'タイトルの日付
@@ -434,7 +435,7 @@ Partial Public Class FrmEdit
                 GraphMove(pic_GraphPrint, intSimTopStep, intSimStepCount)     '指定ページへ移動
 
                 Dim BesBairitsuX As Double = (sngMarginBoundsRight - sngMarginBoundsLeft) / (pic_GraphPrint.Image.Width)
-                Dim BesBairitsuY As Double = (sngMarginBoundsBottom - sngMarginBoundsTop) / (pic_GraphPrint.Image.Height)
+                Dim BesBairitsuY As Double = (sngMarginBoundsBottom - sngMarginBoundsTop - 30 * (imageCnt - 1)) / (pic_GraphPrint.Image.Height * imageCnt)
                 Dim Bairitsu As Double = IIf(BesBairitsuX < BesBairitsuY, BesBairitsuX, BesBairitsuY)
 
                 For i = 1 To imageCnt
@@ -442,7 +443,7 @@ Partial Public Class FrmEdit
                                          sngMarginBoundsLeft, sngMarginBoundsTop, _
                                          CInt(pic_GraphPrint.Image.Width * Bairitsu), _
                                          CInt(pic_GraphPrint.Image.Height * Bairitsu))
-                    sngMarginBoundsTop += pic_GraphPrint.Image.Size.Height + 30
+                    sngMarginBoundsTop += CInt(pic_GraphPrint.Image.Height * Bairitsu) + 30
                     intSimTopStep += intSimStepCount  'シミュレーション更新
                     ' The graph is moved only while the top step is 99 or less. Past that the
                     ' image is not regenerated.
@@ -468,6 +469,12 @@ Partial Public Class FrmEdit
                 End If
                 Exit Sub
         End Select
+        Finally
+            prFont.Dispose()
+            prFontSmall.Dispose()
+            prpenTbl.Dispose()
+            prpenLine.Dispose()
+        End Try
 
     End Sub
 
