@@ -119,6 +119,7 @@ Partial Public Class FrmEdit
         e.Graphics.DrawLine(pBlackFat, iVerticlePos(iVerticlePos.Length - 2), top, iVerticlePos(iVerticlePos.Length - 2), YPos)
 
         top = YPos
+        objFont.Dispose()
     End Sub
     Private Sub WritePgmInfo(ByVal e As PrintPageEventArgs, ByVal c_BaseLineSkip As Integer, ByVal objFont As System.Drawing.Font, ByVal X As Integer, ByRef Y As Integer, ByVal VirtualRun As Boolean)
         Dim s_FileName As String = rm.GetString("FILE_NAME") & "："
