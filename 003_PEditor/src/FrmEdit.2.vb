@@ -69,6 +69,7 @@ Partial Public Class FrmEdit
             Me.lblWarnDevHumiMin.Text = rm.getString("LOWER")
             Me.lblWarnDevHumiMax.Text = rm.getString("UPPER")
             NUD_WarnDevTempMin.Text = ""
+            NUD_WarnDevTempMax.Text = ""
             NUD_WarnDevHumiMin.Text = ""
             NUD_WarnDevHumiMax.Text = ""
 
@@ -87,6 +88,8 @@ Partial Public Class FrmEdit
             cmd_Graph.Text = rm.getString("PG_SYU1")
 
             'Graph用ボタンビットマップ
+            If bmpGraph IsNot Nothing Then bmpGraph.Dispose()
+            If bmpGraphSelect IsNot Nothing Then bmpGraphSelect.Dispose()
             bmpGraph = New Bitmap(My.Resources.Graph)
             ' FromOle reads intTransparentRGB as an OLE color. Pixels of that color become
             ' transparent, so the bitmap blends into the button face.
@@ -105,6 +108,7 @@ Partial Public Class FrmEdit
 
             'カーソル移動ボタン2011/6/29
 
+            If cmd_Left.Image IsNot Nothing Then cmd_Left.Image.Dispose()
             bmp = New Bitmap(My.Resources.Left)
             bmp.MakeTransparent(ColorTranslator.FromOle(intTransparentRGB))
             ' The same Bitmap instance backs both the list cursor button and the graph-screen
@@ -112,16 +116,19 @@ Partial Public Class FrmEdit
             cmd_Left.Image = bmp
             cmd_GE_Left.Image = bmp
 
+            If cmd_Right.Image IsNot Nothing Then cmd_Right.Image.Dispose()
             bmp = New Bitmap(My.Resources.Right)
             bmp.MakeTransparent(ColorTranslator.FromOle(intTransparentRGB))
             cmd_Right.Image = bmp
             cmd_GE_Right.Image = bmp
 
+            If cmd_LeftP.Image IsNot Nothing Then cmd_LeftP.Image.Dispose()
             bmp = New Bitmap(My.Resources.LeftPage)
             bmp.MakeTransparent(ColorTranslator.FromOle(intTransparentRGB))
             cmd_LeftP.Image = bmp
             cmd_GE_LeftP.Image = bmp
 
+            If cmd_RightP.Image IsNot Nothing Then cmd_RightP.Image.Dispose()
             bmp = New Bitmap(My.Resources.RightPage)
             bmp.MakeTransparent(ColorTranslator.FromOle(intTransparentRGB))
             cmd_RightP.Image = bmp
@@ -141,6 +148,7 @@ Partial Public Class FrmEdit
             Cmd_Print.Text = rm.getString("GR_PRINT")
             ' A separate variable keeps the print icon distinct from the shared cursor icons
             ' above.
+            If Cmd_Print.Image IsNot Nothing Then Cmd_Print.Image.Dispose()
             Dim bmp2 As New Bitmap(My.Resources.Print)
             bmp2.MakeTransparent(ColorTranslator.FromOle(intTransparentRGB))
             Cmd_Print.Image = bmp2
@@ -180,6 +188,8 @@ Partial Public Class FrmEdit
             cmd_Ok.Text = rm.getString("GR_OK")
 
             'リストです。
+            If bmpList IsNot Nothing Then bmpList.Dispose()
+            If bmpListSelect IsNot Nothing Then bmpListSelect.Dispose()
             bmpList = New Bitmap(My.Resources.List)
             bmpList.MakeTransparent(ColorTranslator.FromOle(intTransparentRGB))
             bmpListSelect = New Bitmap(My.Resources.ListSelect)
@@ -189,11 +199,13 @@ Partial Public Class FrmEdit
             cmd_Ok.Image = bmpListSelect
 
             cmd_GECancel.Text = rm.getString("GR_RET")
+            If cmd_GECancel.Image IsNot Nothing Then cmd_GECancel.Image.Dispose()
             bmp = New Bitmap(My.Resources.Cancel)
             bmp.MakeTransparent(ColorTranslator.FromOle(intTransparentRGB))
             cmd_GECancel.Image = bmp
 
             cmd_Save.Text = rm.getString("GR_SAVE")
+            If cmd_Save.Image IsNot Nothing Then cmd_Save.Image.Dispose()
             bmp = New Bitmap(My.Resources.Save)
             bmp.MakeTransparent(ColorTranslator.FromOle(intTransparentRGB))
             cmd_Save.Image = bmp
@@ -1233,12 +1245,18 @@ Partial Public Class FrmEdit
             grb_WarnDevPress.Visible = CON
 
             '回数＆合計必須チェック
+            RemoveHandler NUD_Count1.Leave, AddressOf NumericUpDown_Leave
             AddHandler NUD_Count1.Leave, AddressOf NumericUpDown_Leave
             ' The six count fields share one Leave handler.
+            RemoveHandler NUD_Count1F.Leave, AddressOf NumericUpDown_Leave
             AddHandler NUD_Count1F.Leave, AddressOf NumericUpDown_Leave
+            RemoveHandler NUD_Count1T.Leave, AddressOf NumericUpDown_Leave
             AddHandler NUD_Count1T.Leave, AddressOf NumericUpDown_Leave
+            RemoveHandler NUD_Count2.Leave, AddressOf NumericUpDown_Leave
             AddHandler NUD_Count2.Leave, AddressOf NumericUpDown_Leave
+            RemoveHandler NUD_Count2F.Leave, AddressOf NumericUpDown_Leave
             AddHandler NUD_Count2F.Leave, AddressOf NumericUpDown_Leave
+            RemoveHandler NUD_Count2T.Leave, AddressOf NumericUpDown_Leave
             AddHandler NUD_Count2T.Leave, AddressOf NumericUpDown_Leave
 
             ' Applies the layout held since SuspendLayout.
