@@ -25,8 +25,8 @@ Partial Public Class FrmEdit
     ''' box and returns False.
     ''' </summary>
     Public Function Load_PRGDATA(ByVal strFileName As String, Optional ByVal blnVisible As Boolean = False) As Boolean
-        ' ListMoveCancel is set True for the whole load. It is cleared only on the success path,
-        ' just before the scroll bar value is set.
+        ' ListMoveCancel is set True for the whole load. It is cleared just before the scroll bar
+        ' value is set, and in any case when the load ends.
         ListMoveCancel = True
         Load_PRGDATA = False
         Try
@@ -420,8 +420,11 @@ Partial Public Class FrmEdit
         Catch ex As Exception
             ' The message shows the stack trace and the exception message. The return value stays
             ' False from the assignment at 63.
+            Me.Cursor = Cursors.Default
             MessageBox.Show(ex.StackTrace & ":" & ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
+        Finally
+            ListMoveCancel = False
         End Try
 
     End Function
