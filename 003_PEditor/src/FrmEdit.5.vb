@@ -190,6 +190,17 @@ Partial Public Class FrmEdit
             g_PgmData1.strPgmNameFull = Me.SaveFileDialog.FileName.Trim
             g_PgmData1.DataIdxInf.strPgmName = txt_PrgName.Text.Trim '名称
 
+            ''スタート-----------------------
+            If cmb_StartTemp.SelectedIndex = 2 Then
+                g_PgmData1.DataIdxInf.lngStart(0) = NUD_StartTemp.Value * 1000 '初期温度設定値
+            End If
+            If cmb_StartHumi.SelectedIndex = 2 AndAlso g_PrgInit.PrgInit.lngHumi = 1 Then
+                g_PgmData1.DataIdxInf.lngStart(1) = NUD_StartHumi.Value * 1000 '初期湿度設定値
+            End If
+            If cmb_StartPress.SelectedIndex = 2 AndAlso g_PrgInit.PrgInit.lngPress = 1 Then
+                g_PgmData1.DataIdxInf.lngStart(6) = NUD_StartPress.Value * 1000 '初期圧力設定値
+            End If
+
             '最後に開いた初期値ディレクトリを保存
             g_PrgInit.PrgInit.strFileDialogDir = Path.GetDirectoryName(Me.SaveFileDialog.FileName.Trim)
             ' The chosen directory is saved as soon as the dialog is confirmed, so it persists
