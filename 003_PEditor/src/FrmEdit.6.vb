@@ -203,17 +203,17 @@ Partial Public Class FrmEdit
                 lngTempMin = sngTempMin
             End If
 
-            ' This limit is held as Long, unlike the temperature and pressure limits. The value
-            ' that steps are compared against, and that the messages show, is therefore a whole
-            ' number.
-            Dim lngHumiMax As Long              '上限湿度
+            ' This limit is held as Single, like the temperature and pressure limits. The value
+            ' that steps are compared against, and that the messages show, therefore keeps any
+            ' fractional part.
+            Dim lngHumiMax As Single              '上限湿度
             If g_PgmData1.HedDBInf.blnWarnMax(1) Then
                 lngHumiMax = If(Convert.ToSingle(Me.NUD_WarnHumiMax.Value) > sngHumiMax, sngHumiMax, Me.NUD_WarnHumiMax.Value)
             Else
                 lngHumiMax = sngHumiMax
             End If
 
-            Dim lngHumiMin As Long              '下限湿度
+            Dim lngHumiMin As Single              '下限湿度
             If g_PgmData1.HedDBInf.blnWarnMin(1) Then
                 lngHumiMin = If(Convert.ToSingle(Me.NUD_WarnHumiMin.Value) > sngHumiMin, Me.NUD_WarnHumiMin.Value, sngHumiMin)
             Else
