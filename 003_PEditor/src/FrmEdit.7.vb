@@ -148,7 +148,10 @@ Partial Public Class FrmEdit
             ' Only Temp and DevMin boxes accept a minus sign.
             If txtName.EndsWith("Temp") Or txtName.EndsWith("DevMin") Then
             Else
-                If e.KeyChar = "-" Then e.Handled = True
+                If e.KeyChar = "-" Then
+                    e.Handled = True
+                    Exit Sub
+                End If
             End If
 
             ' A decimal point is accepted only in the boxes named here.
@@ -156,7 +159,10 @@ Partial Public Class FrmEdit
                 txtName.EndsWith("DevMax") Or txtName.EndsWith("DevMin") Or
                 txtName.EndsWith("InertMax") Or txtName.EndsWith("InertMin") Then
             Else
-                If e.KeyChar = "." Then e.Handled = True
+                If e.KeyChar = "." Then
+                    e.Handled = True
+                    Exit Sub
+                End If
             End If
 
             '選択状態へ
