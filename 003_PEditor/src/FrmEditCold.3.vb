@@ -261,7 +261,7 @@ Partial Public Class FrmEditCold
             .DisabledValue = New Integer() {init_pgm_index.para.status, ntohl(init_pgm_index.para.pdt_mon_stat)}
             .Items.Clear()
             If _FrmInitCold.rdb_TSD.Checked OrElse _FrmInitCold.rdb_TSE.Checked OrElse IsTSx_TSxChanged("TSA", "TSD") OrElse _
-                IsBitOn(index.para.pdt_mon_stat, 4) = 0 Then
+                IsBitOn(ntohl(index.para.pdt_mon_stat), 4) = 0 Then
                 .Items.Add(New ComboItem(rm.getString("C_OFF_0"), New Integer() {&H0, &H0}))
             End If
 
@@ -451,7 +451,7 @@ Partial Public Class FrmEditCold
                     lab_テストエリア制御.Enabled = False
 
                 Else
-                    .Visible = True
+                    .Enabled = True
                     lab_テストエリア制御.Enabled = True
                 End If
 
