@@ -467,6 +467,8 @@ Partial Public Class FrmEditCold
 		DrawString(New String() {lab_センサー.Text}, New Object() {Ecmb_センサー}, New String() {}, s, 2)
 		DrawString(New String() {lab_強制さらし移行時間.Text}, New Object() {Ttxt_強制さらし移行時間}, New String() {lab_分.Text}, s, 2)
 		DrawString(New String() {lab_補助冷却.Text}, New Object() {Ecmb_補助冷却}, New String() {}, s, 1)
+		s.strFmt.Dispose()
+		s.objFont.Dispose()
 	End Sub
 
 	''' <summary>
