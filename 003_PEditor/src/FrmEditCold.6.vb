@@ -90,10 +90,11 @@ Partial Public Class FrmEditCold
 
         If IsSetUpgmValue Then Exit Sub
         IsSetUpgmValue = True
+        Dim w_低温 As Double
         With Echk_エコ運転予冷
             ' Below -65 takes priority over the quick exposure check. The box is both disabled and
             ' unchecked so that a hidden check is not kept.
-            If CDbl(Me.Ntxt_低温さらし温度.Text) < -65 Then
+            If Double.TryParse(Me.Ntxt_低温さらし温度.Text, w_低温) AndAlso w_低温 < -65 Then
                 .Enabled = False
                 .Checked = False
             ElseIf Ecmb_さらし制御.SelectedItem.ToString = rm.getString("C_QUICK_EXP") Then '急速有の場合チェック無し + 使用不可
@@ -335,8 +336,9 @@ Partial Public Class FrmEditCold
                 .Enabled = True
             End If
         End With
+        Dim w_低温 As Double
         With Echk_エコ運転予冷
-            If CDbl(Me.Ntxt_低温さらし温度.Text) < -65 Then
+            If Double.TryParse(Me.Ntxt_低温さらし温度.Text, w_低温) AndAlso w_低温 < -65 Then
                 .Enabled = False
                 .Checked = False
             ElseIf Ecmb_さらし制御.SelectedItem.ToString = rm.getString("C_QUICK_EXP") Then '急速有の場合チェック無し + 使用不可
