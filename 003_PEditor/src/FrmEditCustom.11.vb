@@ -281,6 +281,7 @@ Partial Public Class FrmEditCustom
         Catch ex As Exception
             ' Any error in filling the rows is shown to the user instead of being raised to the
             ' caller.
+            ResumeLayout()
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
 
