@@ -488,7 +488,16 @@ Partial Public Class FrmEditCustom
         Catch ex As Exception
             ' Any exception, such as CSng failing on a non-numeric cell, stops the drawing at that
             ' point and is only reported in this box.
+            pic_Graph.Visible = True
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Finally
+            If fnt IsNot Nothing Then fnt.Dispose()
+            If pen1 IsNot Nothing Then pen1.Dispose()
+            If pen2 IsNot Nothing Then pen2.Dispose()
+            If penL IsNot Nothing Then penL.Dispose()
+            If pen4L IsNot Nothing Then pen4L.Dispose()
+            If pen5L IsNot Nothing Then pen5L.Dispose()
+            If g IsNot Nothing Then g.Dispose()
         End Try
     End Sub
 
