@@ -436,6 +436,8 @@ Partial Public Class FrmEditCustom
             ' move.
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
+        Finally
+            If objG IsNot Nothing Then objG.Dispose()
         End Try
     End Sub
 
