@@ -360,7 +360,7 @@ Partial Public Class FrmEditCustom
                 f_Bottom = e.MarginBounds.Bottom
                 'markタイトル印字時の処理-----------------------------------------------------------------------
                 Dim pY As Integer = e.MarginBounds.Top \ 2          'タイトルの戻り限界値
-                Dim iDisp As Integer = e.Graphics.MeasureString(strTitleG, font_M, c_MaxPixel).Width \ 2 'タイトルの半分の長さを拾ってくる
+                Dim iDisp As Integer = e.Graphics.MeasureString(strTitle, font_M, c_MaxPixel).Width \ 2 'タイトルの半分の長さを拾ってくる
 
                 '●印刷処理
 
@@ -401,7 +401,7 @@ Partial Public Class FrmEditCustom
                     e.Graphics.DrawImage(pic_GraphPrint.Image, f_Left, f_Top, _
                            CInt(pic_GraphPrint.Image.Width * f_Rat), CInt(pic_GraphPrint.Image.Height * f_Rat))
 
-                    f_Top += pic_GraphPrint.Image.Size.Height + 30
+                    f_Top += CInt(pic_GraphPrint.Image.Height * f_Rat) + 30
                     ' Carries over to the next page, since intSimTopStep is reset only when the
                     ' table finishes.
                     intSimTopStep += intSimStepCount
@@ -426,6 +426,10 @@ Partial Public Class FrmEditCustom
                     PrintMode = enmPrintMode.PRINT_GRAPH
                 End If
         End Select
+        font_M.Dispose()
+        font_S.Dispose()
+        pen_L.Dispose()
+        pen_S.Dispose()
     End Sub
 
 End Class
