@@ -281,8 +281,9 @@ Partial Public Class FrmEditCustom
     '''make new formInit and set pgm data and init prg infor
     Public Sub TSM_Edit_Chang_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSM_Edit_Chang.Click
 
+        Dim obj_FrmInit As FrmInit = Nothing
         Try
-            Dim obj_FrmInit As FrmInit = New FrmInit(g_PgmData2)
+            obj_FrmInit = New FrmInit(g_PgmData2)
 
             ' ShowDialog blocks until the dialog closes, and its result is read afterwards.
             obj_FrmInit.ShowDialog(Me)
@@ -312,6 +313,7 @@ Partial Public Class FrmEditCustom
         Catch ex As Exception
             ' Any exception while opening or applying the settings is shown as a warning box, and
             ' the handler returns.
+            If obj_FrmInit IsNot Nothing Then obj_FrmInit.Dispose()
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
 
