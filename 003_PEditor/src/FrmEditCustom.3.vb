@@ -77,6 +77,8 @@ Partial Public Class FrmEditCustom
 			cmd_Graph.Text = rm.getString("PG_SYU1") 'グラフ設定
 			' cmd_Graph starts with bmpGraph. bmpGraphSelect is only loaded into its field here,
 			' not put on a button.
+			If bmpGraph IsNot Nothing Then bmpGraph.Dispose()
+			If bmpGraphSelect IsNot Nothing Then bmpGraphSelect.Dispose()
 			bmpGraph = New System.Drawing.Bitmap(My.Resources.Graph)
 			' FromOle reads intTransparentRGB as an OLE color value. Pixels of exactly that color
 			' become transparent.
@@ -90,6 +92,7 @@ Partial Public Class FrmEditCustom
 			Dim bmp As Object
 			' new Bitmap makes a separate bitmap, so MakeTransparent changes this copy and not the
 			' resource image.
+			If cmd_Left.Image IsNot Nothing Then cmd_Left.Image.Dispose()
 			bmp = New System.Drawing.Bitmap(My.Resources.Left)
 			bmp.makeTransparent(ColorTranslator.FromOle(intTransparentRGB))
 			' One Bitmap instance is shared by cmd_Left and cmd_GE_Left. Disposing it through one
@@ -97,16 +100,19 @@ Partial Public Class FrmEditCustom
 			cmd_Left.Image = bmp '<<
 			cmd_GE_Left.Image = bmp '<<
 			Dim bmp1 As Object
+			If cmd_Right.Image IsNot Nothing Then cmd_Right.Image.Dispose()
 			bmp1 = New System.Drawing.Bitmap(My.Resources.Right)
 			bmp1.MakeTransparent(ColorTranslator.FromOle(intTransparentRGB))
 			cmd_Right.Image = bmp1 '>>
 			cmd_GE_Right.Image = bmp1 '>>
 			Dim bmp2 As Object
+			If cmd_LeftP.Image IsNot Nothing Then cmd_LeftP.Image.Dispose()
 			bmp2 = New System.Drawing.Bitmap(My.Resources.LeftPage)
 			bmp2.MakeTransparent(ColorTranslator.FromOle(intTransparentRGB))
 			cmd_LeftP.Image = bmp2 '<<1ページ
 			cmd_GE_LeftP.Image = bmp2 '<<1ページ
 			Dim bmp3 As Object
+			If cmd_RightP.Image IsNot Nothing Then cmd_RightP.Image.Dispose()
 			bmp3 = New System.Drawing.Bitmap(My.Resources.RightPage)
 			bmp3.MakeTransparent(ColorTranslator.FromOle(intTransparentRGB))
 			cmd_RightP.Image = bmp3 '>>1ページ
@@ -120,6 +126,7 @@ Partial Public Class FrmEditCustom
 			Rab_WallTemp.Text = rm.getString("GR_WALLTEMP") '壁面温度
 			Cmd_Print.Text = rm.getString("GR_PRINT") '印刷
 			Dim bmp4 As Object
+			If Cmd_Print.Image IsNot Nothing Then Cmd_Print.Image.Dispose()
 			bmp4 = New System.Drawing.Bitmap(My.Resources.Print)
 			bmp4.MakeTransparent(ColorTranslator.FromOle(intTransparentRGB))
 			Cmd_Print.Image = bmp4 '印刷
@@ -150,6 +157,8 @@ Partial Public Class FrmEditCustom
 
 			cmd_Ok.Text = rm.getString("GR_OK") 'OK
 			' cmd_Ok starts with bmpListSelect. bmpList is only loaded into its field here.
+			If bmpList IsNot Nothing Then bmpList.Dispose()
+			If bmpListSelect IsNot Nothing Then bmpListSelect.Dispose()
 			bmpList = New System.Drawing.Bitmap(My.Resources.List)
 			bmpList.MakeTransparent(ColorTranslator.FromOle(intTransparentRGB))
 			bmpListSelect = New System.Drawing.Bitmap(My.Resources.ListSelect)
@@ -158,11 +167,13 @@ Partial Public Class FrmEditCustom
 
 			cmd_GECancel.Text = rm.getString("GR_RET") '戻る
 			Dim bmp5 As Object
+			If cmd_GECancel.Image IsNot Nothing Then cmd_GECancel.Image.Dispose()
 			bmp5 = New System.Drawing.Bitmap(My.Resources.Cancel)
 			bmp5.MakeTransparent(ColorTranslator.FromOle(intTransparentRGB))
 			cmd_GECancel.Image = bmp5 'キャンセル
 			cmd_Save.Text = rm.getString("GR_SAVE") '保存
 			Dim bmp6 As Object
+			If cmd_Save.Image IsNot Nothing Then cmd_Save.Image.Dispose()
 			bmp6 = New System.Drawing.Bitmap(My.Resources.Save)
 			bmp6.MakeTransparent(ColorTranslator.FromOle(intTransparentRGB))
 			cmd_Save.Image = bmp6
@@ -967,6 +978,12 @@ Partial Public Class FrmEditCustom
 			cmb_Count2.Items.Add(rm.getString("OFF_F")) '無(F"5")
 
 			'サイクル設定のコントロールイベントハンドラのアドレス指定
+			RemoveHandler NUD_Count1.Leave, AddressOf NumericUpDown_Leave
+			RemoveHandler NUD_Count1F.Leave, AddressOf NumericUpDown_Leave
+			RemoveHandler NUD_Count1T.Leave, AddressOf NumericUpDown_Leave
+			RemoveHandler NUD_Count2.Leave, AddressOf NumericUpDown_Leave
+			RemoveHandler NUD_Count2F.Leave, AddressOf NumericUpDown_Leave
+			RemoveHandler NUD_Count2T.Leave, AddressOf NumericUpDown_Leave
 			AddHandler NUD_Count1.Leave, AddressOf NumericUpDown_Leave
 			AddHandler NUD_Count1F.Leave, AddressOf NumericUpDown_Leave
 			AddHandler NUD_Count1T.Leave, AddressOf NumericUpDown_Leave
