@@ -15,8 +15,8 @@ Partial Public Class FrmEditCustom
     ''' </summary>
     Public Function Load_PRGDATA(ByVal strFileName As String, Optional ByVal blnVisible As Boolean = False) As Boolean
         Dim er As enmPGREAD
-        ' This is cleared only on the success path, just before the list is repositioned, so it
-        ' stays True when the read fails or an exception occurs.
+        ' This is cleared just before the list is repositioned, and in any case when the load
+        ' ends.
         ListMoveCancel = True
         ' This default False is what a read error or a caught exception returns.
         Load_PRGDATA = False
@@ -403,7 +403,10 @@ Partial Public Class FrmEditCustom
         Catch ex As Exception
             ' Any exception, including an out-of-range Value or SelectedIndex above, lands here,
             ' and the function returns False.
+            Me.Cursor = Cursors.Default
             MessageBox.Show(ex.StackTrace & ":" & ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Finally
+            ListMoveCancel = False
         End Try
 
     End Function
