@@ -142,12 +142,14 @@ Partial Public Class FrmEditCustom
             ' Minus is allowed only in fields ending in Temp or DevMin.
             If (strSendName.EndsWith("Temp") = False And strSendName.EndsWith("DevMin") = False) And e.KeyChar = "-"c Then
                 e.Handled = True   'tÍcæ¤Æ]ÒÜê¹ñ
+                Exit Sub
             End If
             ' A decimal point is allowed only in fields ending in Temp, Humi, Press, DevMax or
             ' DevMin.
             If (strSendName.EndsWith("Temp") = False And strSendName.EndsWith("Humi") = False And strSendName.EndsWith("Press") = False And strSendName.EndsWith("DevMax") = False And strSendName.EndsWith("DevMin") = False) And e.KeyChar = "."c Then
                 e.Handled = True   '.ÍLÌbcæ¤Æ]ÒÜê¹ñ
                 'hbgÌÈíGhõZbgÉÈéÆµ½è¨©áôG¢iH)ç¢æ¤É«És¢
+                Exit Sub
             End If
 
             ' The first key that gets this far highlights the cell, and from then on KeyDown stops
