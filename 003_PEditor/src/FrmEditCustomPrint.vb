@@ -186,7 +186,7 @@ Partial Public Class FrmEditCustom
         strParam(27) = rm.GetString("TSON")
         strParam(28) = rm.GetString("TSOFF")
 
-        Dim fnt As New Font(rm.GetString("FONT").ToString, 6)
+        Using fnt As New Font(rm.GetString("FONT").ToString, 6)
 
         iLeftSpace = 0
         iTopSpace = 2
@@ -251,6 +251,7 @@ Partial Public Class FrmEditCustom
         ' Passes the position below the double rule back to the caller through ByRef, so the data
         ' rows start there.
         top = iCurTop
+        End Using
     End Sub
 
 #End Region
