@@ -139,7 +139,7 @@ Partial Public Class FrmEditTri
                             Dim TS As Object = AskTime(NowStepNo)
                             If g_PgmData3.str_Data(NowStepNo, 11) = rm.getString("ON_CR") Then
 
-                                txt_TimeH(i).Text = Convert.ToUInt32(TS.Hours).ToString("0000")
+                                txt_TimeH(i).Text = Convert.ToUInt32(Math.Floor(TS.TotalHours)).ToString("0000")
                                 txt_TimeM(i).Text = Convert.ToUInt32(TS.Minutes).ToString("00")
                                 txt_TimeS(i).Text = Convert.ToUInt32(TS.Seconds).ToString("00")
 
@@ -387,14 +387,14 @@ Partial Public Class FrmEditTri
                             End If
 
                             ' This runs after the step-advance block, so when the pressure option
-                            ' is on it sets the final enabled state of the time fields. Only an
-                            ' INERT step disables them, whatever the rate mode set above.
-                            txt_TimeH(i).Enabled = TempBool
+                            ' is on it sets the final enabled state of the time fields. An INERT
+                            ' step disables them, and rate mode or the seconds setting still apply.
+                            txt_TimeH(i).Enabled = TempBool AndAlso cmb_Temp(i).Text <> rm.getString("ON_CR")
                             txt_TimeH(i).BackColor = VB.IIf(TempBool, SystemColors.Window, SystemColors.Control)
 
-                            txt_TimeM(i).Enabled = TempBool
+                            txt_TimeM(i).Enabled = TempBool AndAlso cmb_Temp(i).Text <> rm.getString("ON_CR")
                             txt_TimeM(i).BackColor = VB.IIf(TempBool, SystemColors.Window, SystemColors.Control)
-                            txt_TimeS(i).Enabled = TempBool
+                            txt_TimeS(i).Enabled = TempBool AndAlso cmb_Temp(i).Text <> rm.getString("ON_CR") AndAlso g_PrgInit.PrgInit.lngCngRate = 1.0!
                             txt_TimeS(i).BackColor = VB.IIf(TempBool, SystemColors.Window, SystemColors.Control)
 
                             txt_InertCnt(i).Enabled = Not TempBool
@@ -434,7 +434,6 @@ Partial Public Class FrmEditTri
                         End If
 
                     Next i
-                    Me.ResumeLayout()
 
                 End With
 
@@ -463,6 +462,8 @@ Partial Public Class FrmEditTri
                 ' Any failure stops the loop where it happened. Rows before it keep their new
                 ' content and later rows keep their old content.
                 MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Finally
+                Me.ResumeLayout()
             End Try
 
             ' This is cleared outside the Try, so a caught error does not leave every later scroll
