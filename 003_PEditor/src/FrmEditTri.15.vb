@@ -439,6 +439,8 @@ Partial Public Class FrmEditTri
             Me.Refresh()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Finally
+            If G IsNot Nothing Then G.Dispose()
         End Try
     End Sub
 
@@ -467,9 +469,9 @@ Partial Public Class FrmEditTri
             ' An enabled start point is drawn from 0, or from the next value when intToNext has
             ' one (see below).
             If intFrom = 0 AndAlso Not .GDI(0).bleNot Then
-                sngFirstData = GetGraphData(0, enmKind.kindHumi)
+                sngFirstData = GetGraphData(0, g_GEI.int_Kind)
             Else
-                sngFirstData = GetGraphData(.GDI(intFrom).sngData, enmKind.kindHumi)
+                sngFirstData = GetGraphData(.GDI(intFrom).sngData, g_GEI.int_Kind)
 
             End If
 
@@ -478,7 +480,7 @@ Partial Public Class FrmEditTri
             If intToNext = .intCnt AndAlso .GDI(.intCnt).bleNot = True Then
                 sngNextData = sngFirstData
             Else
-                sngNextData = GetGraphData(.GDI(intToNext).sngData, enmKind.kindHumi)
+                sngNextData = GetGraphData(.GDI(intToNext).sngData, g_GEI.int_Kind)
                 If intFrom = 0 AndAlso Not .GDI(0).bleNot Then
                     sngFirstData = sngNextData
                 End If
@@ -516,10 +518,10 @@ Partial Public Class FrmEditTri
             Else
                 ' The selected step is disabled, so it is previewed as enabled at its stored
                 ' value: level from the previous step, then on to the next step.
-                sngSelData = GetGraphData(.GDI(intSel).sngData, enmKind.kindHumi)
+                sngSelData = GetGraphData(.GDI(intSel).sngData, g_GEI.int_Kind)
                 sngPastTime = GetGraphTime(.GDI(intSel - 1).sngTime)
                 If Not .GDI(intSel).bleNot Then
-                    sngFirstData = GetGraphData(.GDI(intSel - 1).sngData, enmKind.kindHumi)
+                    sngFirstData = GetGraphData(.GDI(intSel - 1).sngData, g_GEI.int_Kind)
                     If EditLIne(sngPastTime, sngFirstData, sngSelTime, sngSelData, .GDI(intSel).bleIncl, False, Po) Then
                         G.DrawLines(objPen, Po)
                     End If
@@ -530,7 +532,7 @@ Partial Public Class FrmEditTri
                 End If
                 If intSel < .intCnt Then
                     sngToTime = GetGraphTime(.GDI(intSel + 1).sngTime)
-                    sngNextData = GetGraphData(.GDI(intSel + 1).sngData, enmKind.kindHumi)
+                    sngNextData = GetGraphData(.GDI(intSel + 1).sngData, g_GEI.int_Kind)
                     If EditLIne(sngSelTime, sngSelData, sngToTime, sngNextData, .GDI(intSel + 1).bleIncl, .GDI(intSel + 1).bleNot, Po) Then
                         G.DrawLines(objPen, Po)
                     End If
