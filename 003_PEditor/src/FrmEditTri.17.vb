@@ -29,6 +29,7 @@ Partial Public Class FrmEditTri
 
         Dim pen1 As New Pen(Color.Black, 0.75F)
         Dim pen2 As New Pen(Color.Black, 0.25F)
+        Try
 
         ' The left edge sits 30 units to the left of the margin bounds, and all three modes use
         ' it.
@@ -330,8 +331,7 @@ Partial Public Class FrmEditTri
                 PrintMarginX2 = e.MarginBounds.Right
                 PrintMarginY2 = e.MarginBounds.Bottom
 
-                Dim jikubackup As g_GraphJiku
-                jikubackup = New g_GraphJiku
+                Static jikubackup As g_GraphJiku = New g_GraphJiku
 
                 Dim SL As Integer
                 Dim SX As Integer
@@ -461,7 +461,7 @@ Partial Public Class FrmEditTri
 
                 ''１０cm当たりの大きさをもとめる
                 zoomx = (PrintMarginX2 - PrintMarginX1) / pic_GraphPrint.Image.Width
-                zoomy = (PrintMarginY2 - PrintMarginY1) / pic_GraphPrint.Image.Height
+                zoomy = (PrintMarginY2 - PrintMarginY1 - 30 * (intPStep - 1)) / (pic_GraphPrint.Image.Height * intPStep)
 
                 ''倍率の小さいほうを求める
                 zoomr = CDbl(IIf(zoomx < zoomy, zoomx, zoomy))
@@ -470,7 +470,7 @@ Partial Public Class FrmEditTri
                     ''画像の描画
                     e.Graphics.DrawImage(pic_GraphPrint.Image, PrintMarginX1, PrintMarginY1, CInt(pic_GraphPrint.Image.Width * zoomr), CInt(pic_GraphPrint.Image.Height * zoomr))
                     ''余白の描画
-                    PrintMarginY1 = PrintMarginY1 + pic_GraphPrint.Image.Size.Height + 30
+                    PrintMarginY1 = PrintMarginY1 + CInt(pic_GraphPrint.Image.Size.Height * zoomr) + 30
                     intSimTopStep += intSimStepCount
 
                     ' The strip image is redrawn only while the top step is 99 or lower.
@@ -503,6 +503,13 @@ Partial Public Class FrmEditTri
                 Exit Sub
 
         End Select
+
+        Finally
+            font1.Dispose()
+            font2.Dispose()
+            pen1.Dispose()
+            pen2.Dispose()
+        End Try
 
     End Sub
 
