@@ -73,7 +73,7 @@ Partial Public Class FrmEditTri
         '//-----------------------------------------------------------------
         '//テーブル設定
         '//-----------------------------------------------------------------
-        Dim objFont As New Font(rm.GetString("FONT").ToString, 6)
+        Using objFont As New Font(rm.GetString("FONT").ToString, 6)
         Dim hdrTblOffset As Integer = 0          '//欄内文字横方向オフセット
         ' tblOffset is added to y, so it moves text 2 units below each rule.
         Dim tblOffset As Integer = 2             '//項目行への文字横方向オフセット
@@ -159,6 +159,7 @@ Partial Public Class FrmEditTri
         '//次ページ印刷頭位置設定
         '//-----------------------------------------------------------------
         top = y
+        End Using
     End Sub
 
     '----------------------------------------------------------------------------------------------
