@@ -68,6 +68,7 @@ Partial Public Class FrmEditTri
 
             'どこでもいいからNumericUpDown参照しないと、Undefined並ぶ
             NUD_WarnDevTempMin.Text = ""
+            NUD_WarnDevTempMax.Text = ""
             NUD_WarnDevHumiMin.Text = ""
             NUD_WarnDevHumiMax.Text = ""
 
@@ -88,6 +89,8 @@ Partial Public Class FrmEditTri
             cmd_Graph.Text = rm.getString("PG_SYU1")                            '-- 表示条件を開く
             ' Kept in fields, unlike the local bitmaps below. The button starts with the plain
             ' image; bmpGraphSelect is not assigned here.
+            If bmpGraph IsNot Nothing Then bmpGraph.Dispose()
+            If bmpGraphSelect IsNot Nothing Then bmpGraphSelect.Dispose()
             bmpGraph = New Bitmap(My.Resources.Resources.Graph)
             ' FromOle reads intTransparentRGB as an OLE colour with red in the low byte, so
             ' &H0000FF is red. Every pixel of exactly that colour becomes transparent.
@@ -99,18 +102,22 @@ Partial Public Class FrmEditTri
             Label2.Text = rm.getString("PG_SYU2")                               '-- 表示条件を閉じる
             ' Declared As Object, so MakeTransparent is resolved at run time. One bitmap serves
             ' both the list and graph buttons, so a change to it shows on both.
+            If cmd_Left.Image IsNot Nothing Then cmd_Left.Image.Dispose()
             Dim bmpLeft As Object = New Bitmap(My.Resources.Resources.Left)
             bmpLeft.MakeTransparent(ColorTranslator.FromOle(intTransparentRGB))
             cmd_Left.Image = bmpLeft                                            '-- ←
             cmd_GE_Left.Image = bmpLeft
+            If cmd_Right.Image IsNot Nothing Then cmd_Right.Image.Dispose()
             Dim bmpRight As Object = New Bitmap(My.Resources.Resources.Right)
             bmpRight.MakeTransparent(ColorTranslator.FromOle(intTransparentRGB))
             cmd_Right.Image = bmpRight                                          '-- →
             cmd_GE_Right.Image = bmpRight
+            If cmd_LeftP.Image IsNot Nothing Then cmd_LeftP.Image.Dispose()
             Dim bmpLeftPage As Object = New Bitmap(My.Resources.Resources.LeftPage)
             bmpLeftPage.MakeTransparent(ColorTranslator.FromOle(intTransparentRGB))
             cmd_LeftP.Image = bmpLeftPage                                       '-- ←
             cmd_GE_LeftP.Image = bmpLeftPage
+            If cmd_RightP.Image IsNot Nothing Then cmd_RightP.Image.Dispose()
             Dim bmpRightPage As Object = New Bitmap(My.Resources.Resources.RightPage)
             bmpRightPage.MakeTransparent(ColorTranslator.FromOle(intTransparentRGB))
             cmd_RightP.Image = bmpRightPage                                     '-- →
@@ -128,6 +135,7 @@ Partial Public Class FrmEditTri
             Rab_Humi.Text = rm.getString("GR_HUMI")                             '-- 湿度
             Rab_Press.Text = rm.getString("GR_PRESS")                           '-- 圧力
             Cmd_Print.Text = rm.getString("GR_PRINT")                           '-- 印刷
+            If Cmd_Print.Image IsNot Nothing Then Cmd_Print.Image.Dispose()
             Dim bmpPrint As Object = New Bitmap(My.Resources.Resources.Print)
             bmpPrint.MakeTransparent(ColorTranslator.FromOle(intTransparentRGB))
             Cmd_Print.Image = bmpPrint
@@ -171,6 +179,8 @@ Partial Public Class FrmEditTri
 
             ' Both list images are kept in fields. cmd_Ok starts with the selected one, and
             ' bmpList is not shown here.
+            If bmpList IsNot Nothing Then bmpList.Dispose()
+            If bmpListSelect IsNot Nothing Then bmpListSelect.Dispose()
             bmpList = New Bitmap(My.Resources.Resources.List)
             bmpList.MakeTransparent(ColorTranslator.FromOle(intTransparentRGB))
             bmpListSelect = New Bitmap(My.Resources.Resources.ListSelect)
@@ -178,11 +188,13 @@ Partial Public Class FrmEditTri
             cmd_Ok.Image = bmpListSelect
 
             cmd_GECancel.Text = rm.getString("GR_RET")                          '-- 戻る
+            If cmd_GECancel.Image IsNot Nothing Then cmd_GECancel.Image.Dispose()
             Dim bmpQuit As Object = New Bitmap(My.Resources.Resources.Cancel)
             bmpQuit.MakeTransparent(ColorTranslator.FromOle(intTransparentRGB))
             cmd_GECancel.Image = bmpQuit
 
             cmd_Save.Text = rm.getString("GR_SAVE")                             '-- 保存
+            If cmd_Save.Image IsNot Nothing Then cmd_Save.Image.Dispose()
             Dim bmpSave As Object = New Bitmap(My.Resources.Resources.Save)
             bmpSave.MakeTransparent(ColorTranslator.FromOle(intTransparentRGB))
             cmd_Save.Image = bmpSave
@@ -225,7 +237,7 @@ Partial Public Class FrmEditTri
                 ' For the oven, POINT spans 43 to 395: Temp 43+48, Press 91+48, PressCtrl 139+88,
                 ' Vent 227+83 and Time 310+85.
                 Lint_Width(1) = 352 : Lint_Left(1) = 43 : lstr_Col(1) = rm.getString("POINT") : lflg_Visible(1) = True
-                Lint_Width(2) = 200 : Lint_Left(2) = 450 : lstr_Col(2) = rm.getString("SLOPES") : lflg_Visible(2) = True
+                Lint_Width(2) = 106 : Lint_Left(2) = 395 : lstr_Col(2) = rm.getString("SLOPES") : lflg_Visible(2) = True
                 ' For the oven, DET_SEL spans 739 to 896 over Soak 739+56, Pause 795+57 and TSON
                 ' 852+44.
                 Lint_Width(4) = 157 : Lint_Left(4) = 739 : lstr_Col(4) = rm.getString("DET_SEL") : lflg_Visible(4) = True
@@ -1232,6 +1244,12 @@ Partial Public Class FrmEditTri
             grb_WarnPress.Visible = lbn_Oven
             grb_WarnDevPress.Visible = lbn_Oven
             '
+            RemoveHandler NUD_Count1.Leave, AddressOf NumericUpDown_Leave
+            RemoveHandler NUD_Count1F.Leave, AddressOf NumericUpDown_Leave
+            RemoveHandler NUD_Count1T.Leave, AddressOf NumericUpDown_Leave
+            RemoveHandler NUD_Count2.Leave, AddressOf NumericUpDown_Leave
+            RemoveHandler NUD_Count2F.Leave, AddressOf NumericUpDown_Leave
+            RemoveHandler NUD_Count2T.Leave, AddressOf NumericUpDown_Leave
             AddHandler NUD_Count1.Leave, AddressOf NumericUpDown_Leave
             AddHandler NUD_Count1F.Leave, AddressOf NumericUpDown_Leave
             AddHandler NUD_Count1T.Leave, AddressOf NumericUpDown_Leave
