@@ -455,6 +455,9 @@ Partial Public Class FrmEditTri
             ' Any exception shows the stack trace and message and returns False. Controls filled
             ' before the failure keep their new values.
             MessageBox.Show(ex.StackTrace & ":" & ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Finally
+            ListMoveCancel = False
+            Me.Cursor = System.Windows.Forms.Cursors.Default
         End Try
     End Function
 
