@@ -164,8 +164,10 @@ Partial Public Class FrmEditTri
             ' fails.
             g_PrgInit.SaveInit_FileDialogInf("")
 
-            ' Start values are not written on this path. Only the name and the alarm limits are
-            ' taken from the window.
+            ' The name, the start values and the alarm limits are taken from the window.
+            If cmb_StartTemp.SelectedIndex = 2 Then g_PgmData3.DataIdxInf.lngStart(0) = Me.NUD_StartTemp.Value * 1000   '初期値上
+            If cmb_StartHumi.SelectedIndex = 2 AndAlso g_PrgInit.PrgInit.lngHumi = 1 Then g_PgmData3.DataIdxInf.lngStart(1) = Me.NUD_StartHumi.Value * 1000   '初期値上
+            If cmb_StartPress.SelectedIndex = 2 AndAlso g_PrgInit.PrgInit.lngPress = 1 Then g_PgmData3.DataIdxInf.lngStart(6) = NUD_StartPress.Value * 1000   '初期値（圧力追加）
             If g_PrgInit.PrgInit.lngPrgDataType <> 1 Then
                 If g_PgmData3.HedDBInf.blnWarnMax(0) Then g_PgmData3.DataIdxInf.lngWarnMax(0) = Me.NUD_WarnTempMax.Value * 1000      '温度上
                 If g_PgmData3.HedDBInf.blnWarnMin(0) Then g_PgmData3.DataIdxInf.lngWarnMin(0) = Me.NUD_WarnTempMin.Value * 1000      '温度下
