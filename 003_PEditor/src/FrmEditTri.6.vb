@@ -184,11 +184,10 @@ Partial Public Class FrmEditTri
             '段数の調整
             Dim lngTempMax As Single
             Dim lngTempMin As Single
-            ' lngHumiMax and lngHumiMin are Long, so the Single limit is rounded to a whole
-            ' number on assignment, halves to even: 85.5 becomes 86 and 84.5 becomes 84. The
-            ' temperature and vacuum limits stay Single.
-            Dim lngHumiMax As Long
-            Dim lngHumiMin As Long
+            ' lngHumiMax and lngHumiMin are Single, like the temperature and vacuum limits,
+            ' so fractional limits are kept as they are.
+            Dim lngHumiMax As Single
+            Dim lngHumiMin As Single
             Dim lngPressMax As Single
             Dim lngPressMin As Single
 
@@ -253,6 +252,7 @@ Partial Public Class FrmEditTri
                 If g_PgmData3.str_Data(i, enmPGDATA.TempK) = rm.getString("ON_CR") Then
                     If g_PgmData3.str_Data(i, 7) = "0000:00:00" Then
                         MessageBox.Show(MsgStrAdjustment(rm.getString("T_TIME_ON_CR")) & ControlChars.CrLf & rm.getString("STEP_N") & "：" & i, rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                        Return Nothing
                     End If
                 End If
 
