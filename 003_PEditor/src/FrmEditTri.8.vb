@@ -221,9 +221,9 @@ Partial Public Class FrmEditTri
                     Else
                         tmpdata = CInt(tmpdata).ToString("00")
                         If tmp_Time_m Is Nothing Then
-                            g_PgmData3.str_Data(ListIndex, 7) = g_PgmData3.HedDBInf.strFormatMax & ":" & tmpdata & ":00"
+                            g_PgmData3.str_Data(ListIndex, 7) = g_PgmData3.HedDBInf.strFormatMax & ":00:" & tmpdata
                         ElseIf tmp_Time_m.Length = 0 Then
-                            g_PgmData3.str_Data(ListIndex, 7) = g_PgmData3.HedDBInf.strFormatMax & ":" & tmpdata & ":00"
+                            g_PgmData3.str_Data(ListIndex, 7) = g_PgmData3.HedDBInf.strFormatMax & ":00:" & tmpdata
                         Else
                             ' This keeps "H:MM:" (hour width + 4 characters) and appends the new
                             ' two-digit seconds.
@@ -258,6 +258,8 @@ Partial Public Class FrmEditTri
                     ' 0.1–30.0 bounds repeat the first-stage clamp.
                     If tmp_Change <> "" AndAlso tmpdata.Trim = "" Then
                         g_PgmData3.str_Data(ListIndex, 12) = 1.0
+                    ElseIf tmpdata.Trim = "" Then
+                        g_PgmData3.str_Data(ListIndex, 12) = tmp_Change
                     ElseIf CDbl(tmpdata) < 0.1 Then
                         g_PgmData3.str_Data(ListIndex, 12) = 0.1
                     ElseIf CDbl(tmpdata) > 30.0 Then
