@@ -128,6 +128,7 @@ Partial Public Class FrmEditTri
                             g_PgmData3.str_Data(lngStep, 14) = rm.getString("OFF_F")
                     End Select
                     Call ListMove(VSB_List.Value)
+                    Call SetBleChagePrg(True)
                 End If
             End If
             ' White clears the open mark, so a later Leave will not reset the column again.
