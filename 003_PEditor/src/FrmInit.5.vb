@@ -167,6 +167,8 @@ Partial Public Class FrmInit
                     NUD_HumiMin.Value = GetRoundDownVal(.lngHumiMin, PgmData.HedDBInf.lngHumiFormat)
                 End If
                 NUD_HumiMax.Minimum = NUD_HumiMin.Value + 10
+                g_lngHumiMax = NUD_HumiMax.Value
+                g_lngHumiMin = NUD_HumiMin.Value
 
                 '湿度警報設定初期値
                 NUD_HumiWarnMax.Maximum = 100
