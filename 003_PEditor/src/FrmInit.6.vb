@@ -65,7 +65,7 @@ Partial Public Class FrmInit
                 Else
                     .lngWarnHumiMax = Me.NUD_HumiWarnMax.Value
                 End If
-                If Me.NUD_TempWarnMin.Text = "" Then
+                If Me.NUD_HumiWarnMin.Text = "" Then
                     .lngWarnHumiMin = .lngHumiMin
                 Else
                     .lngWarnHumiMin = Me.NUD_HumiWarnMin.Value
@@ -115,7 +115,7 @@ Partial Public Class FrmInit
                 Else
                     .lngWarnPressMax = Me.NUD_PressWarnMax.Value
                 End If
-                If Me.NUD_TempWarnMin.Text = "" Then
+                If Me.NUD_PressWarnMin.Text = "" Then
                     .lngWarnPressMin = .lngPressMin
                 Else
                     .lngWarnPressMin = Me.NUD_PressWarnMin.Value
@@ -138,7 +138,7 @@ Partial Public Class FrmInit
                 Else
                     .lngWarnWallTempMax = Me.NUD_WallTempWarnMax.Value
                 End If
-                If Me.NUD_TempWarnMin.Text = "" Then
+                If Me.NUD_WallTempWarnMin.Text = "" Then
                     .lngWarnWallTempMin = .lngWallTempMin
                 Else
                     .lngWarnWallTempMin = Me.NUD_WallTempWarnMin.Value
