@@ -81,7 +81,7 @@ Public Class FrmInitCold
         ' Forced off for TSE or profile-only and forced on for TSD while the box is disabled; only
         ' TSA keeps the user's choice.
         Echk_試料温度モニタ.Checked = IIf(rdb_TSE.Checked OrElse rdb_プロファイルのみ.Checked, False, _
-                                          IIf(rdb_TSD.Checked, True, Echk_試料温度モニタ.Checked))
+                                          IIf(rdb_TSD.Checked, True, rdb_TSA.Checked AndAlso Echk_試料温度モニタ.Checked))
 
         '試料温度モニター3点増設
         lab_試料温度モニター3点増設.Enabled = rdb_TSD.Checked
