@@ -122,6 +122,7 @@ Partial Module Mdl_GraphEdit
                     regionCross = New Region(rectCount0)
                     regionCross.Intersect(rectCount1)
                     g.FillRegion(Brushes.Gray, regionCross)
+                    regionCross.Dispose()
                 End If
             End If
 
@@ -404,7 +405,7 @@ Partial Module Mdl_GraphEdit
                 End If
                 If g_PrgInit.PrgInit.lngPress = 1 Then
                     .Lab_GE_PressGrid_T.Enabled = True
-                    .Lab_GE_PressGrid.Text = g_GEI.GJPress.sng_Grid.ToString("#0") & " " & rm.getString("PRH") & rm.getString("GRID")
+                    .Lab_GE_PressGrid.Text = g_GEI.GJPress.sng_Grid.ToString("#0") & " " & rm.getString("HPA") & rm.getString("GRID")
                 Else
                     .Lab_GE_PressGrid_T.Enabled = False
                     .Lab_GE_PressGrid.Text = ""
@@ -512,7 +513,11 @@ Partial Module Mdl_GraphEdit
 
         Catch ex As Exception
             ' Any error stops the drawing and is shown as a warning; it is not rethrown.
+            picSource.Visible = True
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        Finally
+            If fnt IsNot Nothing Then fnt.Dispose()
+            If pn_fixed IsNot Nothing Then pn_fixed.Dispose()
         End Try
 
     End Sub
