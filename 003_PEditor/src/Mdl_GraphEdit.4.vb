@@ -24,15 +24,13 @@ Partial Module Mdl_GraphEdit
         End If
 
         '室内有無
-        If g_PrgInit.PrgInit.lngCompact = 1 Then
+        If g_PrgInit.PrgInit.lngCompact = 1 OrElse g_PrgInit.PrgInit.lngPress = 1 Then
             Call DrawExplanatory(rm.GetString("EXPLANATORY_TEMP_NOT"), Color.Purple, l_sngLeft, picSource)
             l_sngLeft += 110
         End If
 
         '気圧
         If g_PrgInit.PrgInit.lngPress = 1 Then
-            Call DrawExplanatory(rm.GetString("EXPLANATORY_TEMP_NOT"), Color.Purple, l_sngLeft, picSource)
-            l_sngLeft += 110
             Call DrawExplanatory(rm.GetString("EXPLANATORY_PRESS"), IIf(g_GEI.int_Kind = enmKind.kindTemp, Color.LightGreen, Color.Green), l_sngLeft, picSource)
             l_sngLeft += 110
             Call DrawExplanatory(rm.GetString("EXPLANATORY_PRESS_NOT"), Color.Purple, l_sngLeft, picSource)
@@ -125,6 +123,11 @@ Partial Module Mdl_GraphEdit
 
             obj_Image.DrawLine(myPen, vsngX + 65, 10, vsngX + 95, 10)
         End With
+
+        stringFormat.Dispose()
+        myPen.Dispose()
+        f.Dispose()
+        obj_Image.Dispose()
     End Sub
 
     ' グラフィックスオブジェクトを取得(PictureBoxのBackGroundからImage貼り付け(選択時位置)
@@ -575,16 +578,23 @@ ExitProc:
             Else
                 '強制的にスタートデータを追加する場合
                 If sng_Sel < g_GD(int_CntTmp).GDI(g_GD(int_CntTmp).intCnt).sngTime Then
+                    For intCnt = g_GD(int_CntTmp).intCnt To 0 Step -1
+                        If sng_Sel >= g_GD(int_CntTmp).GDI(intCnt).sngTime Then
+                            int_Cnt = intCnt + 1
+                            Exit For
+                        End If
+                    Next intCnt
+
                     g_GD(int_CntTmp).intCnt += 1
 
-                    ' Shifts points up by one from the end down to the slot int_Cnt found in the
-                    ' check loop above, so GDI(int_Cnt) now holds a copy of the point before it.
+                    ' Shifts points up by one from the end down to the slot int_Cnt found just
+                    ' above for this curve, so GDI(int_Cnt) now holds a copy of the point before it.
                     For intCnt = g_GD(int_CntTmp).intCnt To int_Cnt Step -1
                         g_GD(int_CntTmp).GDI(intCnt) = g_GD(int_CntTmp).GDI(intCnt - 1)
 
                         '追加時にデータをコピーする場合、
                         'IncludeとUpper&Lowerの１７個は別オブジェクトなので値で貼り付ける必要がある
-                        If intCnt = 1 Then
+                        If intCnt = int_Cnt Then
                             ' Integer(16) gives 17 elements, indices 0 to 16.
                             g_GD(int_CntTmp).GDI(intCnt).intTS = New Integer(16) {}
                         End If
