@@ -226,9 +226,8 @@ proc_exit:
 			Next j
 		End With
 
-		' Disabling ends here with the result still False, even though the data has changed and an
-		' undo was recorded. Only re-enabling returns True.
-		GoTo proc_exit   '--->
+		' Disabling also ends with the result True, since the data has changed and an undo
+		' was recorded.
 
 Mode_Not_exit:
 
@@ -290,7 +289,7 @@ proc_exit:
 				' a point at 3600, a click at 4800 gives 1200, a grid multiple, so it is kept. A
 				' click at 4500 gives 900 and leaves without adding.
 				sngTime = sngTime - .GDI(intTblCnt).sngTime
-				If sngTime Mod g_GEI.GJTime.sng_Grid > 0 Then Exit Function   '--->
+				If sngTime Mod g_GEI.GJTime.sng_Grid > 0 Then GoTo proc_exit   '--->
 			Else
 				' With no more than a start point, the time stays as clicked and no grid check is
 				' made.
@@ -566,6 +565,7 @@ next_proc:
 					For j As Integer = .intCnt To intTblCnt Step -1
 						.GDI(j) = .GDI(j - 1)	'間に新しい点を入れる
 					Next j
+					.GDI(intTblCnt).intTS = New Integer(16) {}
 				Else	 '終点と同じ時
 					.intCnt += 1   '点を１つ追加
 					intTblCnt = .intCnt	'新しい点の序数(=一つ前の終点の序数+1)
@@ -601,6 +601,7 @@ next_proc:
 Mode_Add_Scr_exit:
 
 proc_exit:
+		frmSetData.Dispose()
 
 
 	End Function
