@@ -33,6 +33,7 @@ Partial Module Mdl_GraphEdit
         ' -1 means nothing was hit, and 0 is the start point, so both leave without opening the
         ' dialog.
         If selNo <= 0 Then  '' 左上＝開始値の補正はできない
+            Frm.Dispose()
             Exit Function   '' ※データの前後にテンポラリーを作成すると線が綺麗にならない
         End If
 
@@ -241,6 +242,7 @@ Partial Module Mdl_GraphEdit
 
             Sub_Mode_Move_Scr = True
         End If
+        Frm.Dispose()
 
     End Function
 
@@ -252,6 +254,7 @@ Partial Module Mdl_GraphEdit
         selNo = SelDot(e)
         ' The start point and misses are not handled here, and the function always returns False.
         If selNo <= 0 Then
+            Frm.Dispose()
             Exit Function
         End If
         Frm.Tag = selNo
@@ -259,6 +262,7 @@ Partial Module Mdl_GraphEdit
         If g_PrgInit.PrgInit.lngCompact = 1 Then
             If g_GD(0).GDI(selNo).bleNot = True Then
                 MessageBox.Show(MsgStrAdjustment(rm.getString("T_TEMPOFF_ERR")), rm.getString("TAITL"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                Frm.Dispose()
                 Exit Function
             End If
         End If
@@ -276,6 +280,7 @@ Partial Module Mdl_GraphEdit
 
             End Select
         End If
+        Frm.Dispose()
     End Function
 
     '''=========================================================================
