@@ -150,7 +150,7 @@ Partial Module Mdl_GraphEdit
                 FrmEdit.Lab_GE_Press_T.Enabled = False
                 FrmEdit.Lab_GE_Press.Text = ""
                 FrmEdit.Lab_GE_PressCtrl_T.Enabled = False
-                FrmEdit.Lab_GE_PressCtrl_T.Text = ""
+                FrmEdit.Lab_GE_PressCtrl.Text = ""
             End If
 
             '測定項目の整理
