@@ -177,7 +177,9 @@ Partial Module Mdl_GraphEdit
                     g_PrgInit.PrgInit.strTS <> rm.getString("OFF_F") Then
                     strTimeSets = g_PrgInit.PrgInit.strTS.Split(",") 'マイコンと合わすため
                     For c = 0 To strTimeSets.Length - 1
-                        If IsNumeric(strTimeSets(c)) Then
+                        If IsNumeric(strTimeSets(c)) AndAlso
+                            CType(strTimeSets(c), Double) >= 0 AndAlso
+                            CType(strTimeSets(c), Double) <= 16 Then
                             intTS(CInt(strTimeSets(c))) = 2
                         End If
                     Next c
