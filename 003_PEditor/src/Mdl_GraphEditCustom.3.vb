@@ -172,6 +172,7 @@ Partial Module Mdl_GraphEditCustom
                     Dim dupRgn As Region = New Region(Gtime_Rgn_Sta)
                     dupRgn.Intersect(Gtime_Rgn_Spt)
                     Graph.FillRegion(Brushes.Gray, dupRgn)
+                    dupRgn.Dispose()
 
                     '前・後の処理時間が０以上となった場合
 
@@ -196,6 +197,8 @@ Partial Module Mdl_GraphEditCustom
                 'グリッド曲線
                 Graph.DrawLine(Pen, X1, Y_Pos_1_S, X2, Y_Pos_1_S)
             Next
+
+            Pen.Dispose()
 
             picSource.Visible = True
 
@@ -648,7 +651,7 @@ Partial Module Mdl_GraphEditCustom
                                 intsta_r = CInt(Cnt_Gtime_Rgn_Spt2 + (v_CntWidth1 \ 2) + 1)
                                 ScrPosition = ConstMemberPosition + 12
                             End If
-                            If g_PgmData2.DataIdxInf.Count(0).lngFrom > 0 Then
+                            If g_PgmData2.DataIdxInf.Count(intTimers).lngFrom > 0 Then
                                 i = CInt(g_PgmData2.DataIdxInf.Count(intTimers).lngFrom)
                             Else
                                 i = CInt(g_PgmData2.DataIdxInf.Count(intTimers).lngFrom + 1)
@@ -690,10 +693,13 @@ Partial Module Mdl_GraphEditCustom
 
                 Call DrawExplanatoryAll(picSource)
 
+                Fnt.Dispose()
+
             End With
         Catch ex As Exception
             ' Any error stops drawing where it happened and only shows the message. Form labels
             ' not yet reached keep their previous text.
+            picSource.Visible = True
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
 
