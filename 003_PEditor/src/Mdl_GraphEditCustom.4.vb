@@ -223,6 +223,11 @@ MakeLineExit:
             Grpgh.DrawLine(CrYanPen, vsngX + 65, vsngY, vsngX + 95, vsngY)
         End With
 
+        sf.Dispose()
+        CrYanPen.Dispose()
+        Grpgh.Dispose()
+        DrawFont.Dispose()
+
     End Sub
 
     ''' <summary>
