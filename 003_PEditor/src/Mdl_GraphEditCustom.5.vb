@@ -195,6 +195,7 @@ Partial Module Mdl_GraphEditCustom
                                 ReDim g_GD(int_kind).GDI(int_Cnt).intTS(16)
                             End If
                         Next
+                        ReDim g_GD(int_kind).GDI(int_idx).intTS(16)
 
                         ' A slope flag belongs to the segment that ends at its point, so both
                         ' halves of the split segment keep the old segment's flag. In the dialog,
@@ -628,7 +629,7 @@ Partial Module Mdl_GraphEditCustom
         ' the base for the relative time.
         int_idx = -1
 
-        Dim frm_InputData As New frmPgmGraphDataCustom
+        Using frm_InputData As New frmPgmGraphDataCustom
 
         '一覧表が作成された最初の時間設定
         sng_Tm = GetSelTime(e.X, -1)
@@ -883,10 +884,10 @@ Partial Module Mdl_GraphEditCustom
             frm_InputData.ShowDialog(frmEditCustom)
 
             If frm_InputData.DialogResult = DialogResult.OK Then
-                ' The offset is rebuilt from hours and minutes and made absolute again by adding
+                ' The offset is rebuilt from hours, minutes and seconds and made absolute again by adding
                 ' the preceding point's time. When the preceding point is point 0, the offset is
                 ' used as the time itself.
-                sng_Tm = frm_InputData.NUD_Hour.Value * 3600 + frm_InputData.NUD_Minute.Value * 60
+                sng_Tm = frm_InputData.NUD_Hour.Value * 3600 + frm_InputData.NUD_Minute.Value * 60 + frm_InputData.NUD_Sec.Value
                 If int_idx > 0 Then
                     '時間
                     sng_Tm += g_GD(int_kind).GDI(int_idx).sngTime
@@ -975,6 +976,7 @@ Partial Module Mdl_GraphEditCustom
                                 For int_cnt = .intCnt To int_idx Step -1
                                     .GDI(int_cnt) = .GDI(int_cnt - 1)
                                 Next
+                                ReDim .GDI(int_idx).intTS(16)
 
                             Else
                                 '更新
@@ -1005,6 +1007,8 @@ Partial Module Mdl_GraphEditCustom
                 Exit Function
             End If
         End If
+
+        End Using
 
         Return (bol_ret)
         '-------------------------------------------------------------------------------
