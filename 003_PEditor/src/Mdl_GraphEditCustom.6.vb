@@ -106,9 +106,9 @@ Partial Module Mdl_GraphEditCustom
 
             If frmPgmGraphData.DialogResult = DialogResult.OK Then
 
-                ' The dialog duration is relative to the previous point. Only hours and minutes
-                ' are read back here.
-                sngDiffSec = CSng(frmPgmGraphData.NUD_Hour.Value * 3600 + frmPgmGraphData.NUD_Minute.Value * 60)
+                ' The dialog duration is relative to the previous point. Hours, minutes and
+                ' seconds are read back here.
+                sngDiffSec = CSng(frmPgmGraphData.NUD_Hour.Value * 3600 + frmPgmGraphData.NUD_Minute.Value * 60 + frmPgmGraphData.NUD_Sec.Value)
                 If intIdx > 0 Then
                     sngDiffSec += g_GD(intKind).GDI(intIdx - 1).sngTime
                 End If
@@ -220,6 +220,7 @@ Partial Module Mdl_GraphEditCustom
                 Sub_Mode_Move_Scr = True
             End If
         End If
+        frmPgmGraphData.Dispose()
 
 
     End Function
@@ -266,6 +267,7 @@ Partial Module Mdl_GraphEditCustom
         End If
 
 
+        frmPgmGraphInfo.Dispose()
     End Function
 
     '***********************************************************************************
