@@ -579,7 +579,12 @@ WORK_NEXT4:
             DrawExplanatoryAll(picSource)
 
         Catch ex As Exception
+            picSource.Visible = True
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Finally
+            If objFont IsNot Nothing Then objFont.Dispose()
+            If objLineMiniPen IsNot Nothing Then objLineMiniPen.Dispose()
+            If objRegion IsNot Nothing Then objRegion.Dispose()
         End Try
     End Sub
 
