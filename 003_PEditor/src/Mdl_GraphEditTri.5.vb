@@ -57,6 +57,7 @@ Partial Module Mdl_GraphEditTri
             If Sel > 0 Then
                 SetUndo()
                 .GDI(Sel).bleNot = Not .GDI(Sel).bleNot
+                Rtn = True
 
                 'OFFでない場合は、グラフライン設定しない。
                 If False = .GDI(Sel).bleNot Then
@@ -109,7 +110,7 @@ Partial Module Mdl_GraphEditTri
         Dim sngSelHumi As Single          '実湿度
         Dim sngNewData As Single          '設定するデータ
         Dim sngStartData As Single        '開始温度/開始湿度
-        Dim intRate As Integer            'Rate
+        Dim intRate As Double             'Rate
         Dim bleIncl As Boolean
         Dim bleNot As Boolean
         Dim Rtn As Boolean
@@ -257,12 +258,14 @@ Partial Module Mdl_GraphEditTri
                     End If
 
                     'ライン設定の初期値をセットする
-                    If g_GD(0).GDI(Idx).bleIncl Then
+                    Dim intSlopeIdx As Integer = Idx
+                    If Idx < g_GD(0).intCnt Then intSlopeIdx = Idx + 1
+                    If g_GD(0).GDI(intSlopeIdx).bleIncl Then
                         frmGDT.cmb_SlopeTemp.SelectedIndex = 2
                     Else
-                        If IsNumeric(g_GD(0).GDI(Idx).cngRate) = True AndAlso g_GD(0).GDI(Idx).cngRate > 0 Then
+                        If IsNumeric(g_GD(0).GDI(intSlopeIdx).cngRate) = True AndAlso g_GD(0).GDI(intSlopeIdx).cngRate > 0 Then
                             frmGDT.cmb_SlopeTemp.SelectedIndex = 3
-                            frmGDT.RateUpDown.Value = g_GD(0).GDI(Idx).cngRate
+                            frmGDT.RateUpDown.Value = g_GD(0).GDI(intSlopeIdx).cngRate
                         Else
                             frmGDT.cmb_SlopeTemp.SelectedIndex = 1
                         End If
@@ -399,6 +402,7 @@ Partial Module Mdl_GraphEditTri
                                 For i = .intCnt To Idx Step -1
                                     .GDI(i) = .GDI(i - 1)
                                 Next i
+                                ReDim .GDI(Idx).intTS(16)
                             Else
                                 '後に追加
                                 i = g_GD(intKind).intCnt         'Idx=FORMER なので .intCnt
@@ -428,6 +432,7 @@ Partial Module Mdl_GraphEditTri
             End If
         End If
 ExitFunction:
+        frmGDT.Dispose()
         Return Rtn
     End Function
     '===============================================================================
@@ -585,6 +590,7 @@ ExitFunction:
                 Rtn = True
             End If
         End If
+        frmGDT.Dispose()
         Return Rtn
     End Function
     '===============================================================================
@@ -618,6 +624,7 @@ ExitFunction:
                 End If
             End If
         End If
+        frmGDI.Dispose()
 
     End Function
     '===============================================================================
@@ -644,9 +651,10 @@ ExitFunction:
             If frmGR.DialogResult = Windows.Forms.DialogResult.OK Then
                 g_GD(0).GDI(Sel).cngRate = frmGR.RateUpDown.Value
                 AskTime(Sel)
+                sub_Mode_Rate_Scr = True
             End If
         End If
-
+        frmGR.Dispose()
 
     End Function
     '===============================================================================
