@@ -571,7 +571,7 @@ Partial Public Module Module1
                                             rm.getString("T_READ_ERR3")), rm.getString("TAITL"), _
                                             MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                             .lngWarnWallTempMin = -110000
-                            .lngWarnWallTempMax = -90000
+                            .lngWarnWallTempMax = 810000
                         End If
                         '機能不全を防ぐため幅を10[℃]以上にする
                         If .lngWarnWallTempMax - .lngWarnWallTempMin < 10000 Then
@@ -579,7 +579,7 @@ Partial Public Module Module1
                                             rm.getString("T_READ_ERR3")), rm.getString("TAITL"), _
                                             MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                             .lngWarnWallTempMin = -110000
-                            .lngWarnWallTempMax = -90000
+                            .lngWarnWallTempMax = 810000
                         End If
                         If .lngWallTempMin < .lngWarnWallTempMin Then
                             MessageBox.Show(rm.getString("READ_WARNWALLTEMP_LOWER"), rm.getString("TAITL"), _
@@ -1435,8 +1435,8 @@ Partial Public Module Module1
                         '終了圧力
                         If CBool((.lngStepInf And &H40)) = True Then '圧力制御有りの場合
                             d_PVHumi = .lngEndInf(6) / 1000
-                            PgmData.str_Data(i, 3) = Format(GetRoundDownVal(d_PVHumi, PgmData.HedDBInf.lngTempFormat),
-                                         PgmData.HedDBInf.strTempFormat)
+                            PgmData.str_Data(i, 3) = Format(GetRoundDownVal(d_PVHumi, PgmData.HedDBInf.lngPressFormat),
+                                         PgmData.HedDBInf.strPressFormat)
                             If d_PVHumi > d_LogicPressMax Then
                                 d_LogicPressMax = d_PVHumi
                             End If
@@ -1855,6 +1855,7 @@ Partial Public Module Module1
 
             ' An exception after NewPrg has run leaves PgmData partly filled, and the result stays
             ' Other.
+            fs.Close()
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
         End Try
