@@ -161,7 +161,7 @@ Partial Public Module Module1
                 Catch excpt As Exception
                     textfile.Close()
                     Try
-                        File.Delete(PgmData.strPgmNameFull.Trim)
+                        File.Delete(strTmp_FileName)
                     Catch
                         '握りつぶす
                     End Try
