@@ -102,11 +102,13 @@ Partial Public Module Module1
 
         lngPowTmp = Math.Pow(10.0#, CDbl(lngDigits))
         lngTmp = dblValue
+        ' The product is kept to 15 significant digits so that binary error does not drop a digit.
+        Dim dblScaled As Double = Double.Parse((lngTmp * lngPowTmp).ToString("G15", System.Globalization.CultureInfo.InvariantCulture), System.Globalization.CultureInfo.InvariantCulture)
         ' Floor for positives and Ceiling otherwise both truncate toward zero.
         If lngTmp > 0 Then
-            GetRoundDownVal = Math.Floor(lngTmp * lngPowTmp) / lngPowTmp
+            GetRoundDownVal = Math.Floor(dblScaled) / lngPowTmp
         Else
-            GetRoundDownVal = Math.Ceiling(lngTmp * lngPowTmp) / lngPowTmp
+            GetRoundDownVal = Math.Ceiling(dblScaled) / lngPowTmp
         End If
 
     End Function
