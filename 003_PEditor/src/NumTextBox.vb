@@ -60,9 +60,11 @@ Public Class NumTextBox
     Protected Overrides Sub OnEnabledChanged(ByVal e As System.EventArgs)
         MyBase.OnEnabledChanged(e)
         If Me.Enabled = True Then
-            If CType(old_txt, Double) > _max_val Then
+            If String.IsNullOrEmpty(old_txt) Then
+                MyBase.Text = ""
+            ElseIf _set_max And CType(old_txt, Double) > _max_val Then
                 MyBase.Text = CType(_max_val, String)
-            ElseIf CType(old_txt, Double) < _min_val Then
+            ElseIf _set_min And CType(old_txt, Double) < _min_val Then
                 MyBase.Text = CType(_min_val, String)
             Else
                 MyBase.Text = old_txt
@@ -132,7 +134,7 @@ Public Class NumTextBox
             Return True
         End If
 
-        If Regex.IsMatch(value, "^-?[0-9]+$", RegexOptions.IgnoreCase) Or Regex.IsMatch(value, "^-?[0-9]+.[0-9]+$", RegexOptions.IgnoreCase) Then
+        If Regex.IsMatch(value, "^-?[0-9]+$", RegexOptions.IgnoreCase) Or Regex.IsMatch(value, "^-?[0-9]+" & Regex.Escape(CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator) & "[0-9]+$", RegexOptions.IgnoreCase) Then
 
             If _set_max And CType(value, Double) > _max_val Then
                 txtSet(CType(_max_val, String))
@@ -186,7 +188,7 @@ Public Class NumTextBox
     Public Shadows Property Value() As Integer 
 
         Get
-            If "" = MyBase.Text Then
+            If (Me.Enabled And "" = MyBase.Text) Or (Not Me.Enabled And "" = old_txt) Then
                 Return 0
             End If
             Dim tmp As Integer = IIf(Me.Enabled, MyBase.Text, old_txt) * IIf(_isLong2, 1000, 1)
