@@ -58,9 +58,11 @@ Public Class NumminTextBox
     Protected Overrides Sub OnEnabledChanged(ByVal e As System.EventArgs)
         MyBase.OnEnabledChanged(e)
         If Me.Enabled = True Then
-            If CType(old_txt, Double) > _max_val Then
+            If "" = old_txt Then
+                MyBase.Text = old_txt
+            ElseIf _set_max And CType(old_txt, Double) > _max_val Then
                 MyBase.Text = CType(_max_val, String)
-            ElseIf CType(old_txt, Double) < _min_val Then
+            ElseIf _set_min And CType(old_txt, Double) < _min_val Then
                 MyBase.Text = CType(_min_val, String)
             Else
                 MyBase.Text = old_txt
@@ -130,7 +132,7 @@ Public Class NumminTextBox
             Return True
         End If
 
-        If Regex.IsMatch(value, "^-?[0-9]+$", RegexOptions.IgnoreCase) Or Regex.IsMatch(value, "^-?[0-9]+.[0-9]+$", RegexOptions.IgnoreCase) Then
+        If Regex.IsMatch(value, "^-?[0-9]+$", RegexOptions.IgnoreCase) Or Regex.IsMatch(value, "^-?[0-9]+" & Regex.Escape(CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator) & "[0-9]+$", RegexOptions.IgnoreCase) Then
 
             If _set_max And CType(value, Double) > _max_val Then
                 txtSet(CType(_max_val, String))
@@ -182,7 +184,8 @@ Public Class NumminTextBox
 
     Overloads Property Value() As Integer
         Get
-            If "" = MyBase.Text Then
+            Dim cur As String = IIf(Me.Enabled, MyBase.Text, old_txt)
+            If "" = cur Then
                 Return 0
             End If
             Dim tmp As Integer = IIf(Me.Enabled, MyBase.Text, old_txt) * IIf(_isLong2, 1000, 60)
