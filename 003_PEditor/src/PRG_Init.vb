@@ -113,10 +113,9 @@ Public Class PRG_Init
         If IsNumeric(strTemp(32)) Then lngWarnPressMin = CSng(strTemp(32)) Else lngWarnPressMin = 0
         If IsNumeric(strTemp(33)) Then lngWarnPressMax = CSng(strTemp(33)) Else lngWarnPressMax = GetPressMax()
         If IsNumeric(strTemp(34)) Then lngPress = CInt(strTemp(34)) Else lngPress = 0
-        ' Falls back to lngPressMin, set above. A read value is rounded by CInt even though the
-        ' field is Single.
-        If IsNumeric(strTemp(35)) Then lngDspPressMin = CInt(strTemp(35)) Else lngDspPressMin = lngPressMin
-        If IsNumeric(strTemp(36)) Then lngDspPressMax = CInt(strTemp(36)) Else lngDspPressMax = lngPressMax
+        ' Falls back to lngPressMin, set above. A read value is kept as Single, fraction included.
+        If IsNumeric(strTemp(35)) Then lngDspPressMin = CSng(strTemp(35)) Else lngDspPressMin = lngPressMin
+        If IsNumeric(strTemp(36)) Then lngDspPressMax = CSng(strTemp(36)) Else lngDspPressMax = lngPressMax
         If IsNumeric(strTemp(37)) Then intGridPress = CInt(strTemp(37)) Else intGridPress = 3
         If IsNumeric(strTemp(38)) Then lngCompact = CInt(strTemp(38)) Else lngCompact = 0
         If IsNumeric(strTemp(39)) Then lngCngRate = CSng(strTemp(39)) Else lngCngRate = 1
