@@ -328,8 +328,9 @@ Public Class TimeTextBox
         End Get
         Set(ByVal value As String)
             ' Parsed with the current Format and only applied when the text becomes empty.
-            ConvertSec(value, init_val, init_txt)
-            set_init = True
+            If ConvertSec(value, init_val, init_txt) Then
+                set_init = True
+            End If
         End Set
     End Property
 
