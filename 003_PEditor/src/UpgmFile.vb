@@ -187,7 +187,11 @@ Public Class UpgmFile
     Function ReadFile(ByVal filename As String)
         If "" = filename Then Return False
         ' The length is checked before opening, so a file of the wrong size is never read into r.
-        If FileLen(filename) <> PGFILE_SIZE Then GoTo fileError
+        Try
+            If FileLen(filename) <> PGFILE_SIZE Then GoTo fileError
+        Catch ex As Exception
+            GoTo fileError
+        End Try
         Dim FNum As Integer = FreeFile()
         Try
             ' このファイルには 1 バイトごとのアクセスでアクセスできます。
