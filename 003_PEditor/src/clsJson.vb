@@ -70,7 +70,7 @@ Public Class clsJson
 
         End Select
 
-        Call JsonPxxToFile(strFileName, tmpJsonData)
+        Write_Json_PRG = JsonPxxToFile(strFileName, tmpJsonData)
 
     End Function
 
@@ -94,8 +94,8 @@ ByVal jsonObj As JsonPxx) As Boolean
         Dim i As Integer
 
         Try
-            ' The JSON is built by hand. String values go between quotes as they stand, with no
-            ' escaping, so a name must not hold a quote or a backslash.
+            ' The JSON is built by hand. String values go between quotes as they stand, except the
+            ' name, whose quotes and backslashes are escaped.
             jsonStr = "{" & vbCrLf
 
             jsonStr += vbTab & """headder"": {" & vbCrLf
@@ -162,7 +162,7 @@ ByVal jsonObj As JsonPxx) As Boolean
             If IsNothing(jsonObj.name) Then
                 outStr = "null"
             Else
-                outStr = """" & jsonObj.name & """"
+                outStr = """" & JsonEscape(jsonObj.name) & """"
             End If
             outStr = outStr & "," & vbCrLf
             jsonStr = jsonStr & outStr
@@ -306,9 +306,9 @@ ByVal jsonObj As JsonPxx) As Boolean
             End If
 
             jsonStr += vbTab & """h_temp"": "
-            ' Numbers go through ToString with the current culture, so the decimal separator
-            ' follows the machine's regional settings.
-            outStr = jsonObj.h_temp.ToString
+            ' Fractional numbers go through ToString with the invariant culture, so the decimal
+            ' separator is always a period.
+            outStr = jsonObj.h_temp.ToString(System.Globalization.CultureInfo.InvariantCulture)
             outStr = outStr & "," & vbCrLf
             jsonStr = jsonStr & outStr
 
@@ -317,7 +317,7 @@ ByVal jsonObj As JsonPxx) As Boolean
             End If
 
             jsonStr += vbTab & """l_temp"": "
-            outStr = jsonObj.l_temp.ToString
+            outStr = jsonObj.l_temp.ToString(System.Globalization.CultureInfo.InvariantCulture)
             outStr = outStr & "," & vbCrLf
             jsonStr = jsonStr & outStr
 
@@ -370,8 +370,12 @@ ByVal jsonObj As JsonPxx) As Boolean
             End If
 
             jsonStr += vbTab & """pre_temp"": "
-            outStr = jsonObj.pre_temp.ToString
-            outStr = outStr & "," & vbCrLf
+            outStr = jsonObj.pre_temp.ToString(System.Globalization.CultureInfo.InvariantCulture)
+            If jsonObj.headder.style <> cSTD And jsonObj.headder.style <> cVAC Then
+                outStr = outStr & vbCrLf
+            Else
+                outStr = outStr & "," & vbCrLf
+            End If
             jsonStr = jsonStr & outStr
 
             If jsonObj.headder.style = cSTD Then
@@ -467,7 +471,7 @@ ByVal jsonObj As JsonPxx) As Boolean
                     jsonStr += vbTab & vbTab & vbTab & """temp_ctl"": " & jsonObj.steps(i).temp_ctl.ToString.ToLower() & "," & vbCrLf
                 End If
 
-                jsonStr += vbTab & vbTab & vbTab & """temp"": " & jsonObj.steps(i).temp.ToString & "," & vbCrLf
+                jsonStr += vbTab & vbTab & vbTab & """temp"": " & jsonObj.steps(i).temp.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & vbCrLf
                 jsonStr += vbTab & vbTab & vbTab & """temp_ramp"": " & jsonObj.steps(i).temp_ramp.ToString.ToLower() & "," & vbCrLf
 
                 If jsonObj.headder.style = cSTD Then
@@ -492,8 +496,8 @@ ByVal jsonObj As JsonPxx) As Boolean
 
                 If jsonObj.headder.style = cSTD Then
                     jsonStr += vbTab & vbTab & vbTab & """prod_ctl"": " & jsonObj.steps(i).prod_ctl.ToString.ToLower & "," & vbCrLf
-                    jsonStr += vbTab & vbTab & vbTab & """prod_pos"": " & jsonObj.steps(i).prod_pos.ToString & "," & vbCrLf
-                    jsonStr += vbTab & vbTab & vbTab & """prod_neg"": " & jsonObj.steps(i).prod_neg.ToString & "," & vbCrLf
+                    jsonStr += vbTab & vbTab & vbTab & """prod_pos"": " & jsonObj.steps(i).prod_pos.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & vbCrLf
+                    jsonStr += vbTab & vbTab & vbTab & """prod_neg"": " & jsonObj.steps(i).prod_neg.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & vbCrLf
 
                     jsonStr += vbTab & vbTab & vbTab & """refrig"": "
                     If IsNothing(jsonObj.steps(i).refrig) Then
@@ -601,10 +605,13 @@ ByVal jsonObj As JsonPxx) As Boolean
 
             sw.Write(jsonStr)
             sw.Close()
+            JsonPxxToFile = True
 
         Catch ex As Exception
             ' Any failure while building or writing the text returns False.
             Return False
+        Finally
+            sw.Close()
         End Try
 
     End Function
@@ -1093,6 +1100,10 @@ ByVal jsonObj As JsonPxx) As Boolean
 
         Next
     End Sub
+
+    Private Function JsonEscape(ByVal s As String) As String
+        Return s.Replace("\", "\\").Replace("""", "\""")
+    End Function
 
     ''' <summary>
     ''' Only sets bits. With SetFlg False, TargetData is left unchanged and no bit is cleared.
