@@ -416,6 +416,7 @@ Partial Public Class FrmEdit
             m = IntTop
 
         Catch ex As Exception
+            Me.ResumeLayout()
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
 
