@@ -100,7 +100,7 @@ Partial Public Class FrmEditTri
 
                     '温度 / 気圧タイプによる温度線が変わる
                     '※VBA温度気圧のみ変化する
-                    If Not (Not (g_PrgInit.PrgInit.lngPress = 1) And g_PrgInit.PrgInit.lngType <> 0) AndAlso
+                    If (g_PrgInit.PrgInit.lngPress = 1 And g_PrgInit.PrgInit.lngType <> 0) AndAlso
                         (g_PgmData3.str_Data(iRow, 5) <> rm.getString("AIREXPOSURE")) AndAlso (g_PgmData3.str_Data(iRow, 5) <> rm.getString("VACUUMING")) AndAlso
                         (g_PgmData3.str_Data(iRow, 5) <> rm.getString("INERT")) AndAlso (g_PgmData3.str_Data(iRow, 5) <> rm.getString("OFF_F")) AndAlso
                         (g_PgmData3.str_Data(iRow, 3) <> "NOTHING") AndAlso (g_PgmData3.str_Data(iRow, 3) <> rm.getString("NAS")) AndAlso
@@ -423,10 +423,18 @@ Partial Public Class FrmEditTri
 
         Catch ex As Exception
 
-            ' Any exception ends drawing at that point. pic_Graph stays hidden and the scroll
+            ' Any exception ends drawing at that point. pic_Graph is shown again and the scroll
             ' buttons keep their old state.
+            pic_Graph.Visible = True
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
+        Finally
+            If oGraphics IsNot Nothing Then oGraphics.Dispose()
+            If clsFont IsNot Nothing Then clsFont.Dispose()
+            If clsRed IsNot Nothing Then clsRed.Dispose()
+            If clsBule IsNot Nothing Then clsBule.Dispose()
+            If clsBlack IsNot Nothing Then clsBlack.Dispose()
+            If clsGreen IsNot Nothing Then clsGreen.Dispose()
         End Try
 
     End Sub
