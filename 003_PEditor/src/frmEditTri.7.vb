@@ -121,10 +121,10 @@ Partial Public Class FrmEditTri
             ' And binds tighter than Or, so this rejects codes 32 to 44, anything above '9', and
             ' '/'. Only digits, '-', '.' and control characters such as backspace get past it.
             If e.KeyChar >= Chr(32) And e.KeyChar < Chr(45) Or e.KeyChar > Chr(57) Or e.KeyChar = Chr(47) Then e.Handled = True : Exit Sub
-            ' A rejected '-' or '.' does not exit early, so the field is still highlighted and
-            ' marked changed below.
-            If strName.EndsWith("Temp") = False And strName.EndsWith("DevMin") = False And e.KeyChar = Chr(45) Then e.Handled = True    ' -
-            If strName.EndsWith("Temp") = False And strName.EndsWith("Humi") = False And strName.EndsWith("Press") = False And strName.EndsWith("DevMax") = False And strName.EndsWith("DevMin") = False And strName.EndsWith("InertMax") = False And strName.EndsWith("InertMin") = False And strName.EndsWith("ChangeRate") = False And e.KeyChar = Chr(46) Then e.Handled = True    ' .
+            ' A rejected '-' or '.' exits early, so the field is not highlighted or marked changed
+            ' below.
+            If strName.EndsWith("Temp") = False And strName.EndsWith("DevMin") = False And e.KeyChar = Chr(45) Then e.Handled = True : Exit Sub    ' -
+            If strName.EndsWith("Temp") = False And strName.EndsWith("Humi") = False And strName.EndsWith("Press") = False And strName.EndsWith("DevMax") = False And strName.EndsWith("DevMin") = False And strName.EndsWith("InertMax") = False And strName.EndsWith("InertMin") = False And strName.EndsWith("ChangeRate") = False And e.KeyChar = Chr(46) Then e.Handled = True : Exit Sub    ' .
             If bleListSelect = False Then
                 bleListSelect = True
                 sender.BackColor = Color.LemonChiffon
