@@ -479,7 +479,8 @@ PASS:
                 If g_PrgInit.PrgInit.lngPress = enmPGDATA_VALIDSET.SetON Then
                     If NUD_PressMax.Text = "" Then
                         ' A blank pressure upper limit or warning upper limit is compared against
-                        ' GetPressMax(), not the original value.
+                        ' what GetDispInit stores (GetPressMax() / GetWarnPressMax()), not the
+                        ' original value.
                         sngTemp = GetPressMax()
                     Else
                         sngTemp = CSng(NUD_PressMax.Value)
@@ -500,7 +501,7 @@ PASS:
                     End If
 
                     If NUD_PressWarnMax.Text = "" Then
-                        sngTemp = GetPressMax()
+                        sngTemp = GetWarnPressMax()
                     Else
                         sngTemp = CSng(NUD_PressWarnMax.Value)
                     End If
