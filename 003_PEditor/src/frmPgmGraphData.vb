@@ -212,6 +212,7 @@ Public Class frmPgmGraphData
 
             If strMsg.Length < 1 Then
                 OK_Button.Enabled = False
+                Exit Sub
             Else
 
                 ' Non-numeric text pulls focus back and leaves OK as it was.
