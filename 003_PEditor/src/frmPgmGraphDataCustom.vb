@@ -132,6 +132,7 @@ Public Class frmPgmGraphDataCustom
             strData = sender.Text
             If strData.Length < 1 Then
                 OK_Button.Enabled = False
+                Exit Sub
             Else
                 ' Non-numeric text keeps the focus here and leaves the OK button state as it was.
                 If IsNumeric(strData) = False Then
