@@ -127,6 +127,7 @@ Public Class frmPgmGraphDataTri
             Dim strData As String = sender.Text
             If strData.Length < 1 Then
                 OK_Button.Enabled = False
+                Exit Sub
             ElseIf Not IsNumeric(strData) Then
                 ' Non-numeric text takes focus back and exits before OK_Button is re-enabled.
                 sender.Focus()
@@ -405,7 +406,7 @@ Public Class frmPgmGraphDataTri
             '時間分秒に変換
             Dim Time As New TimeSpan(0, 0, CInt(SetTime))
             '表示
-            NUD_Hour.Value = Convert.ToUInt32(Time.Hours).ToString("0000")
+            NUD_Hour.Value = Convert.ToUInt32(Time.Days * 24 + Time.Hours).ToString("0000")
             NUD_Minute.Value = Convert.ToUInt32(Time.Minutes).ToString("00")
             NUD_Sec.Value = Convert.ToUInt32(Time.Seconds).ToString("00")
 
