@@ -122,14 +122,15 @@ Public Class frmPgmGraphInfo
                     If boolTSChk = True Then
                         For i = 1 To 16
                             ' An enabled signal whose ON box is not checked is saved as 2 even
-                            ' when its OFF box is unchecked. Disabled signals are saved as 0.
+                            ' when its OFF box is unchecked, unless the none box is checked.
+                            ' Disabled signals, and all signals when none is checked, are saved as 0.
                             If Me.Chk_Sig(i).Checked = True And Me.Chk_Sig(i).Enabled = True Then
                                 .intTS(i) = 1
                                 boolTS = True
                             ElseIf Me.Chk_Sig(i + 16).Checked = True And Me.Chk_Sig(i + 16).Enabled = True Then
                                 .intTS(i) = 2
                                 boolTS = True
-                            ElseIf Me.Chk_Sig(i + 16).Enabled = True Then
+                            ElseIf Me.Chk_Sig(i + 16).Enabled = True And Me.Chk_Sig(0).Checked = False Then
                                 .intTS(i) = 2
                                 boolTS = True
                             Else
@@ -137,7 +138,7 @@ Public Class frmPgmGraphInfo
                             End If
                         Next i
                         ' intTS(0) is 0 whenever some signal got 1 or 2, so it is 1 only when no
-                        ' signal is enabled.
+                        ' signal is enabled or the none box is checked.
                         If boolTS = True Then
                             .intTS(0) = 0
                         Else
