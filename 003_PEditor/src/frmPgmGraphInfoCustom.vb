@@ -87,7 +87,7 @@ Public Class frmPgmGraphInfoCustom
                             ElseIf Chk_Sig(i + 16).Checked And Chk_Sig(i + 16).Enabled Then
                                 .intTS(i) = 2
                                 blnTS = True
-                            ElseIf (Chk_Sig(i + 16).Enabled = True) Then
+                            ElseIf (Chk_Sig(i + 16).Enabled = True) AndAlso Not Chk_Sig(0).Checked Then
                                 .intTS(i) = 2
                                 blnTS = True
                             Else
