@@ -118,16 +118,16 @@ Public Class frmPgmGraphInfoTri
                         ' intTS of each target step must already hold indices 0 to 16.
                         For j As Integer = 1 To 16
                             ' Per signal j: 1 when its ON box is checked, 2 when its OFF box is
-                            ' checked or when it is enabled and neither box is checked, 0 only
-                            ' when the signal is disabled. So bFlg is true whenever any signal is
-                            ' enabled.
+                            ' checked or when it is enabled and neither box is checked (unless None
+                            ' is checked), 0 otherwise. So bFlg is true whenever any signal is
+                            ' enabled and None is not checked.
                             If Chk_Sig(j).Checked = True And Chk_Sig(j).Enabled = True Then
                                 .intTS(j) = 1
                                 bFlg = True
                             ElseIf Chk_Sig(j + 16).Checked = True And Chk_Sig(j + 16).Enabled = True Then
                                 .intTS(j) = 2
                                 bFlg = True
-                            ElseIf Chk_Sig(j + 16).Enabled = True Then
+                            ElseIf Chk_Sig(j + 16).Enabled = True And Chk_Sig(0).Checked = False Then
                                 .intTS(j) = 2
                                 bFlg = True
                             Else
