@@ -70,7 +70,7 @@ Public Class frmPgmGraphInit
 
             With g_GEI.GJTime
                 .sng_Scr = sngTimeH
-                .sng_Max = .sng_Max + .sng_Min '最大 = 最大 + 最小
+                .sng_Max = .sng_Min + .sng_Scr '最大 = 最小 + 表示幅
                 ' These indexes match cmb_gridTime's items, which are in minutes. No selection
                 ' gives 30. The value is stored in seconds, so 30 becomes 1800.
                 Select Case cmb_gridTime.SelectedIndex
@@ -295,6 +295,7 @@ Public Class frmPgmGraphInit
                     .Enabled = False
                 End If
             End With
+            g_BleNUDChanged = False
 
             '********気圧間隔********
             With cmb_GridPress
