@@ -53,7 +53,7 @@ Public Class frmPgmGraphInitCustom
 
             With g_GEI.GJTime
                 .sng_Scr = tmpS3
-                .sng_Max = .sng_Max + .sng_Min
+                .sng_Max = .sng_Min + .sng_Scr
                 Select Case cmb_gridTime.SelectedIndex
                     Case 0
                         .sng_Grid = 1
@@ -269,6 +269,7 @@ Public Class frmPgmGraphInitCustom
                 End If
 
             End With
+            g_BleNUDChanged = False
 
             If g_PrgInit.PrgInit.lngPress = 1 Then
                 NUD_PressGrid.Value = CDec(g_GEI.GJPress.sng_Grid)
