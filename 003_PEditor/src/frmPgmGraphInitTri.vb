@@ -75,7 +75,7 @@ Public Class frmPgmGraphInitTri
             '●時間軸
             With g_GEI.GJTime
                 .sng_Scr = fltTime
-                .sng_Max = .sng_Max + .sng_Min
+                .sng_Max = .sng_Min + .sng_Scr
 
                 ' The index order must match the items added in Load (1, 5, 10, 30, 60) and the
                 ' reverse map in GetDispInf.
@@ -308,6 +308,7 @@ Public Class frmPgmGraphInitTri
                     .Enabled = False
                 End If
             End With
+            g_BleNUDChanged = False
 
             With cmb_GridPress
                 .Items.Clear()
