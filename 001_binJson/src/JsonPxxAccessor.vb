@@ -76,7 +76,7 @@ Module JsonPxxAccessor
         If IsNothing(jsonObj.name) Then
             st1 = "null"
         Else
-            st1 = """" + jsonObj.name + """"
+            st1 = """" + jsonObj.name.Replace("\", "\\").Replace("""", "\""") + """"
         End If
         str = str + st1 + "," + vbCr & vbLf
 
@@ -202,14 +202,14 @@ Module JsonPxxAccessor
             str = str + vbTab
         End If
         str = str + vbTab + """h_temp"": "
-        st1 = jsonObj.h_temp.ToString
+        st1 = jsonObj.h_temp.ToString(System.Globalization.CultureInfo.InvariantCulture)
         str = str + st1 + "," + vbCr & vbLf
 
         If jsonObj.headder.style <> "STD" Then
             str = str + vbTab
         End If
         str = str + vbTab + """l_temp"": "
-        st1 = jsonObj.l_temp.ToString
+        st1 = jsonObj.l_temp.ToString(System.Globalization.CultureInfo.InvariantCulture)
         str = str + st1 + "," + vbCr & vbLf
 
         ' Humidity limits are written only for STD.
@@ -262,7 +262,7 @@ Module JsonPxxAccessor
             str = str + vbTab
         End If
         str = str + vbTab + """pre_temp"": "
-        st1 = jsonObj.pre_temp.ToString
+        st1 = jsonObj.pre_temp.ToString(System.Globalization.CultureInfo.InvariantCulture)
         ' For TSA, pre_temp is the last member of the index object and takes no comma.
         str = str + st1 + If(jsonObj.headder.style = "STD" OrElse jsonObj.headder.style = "VAC", ",", "") + vbCr & vbLf
 
@@ -357,7 +357,7 @@ Module JsonPxxAccessor
             End If
 
             str = str + vbTab + vbTab + vbTab + """temp"": "
-            st1 = jsonObj.steps(steps_index).temp.ToString
+            st1 = jsonObj.steps(steps_index).temp.ToString(System.Globalization.CultureInfo.InvariantCulture)
             str = str + st1 + "," + vbCr & vbLf
             str = str + vbTab + vbTab + vbTab + """temp_ramp"": "
             ' temp_ramp is lowercased the same way, so a Boolean is written as true or false.
@@ -412,10 +412,10 @@ Module JsonPxxAccessor
                 st1 = sw1.ToString.ToLower
                 str = str + st1 + "," + vbCr & vbLf
                 str = str + vbTab + vbTab + vbTab + """prod_pos"": "
-                st1 = jsonObj.steps(steps_index).prod_pos.ToString
+                st1 = jsonObj.steps(steps_index).prod_pos.ToString(System.Globalization.CultureInfo.InvariantCulture)
                 str = str + st1 + "," + vbCr & vbLf
                 str = str + vbTab + vbTab + vbTab + """prod_neg"": "
-                st1 = jsonObj.steps(steps_index).prod_neg.ToString
+                st1 = jsonObj.steps(steps_index).prod_neg.ToString(System.Globalization.CultureInfo.InvariantCulture)
                 str = str + st1 + "," + vbCr & vbLf
                 str = str + vbTab + vbTab + vbTab + """refrig"": "
                 If IsNothing(jsonObj.steps(steps_index).refrig) Then
@@ -462,7 +462,7 @@ Module JsonPxxAccessor
                 Else
                     st1 = "["
                     For time_index = 0 To jsonObj.steps(steps_index).X1.Length - 1
-                        st1 = st1 + (jsonObj.steps(steps_index).X1(time_index)).ToString("0.0") + ","
+                        st1 = st1 + (jsonObj.steps(steps_index).X1(time_index)).ToString("0.0", System.Globalization.CultureInfo.InvariantCulture) + ","
                     Next
                     st1 = st1.TrimEnd(CChar(","))
                     st1 = st1 + "]"
