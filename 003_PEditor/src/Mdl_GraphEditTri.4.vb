@@ -107,6 +107,10 @@ Partial Module Mdl_GraphEditTri
         '線を描画
         myGraphics.DrawLine(myPen, vsngX + 65, 10, vsngX + 95, 10)
 
+        sf.Dispose()
+        myPen.Dispose()
+        myFont.Dispose()
+        myGraphics.Dispose()
     End Sub
 
 
@@ -469,9 +473,9 @@ Partial Module Mdl_GraphEditTri
                     ' that copied value.
                     For intCntA = .intCnt To intChengCnt Step -1
                         .GDI(intCntA) = .GDI(intCntA - 1)
-                        ' Reached only when inserting at index 1. The new point then starts with
-                        ' an empty 17-element intTS instead of the values copied from point 0.
-                        If intCntA = 1 Then .GDI(intCntA).intTS = New Integer(16) {}
+                        ' The new point starts with an empty 17-element intTS instead of sharing
+                        ' the array of the point it was copied from.
+                        If intCntA = intChengCnt Then .GDI(intCntA).intTS = New Integer(16) {}
                     Next intCntA
                     ' The new point splits the following segment, so it takes that segment's shape
                     ' flag.
