@@ -102,7 +102,7 @@ Partial Module Mdl_GraphEditTri
             g_GDNow.intSoak = 0
             g_GDNow.intSample = 0
             g_GDNow.sngDevMax = +10
-            g_GDNow.sngDevMax = -10
+            g_GDNow.sngDevMin = -10
             g_GDNow.intPause = 0
             g_GDNow.intWind = 0
             g_GDNow.intHeater = 0
