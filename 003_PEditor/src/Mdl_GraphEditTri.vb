@@ -166,7 +166,7 @@ Partial Module Mdl_GraphEditTri
                 If g_PgmData3.str_Data(intS, 27) = "" AndAlso g_PgmData3.str_Data(intS, 28) = "" AndAlso g_PrgInit.PrgInit.strTS <> "" AndAlso g_PrgInit.PrgInit.strTS <> rm.getString("OFF_F") Then
                     strSplit = g_PrgInit.PrgInit.strTS.Split(","c)
                     For intI = 0 To strSplit.Length - 1
-                        If IsNumeric(strSplit(intI)) Then
+                        If IsNumeric(strSplit(intI)) AndAlso CDbl(strSplit(intI)) >= 0 AndAlso CDbl(strSplit(intI)) <= 16 Then
                             intTSWork(CInt(strSplit(intI))) = 2
                         End If
                     Next
