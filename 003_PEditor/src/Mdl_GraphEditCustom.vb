@@ -235,7 +235,7 @@ Public g_bleCntAreaPaintFlag As Boolean = True
                     g_PrgInit.PrgInit.strTS <> "" AndAlso g_PrgInit.PrgInit.strTS <> rm.GetString("OFF_F") Then
                     strWork = g_PrgInit.PrgInit.strTS.Split(",")
                     For i = 0 To strWork.Length - 1
-                        If IsNumeric(strWork(i)) Then
+                        If IsNumeric(strWork(i)) AndAlso CDbl(strWork(i)) >= 0 AndAlso CDbl(strWork(i)) <= 16 Then
                             intTS(strWork(i)) = 2
                         End If
                     Next i
