@@ -118,9 +118,7 @@ Partial Module Mdl_GraphEditTri
             FrmEditTri.Lab_GE_Press_T.Enabled = False
             FrmEditTri.Lab_GE_Press.Text = ""
             FrmEditTri.Lab_GE_PressCtrl_T.Enabled = False
-            ' Only the pressure control title is cleared. Lab_GE_PressCtrl keeps whatever text it
-            ' had, and both the summary and the inert test below read it.
-            FrmEditTri.Lab_GE_PressCtrl_T.Text = ""
+            FrmEditTri.Lab_GE_PressCtrl.Text = ""
 
             ' The summary copies label texts, so it must stay after the time, temperature,
             ' humidity and pressure labels are filled. Labels filled later in this function do not
