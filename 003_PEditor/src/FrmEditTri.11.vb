@@ -788,8 +788,6 @@ Partial Public Class FrmEditTri
             ' Slot 0 is never pasted.
             str_CopyData(0) = p
 
-            SetBleChagePrg(True)
-
         Catch ex As Exception
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
