@@ -582,7 +582,6 @@ FOCUS:
             ' Marks the buffer as filled and records the source row that the Opening handler
             ' compares against.
             str_CopyData(0) = CStr(intRow)
-            BleChagePrg = True
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Warning)
