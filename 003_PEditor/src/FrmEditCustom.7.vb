@@ -259,29 +259,28 @@ Partial Public Class FrmEditCustom
                 sngStartTempMin = sngMinTemp
             End If
 
-            ' Humidity bounds are held as Long. CLng rounds to the nearest whole number with
-            ' halves to even, so an alarm of 85.5 becomes 86. Step humidity is then compared
-            ' against whole numbers.
-            Dim lngStartHumi As Long
+            ' Humidity bounds are held as Single, like the temperature and pressure bounds, so an
+            ' alarm of 85.5 keeps its fraction.
+            Dim lngStartHumi As Single
             If g_PgmData2.HedDBInf.blnWarnMax(1) Then
                 If System.Convert.ToSingle(NUD_WarnHumiMax.Value) > sngMaxHumi Then
-                    lngStartHumi = CLng(sngMaxHumi)
+                    lngStartHumi = sngMaxHumi
                 Else
-                    lngStartHumi = CLng(System.Convert.ToSingle(NUD_WarnHumiMax.Value))
+                    lngStartHumi = System.Convert.ToSingle(NUD_WarnHumiMax.Value)
                 End If
             Else
-                lngStartHumi = CLng(sngMaxHumi)
+                lngStartHumi = sngMaxHumi
             End If
 
-            Dim lngStartHumiMin As Long
+            Dim lngStartHumiMin As Single
             If g_PgmData2.HedDBInf.blnWarnMin(1) Then
                 If System.Convert.ToSingle(NUD_WarnHumiMin.Value) > sngMinHumi Then
-                    lngStartHumiMin = CLng(System.Convert.ToSingle(NUD_WarnHumiMin.Value))
+                    lngStartHumiMin = System.Convert.ToSingle(NUD_WarnHumiMin.Value)
                 Else
-                    lngStartHumiMin = CLng(sngMinHumi)
+                    lngStartHumiMin = sngMinHumi
                 End If
             Else
-                lngStartHumiMin = CLng(sngMinHumi)
+                lngStartHumiMin = sngMinHumi
             End If
 
             Dim sngStartPress As Single
