@@ -315,7 +315,7 @@ Partial Public Class FrmEdit
     ''     備    考 : なし
     ''************************************************
     Public Sub TSM_Edit_Chang_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TSM_Edit_Chang.Click
-        Dim MyDlg As FrmInit
+        Dim MyDlg As FrmInit = Nothing
 
         Try
             MyDlg = New FrmInit(g_PgmData1)
@@ -358,6 +358,7 @@ Partial Public Class FrmEdit
 
         Catch ex As Exception
             ' Any failure while opening or routing is shown as a message and not rethrown.
+            If MyDlg IsNot Nothing Then MyDlg.Dispose()
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
 
