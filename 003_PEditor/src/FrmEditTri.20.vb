@@ -330,11 +330,11 @@ Partial Public Class FrmEditTri
     ''' </history>
     ''' ------------------------------------------------------------------
     Public Sub TSM_Edit_Chang_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSM_Edit_Chang.Click
-
+        Dim FrmInit As FrmInit = Nothing
         Try
 
             '下限設定エディタ呼び出し
-            Dim FrmInit As New FrmInit(g_PgmData3)     '下限設定フォーム
+            FrmInit = New FrmInit(g_PgmData3)     '下限設定フォーム
             ' The dialog is modal with this form as owner, so the editor is blocked until it
             ' closes.
             Call FrmInit.ShowDialog(Me)
@@ -349,6 +349,7 @@ Partial Public Class FrmEditTri
         Catch ex As Exception
             ' Any exception from the dialog or from FrmInitResult is shown and not rethrown, so
             ' the editor stays open.
+            If FrmInit IsNot Nothing Then FrmInit.Dispose()
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
 
