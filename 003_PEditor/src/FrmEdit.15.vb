@@ -6,6 +6,7 @@ Partial Public Class FrmEdit
 
 #Region "ｸﾞﾗﾌ部　ﾏｳｽｲﾍﾞﾝﾄ"
     Private Sub Pic_GE_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Pic_GE.MouseMove
+        Dim G As Graphics = Nothing
         Try
 
             Dim sngTime As Single ' 秒
@@ -24,7 +25,7 @@ Partial Public Class FrmEdit
 
             ' Clearing and refreshing first removes the previous preview, so only one preview is
             ' ever visible.
-            Dim G As Graphics = AutoGraphics(Me.Pic_GE)
+            G = AutoGraphics(Me.Pic_GE)
             G.Clear(Color.Transparent)
             Pic_GE.Refresh()
 
@@ -341,6 +342,8 @@ Partial Public Class FrmEdit
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Finally
+            If G IsNot Nothing Then G.Dispose()
         End Try
 
 
