@@ -198,6 +198,7 @@ Partial Public Class FrmEdit
                             g_PgmData1.str_Data(intRow, 14) = rm.getString("OFF_F")
                     End Select
                     ListMove(VSB_List.Value)
+                    SetBleChagePrg(True)
                 End If
             End If
 
