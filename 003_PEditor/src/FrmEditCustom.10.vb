@@ -94,6 +94,7 @@ Partial Public Class FrmEditCustom
                                 g_PgmData2.str_Data(lngSttNum, 15) = rm.getString("OFF_F")
                         End Select
                         ListMove(VSB_List.Value)
+                        BleChagePrg = True
                 End Select
             End If
             ' Back to white so a later Leave without a click does not reset the step again.
