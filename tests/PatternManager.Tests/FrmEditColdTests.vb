@@ -162,6 +162,9 @@ Public Class FrmEditColdTests
                     Assert.Null(Read(bad, texts))
                     Assert.Equal({MsgStrAdjustment(rm.getString(c.Item4))}, texts)
                 Next
+                ' A file that is not there: the read error too.
+                Assert.Null(Read(Scratch("missing.pgm"), texts))
+                Assert.Equal({MsgStrAdjustment(rm.getString("T_READ_ERR1"))}, texts)
             End Sub)
     End Sub
 

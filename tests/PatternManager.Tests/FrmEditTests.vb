@@ -198,6 +198,16 @@ Public Class FrmEditTests
                     Assert.Equal(stamp, IO.File.GetLastWriteTimeUtc(g_PgmData1.strPgmNameFull))
                     Assert.Equal(1, Answering(DialogResult.OK, AddressOf frm.cmd_Save.PerformClick).Count)
                     Assert.Equal("PROFILE", ReadBack(g_PgmData1.strPgmNameFull).DataIdxInf.strPgmName.TrimEnd(ChrW(0)))
+                    ' Save As asks too, and writes the start temperature typed in.
+                    frm = OpenEdit()
+                    frm.txt_PrgName.Text = "PROFILE"
+                    g_PrgInit.PrgInit.lngPrgDataType = 1
+                    frm.cmb_StartTemp.SelectedIndex = 2
+                    frm.NUD_StartTemp.Value = 30
+                    Dim pgm As String = Scratch("profileas.pgm"), asked As List(Of String) = Nothing
+                    Choosing({pgm}, Sub() asked = Answering(DialogResult.OK, AddressOf frm.tsmFile_Save.PerformClick))
+                    Assert.Equal({rm.getString("T_SET_PROFILE")}, asked)
+                    Assert.Equal(30000, ReadBack(pgm).DataIdxInf.lngStart(0))
                 Finally
                     g_PrgInit.PrgInit.lngPrgDataType = kind
                     frm.Hide()

@@ -151,6 +151,9 @@ Public Class FrmEditTriTests
                     Assert.StartsWith("1 ", frm.txt_SumTime.Text)
                     Assert.Contains("55", frm.txt_SumTime.Text)
                     Assert.True(frm.GetBleChagePrg())
+                    ' Seconds typed into an empty step are its seconds.
+                    Type(Row(Of TextBox)(frm, "txt_TimeS", 2), "30")
+                    Assert.Equal("0000:00:30", g_PgmData3.str_Data(3, enmPGDATA.Time))
                     ' The scroll bar shows the last seven of the 99 steps.
                     frm.VSB_List.Value = 93
                     CallPrivate(frm.VSB_List, "OnScroll", New ScrollEventArgs(ScrollEventType.EndScroll, 93))
