@@ -64,7 +64,7 @@ Public Class FrmEditCustomTests
             End Sub)
     End Sub
 
-    ''' <summary>Issue 6's handlers: Load builds the rows, graph buttons and captions; Resize keeps each view's size; closing ends the program.</summary>
+    ''' <summary>The form's handlers: Load builds the rows, graph buttons and captions; Resize keeps each view's size; closing ends the program.</summary>
     <Fact>
     Public Sub LoadResizeAndClose()
         Run(Sub()

@@ -87,7 +87,7 @@ Public Class FrmEditTriTests
         CallPrivate(frm.Pic_GE, "OnMouseUp", at(If(toTime < 0, time, toTime)))
     End Sub
 
-    ' ---- issue 6: the editor opens laid out, and the handlers written for it ----
+    ' ---- the editor opens laid out, and its handlers ----
 
     <Fact>
     Public Sub Open_RowsHoldTheSteps()
@@ -137,7 +137,7 @@ Public Class FrmEditTriTests
                 End Sub)
     End Sub
 
-    ' ---- issue 7 jobs ----
+    ' ---- the editor's jobs ----
 
     <Fact>
     Public Sub EditStep_ClampsStoresSumsAndMarksChanged()
