@@ -803,12 +803,12 @@ Partial Module Mdl_GraphEditCustom
                     frm_InputData.cmb_SlopePress.SelectedIndex = IIf(bol_Incl = True, enmEditIdx.SetOFF, enmEditIdx.SetON)
                     frm_InputData.chk_PressOff.Checked = bol_Not
                 ElseIf int_kind = 3 Then
-                    If frm_InputData.NUD_DataTemp.Maximum < sng_Data Then
-                        frm_InputData.NUD_DataTemp.Value = frm_InputData.NUD_DataTemp.Maximum
-                    ElseIf frm_InputData.NUD_DataTemp.Minimum > sng_Data Then
-                        frm_InputData.NUD_DataTemp.Value = frm_InputData.NUD_DataTemp.Minimum
+                    If frm_InputData.NUD_DataWallTemp.Maximum < sng_Data Then
+                        frm_InputData.NUD_DataWallTemp.Value = frm_InputData.NUD_DataWallTemp.Maximum
+                    ElseIf frm_InputData.NUD_DataWallTemp.Minimum > sng_Data Then
+                        frm_InputData.NUD_DataWallTemp.Value = frm_InputData.NUD_DataWallTemp.Minimum
                     Else
-                        frm_InputData.NUD_DataTemp.Value = sng_Data
+                        frm_InputData.NUD_DataWallTemp.Value = sng_Data
                     End If
                     frm_InputData.cmb_SlopeWallTemp.SelectedIndex = IIf(bol_Incl = True, enmEditIdx.SetOFF, enmEditIdx.SetON)
                     frm_InputData.chk_WallTempOff.Checked = bol_Not
@@ -898,7 +898,7 @@ Partial Module Mdl_GraphEditCustom
                 sng_Humi = CType(GetRoundDownVal(frm_InputData.NUD_DataHumi.Value, g_PgmData2.HedDBInf.lngHumiFormat).ToString(g_PgmData2.HedDBInf.strHumiFormat), Single)
                 sng_Press = CType(GetRoundDownVal(frm_InputData.NUD_DataPress.Value, g_PgmData2.HedDBInf.lngPressFormat).ToString(g_PgmData2.HedDBInf.strPressFormat), Single)
 
-                sng_WallTemp = CType(GetRoundDownVal(frm_InputData.NUD_DataTemp.Value, g_PgmData2.HedDBInf.lngTempFormat).ToString(g_PgmData2.HedDBInf.strTempFormat), Single)
+                sng_WallTemp = CType(GetRoundDownVal(frm_InputData.NUD_DataWallTemp.Value, g_PgmData2.HedDBInf.lngTempFormat).ToString(g_PgmData2.HedDBInf.strTempFormat), Single)
 
                 ' SetUndo is reached only after OK, so Cancel adds no undo entry and returns
                 ' False.

@@ -298,6 +298,41 @@ Public Class FrmEditCustomTests
             End Sub)
     End Sub
 
+    ''' <summary>A point added through the add dialog (right click) with wall temperature on: the dialog shows and stores the wall temperature apart from the temperature.</summary>
+    <Fact>
+    Public Sub GraphEdit_AddDialogKeepsTheWallTemperature()
+        Run(Sub()
+                Dim saved As PRG_Init = g_PrgInit.PrgInit.Clone()
+                Dim frm As FrmEditCustom = Nothing
+                Try
+                    Answering(DialogResult.OK, Sub() frm = OpenCustom(Sub(f)
+                                                                          f.chk_WallTemp.Checked = True
+                                                                          f.cmd_Ok.PerformClick()
+                                                                      End Sub))
+                    Type(Cell(frm, "txt_WallTemp", 0), "60")
+                    Type(Cell(frm, "txt_WallTemp", 1), "70")
+                    Meeting(Of frmPgmGraphInitCustom)(Sub(f) f.OK_Button.PerformClick(), AddressOf frm.cmd_Graph.PerformClick)
+                    frm.grb_GraphShori.Controls.OfType(Of Button)().First(Function(b) CInt(b.Tag) = 5).PerformClick()
+                    Dim shown As Decimal() = Nothing
+                    Dim x As Integer = GE.GetGraphTime(2400), y As Integer = GE.GetGraphData(50, GE.enmKind.kindTemp)
+                    Meeting(Of frmPgmGraphDataCustom)(Sub(f)
+                                                          shown = {f.NUD_DataTemp.Value, f.NUD_DataWallTemp.Value}
+                                                          f.NUD_DataTemp.Value = 50
+                                                          f.chk_WallTempOff.Checked = False
+                                                          f.NUD_DataWallTemp.Value = 40
+                                                          f.OK_Button.PerformClick()
+                                                      End Sub, Sub() CallPrivate(frm.Pic_GE, "OnMouseUp", New MouseEventArgs(MouseButtons.Right, 1, x, y, 0)))
+                    Assert.Equal({50D, 70D}, shown)
+                    frm.cmd_Ok.PerformClick()
+                    Assert.Equal({"25.0/60.0", "50.0/40.0", "80.0/70.0"}, Rows({1, 4}, 3))
+                Finally
+                    If frm IsNot Nothing Then frm.Dispose()
+                    g_PrgInit.PrgInit = saved
+                    g_PrgInit.SaveInit()
+                End Try
+            End Sub)
+    End Sub
+
     ''' <summary>Graph edit OK keeps the ramp flags of the steps it did not change (humidity in column 13).</summary>
     <Fact>
     Public Sub GraphEdit_KeepsTheHumidityRamp()
