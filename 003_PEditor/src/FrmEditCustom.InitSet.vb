@@ -250,13 +250,12 @@ Partial Public Class FrmEditCustom
         '警報温度上限
         With NUD_WarnTempMax
             ' Enabled assignments from here on override those made in the alarm setup block above,
-            ' so the state the user sees comes from these. Temperature limits skip the blank-text
-            ' test, so they are reloaded from the stored program on every call and replace
-            ' anything typed.
+            ' so the state the user sees comes from these. Like the other limits, they reload from
+            ' storage only when the box is blank.
             .Enabled = IIf(flgUp = True, g_PgmData2.HedDBInf.blnWarnMax(0), True)
             If .Enabled = False Then
                 .Text = ""
-            Else
+            ElseIf .Text = "" Then
                 snglIN = Val(Format(GetRoundDownVal(g_PgmData2.DataIdxInf.lngWarnMax(0) / 1000.0#, g_PgmData2.HedDBInf.lngTempFormat), _
                             g_PgmData2.HedDBInf.strTempFormat))
                 If snglIN > .Maximum Then
@@ -276,7 +275,7 @@ Partial Public Class FrmEditCustom
             .Enabled = IIf(flgUp = True, g_PgmData2.HedDBInf.blnWarnMin(0), True)
             If .Enabled = False Then
                 .Text = ""
-            Else
+            ElseIf .Text = "" Then
                 snglIN = Val(Format(GetRoundDownVal(g_PgmData2.DataIdxInf.lngWarnMin(0) / 1000.0#, g_PgmData2.HedDBInf.lngTempFormat), _
                             g_PgmData2.HedDBInf.strTempFormat))
                 If snglIN > .Maximum Then

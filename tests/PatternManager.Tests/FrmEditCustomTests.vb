@@ -222,7 +222,7 @@ Public Class FrmEditCustomTests
             End Sub)
     End Sub
 
-    ''' <summary>Edit › initial settings applied by the editor, and the per-step refrigerator and time-signal dialogs.</summary>
+    ''' <summary>Edit › initial settings applied by the editor, keeping typed alarm limits, and the per-step refrigerator and time-signal dialogs.</summary>
     <Fact>
     Public Sub InitialSettings_RefrigeratorAndTimeSignals_AppliedToTheSteps()
         Run(Sub()
@@ -252,6 +252,11 @@ Public Class FrmEditCustomTests
                                                f.Cancel_Button.PerformClick()
                                            End Sub, Sub() CallPrivate(Cell(frm, "txt_TSON", 0), "OnDoubleClick", EventArgs.Empty))
                     Assert.Equal(g_PgmData2.str_Data(1, 27) & "|" & g_PgmData2.str_Data(1, 28), tag)
+                    ' Edit › settings once more: the alarm limits typed meanwhile stay.
+                    frm.NUD_WarnTempMax.Value = 100
+                    frm.NUD_WarnTempMin.Value = -10
+                    Answering(DialogResult.OK, Sub() Meeting(Of FrmInit)(Sub(f) f.cmd_Ok.PerformClick(), AddressOf frm.TSM_Edit_Chang.PerformClick))
+                    Assert.Equal({100D, -10D}, {frm.NUD_WarnTempMax.Value, frm.NUD_WarnTempMin.Value})
                 Finally
                     If frm IsNot Nothing Then frm.Dispose()
                     g_PrgInit.PrgInit = saved
