@@ -611,7 +611,7 @@ Partial Module Mdl_GraphEditTri
                 End If
             End If
             SetUndo()
-            For intKind = enmKind.kindHumi To enmKind.kindTemp Step -1
+            For intKind = enmKind.kindPress To enmKind.kindTemp Step -1
                 With g_GD(intKind)
                     If intKind = enmKind.kindTemp Then
                         sngSetData = sngTemp

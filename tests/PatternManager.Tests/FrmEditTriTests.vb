@@ -328,6 +328,8 @@ Public Class FrmEditTriTests
                     Assert.Equal(2, Mdl_GraphEditTri.g_GD(0).intCnt)
                     ' Step 1 dragged to end at 30 min; step 2 keeps its 90 min.
                     ClickGraph(frm, 2, 600, 25, 1800)
+                    ' The pressure series moves with the others.
+                    Assert.Equal({0F, 1800F, 7200F}, Mdl_GraphEditTri.g_GD(2).GDI.Take(3).Select(Function(p) p.sngTime))
                     Assert.Empty(Answering(DialogResult.OK, AddressOf frm.cmd_Ok.PerformClick))
                     Assert.Equal({"0000:30:00", "0001:30:00"}, {g_PgmData3.str_Data(1, enmPGDATA.Time), g_PgmData3.str_Data(2, enmPGDATA.Time)})
                     ' A deleted step leaves the program.
