@@ -76,7 +76,7 @@ Module JsonPxxAccessor
         If IsNothing(jsonObj.name) Then
             st1 = "null"
         Else
-            st1 = """" + jsonObj.name.Replace("\", "\\").Replace("""", "\""") + """"
+            st1 = """" + jsonObj.name.Replace("\", "\\").Replace("""", "\""").Replace(vbCr, "\r").Replace(vbLf, "\n") + """"
         End If
         str = str + st1 + "," + vbCr & vbLf
 
@@ -447,13 +447,13 @@ Module JsonPxxAccessor
             '----------------------------------------
             str = str + vbTab + vbTab + vbTab + """X1"": "
             ' Version "1.3" stores X1 as a number array with one decimal place, for example 3
-            ' becomes 3.0. Other versions write X1 as a single value. Nothing and an empty
-            ' array both give [].
+            ' becomes 3.0, and Nothing and an empty array both give []. Other versions write the
+            ' values as they stand, and Nothing as null.
             If jsonObj.headder.version <> "1.3" Then
                 If IsNothing(jsonObj.steps(steps_index).X1) Then
                     st1 = "null"
                 Else
-                    st1 = (jsonObj.steps(steps_index).X1).ToString
+                    st1 = "[" + String.Join(",", Array.ConvertAll(jsonObj.steps(steps_index).X1, Function(x) x.ToString(System.Globalization.CultureInfo.InvariantCulture))) + "]"
                 End If
             Else
                 '--------------------------------
@@ -475,7 +475,7 @@ Module JsonPxxAccessor
             If IsNothing(jsonObj.steps(steps_index).X2) Then
                 st1 = "null"
             Else
-                st1 = (jsonObj.steps(steps_index).X2).ToString
+                st1 = "[" + String.Join(",", jsonObj.steps(steps_index).X2) + "]"
             End If
             str = str + st1 + "," + vbCr & vbLf
 
@@ -484,7 +484,7 @@ Module JsonPxxAccessor
             If IsNothing(jsonObj.steps(steps_index).X3) Then
                 st1 = "null"
             Else
-                st1 = (jsonObj.steps(steps_index).X3).ToString
+                st1 = "[" + String.Join(",", jsonObj.steps(steps_index).X3) + "]"
             End If
             str = str + st1 + "," + vbCr & vbLf
 
@@ -570,9 +570,9 @@ Module JsonPxxAccessor
         ' The file keys "end", "step" and "seconds" are renamed to end_, step_ and secs, the
         ' member names JsonPxx uses. The writer emits the plain keys, so this mapping must
         ' stay in step with JsonPxxToFile.
-        jsonString = System.Text.RegularExpressions.Regex.Replace(jsonString, "\bend\b", "end_")
-        jsonString = System.Text.RegularExpressions.Regex.Replace(jsonString, "\bstep\b", "step_")
-        jsonString = System.Text.RegularExpressions.Regex.Replace(jsonString, "\bseconds\b", "secs")
+        jsonString = System.Text.RegularExpressions.Regex.Replace(jsonString, """end""\s*:", """end_"":")
+        jsonString = System.Text.RegularExpressions.Regex.Replace(jsonString, """step""\s*:", """step_"":")
+        jsonString = System.Text.RegularExpressions.Regex.Replace(jsonString, """seconds""\s*:", """secs"":")
 
         Dim stream As MemoryStream
         Dim ser As New DataContractJsonSerializer(GetType(JsonPxx))

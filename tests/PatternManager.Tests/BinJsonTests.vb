@@ -153,6 +153,18 @@ Public Class BinJsonTests
             End Sub)
     End Sub
 
+    ''' <summary>A JSON read and written again: a name with quotes, a backslash, a line break and the key words stays, and X1 to X3 stay arrays.</summary>
+    <Xunit.Fact>
+    Public Sub JsonReadAndWritten_KeepsNamesAndArrays()
+        Dim text As String = Json("STD").Replace("""STD-TEST""", """say \""end\"" \\ step\r\nseconds""").Replace("""X1"":null,""X2"":null,""X3"":null", """X1"":[1.5,2],""X2"":[3],""X3"":[4,5]")
+        Dim jsf As binJson.JsonPxx = Nothing
+        binJson.JsonPxxAccessor.JsonPxxFromFile(ScratchFile("names.json", text), jsf)
+        Xunit.Assert.Equal("say ""end"" \ step" & vbCrLf & "seconds", jsf.name)
+        Dim jsonFile As String = ScratchFile("names.out.json")
+        binJson.JsonPxxAccessor.JsonPxxToFile(jsonFile, jsf)
+        Xunit.Assert.Equal(Flat(text), Flat(IO.File.ReadAllText(jsonFile)))
+    End Sub
+
     <Xunit.Fact>
     Public Sub BrokenPgm_GetsTheReadersMessage()
         Run(Sub()
