@@ -368,9 +368,9 @@ Partial Public Class FrmEdit
             Call GetFromToBol(intSel, intSt, intEl, CInt(g_GEI.int_Kind))
             lngXSt = GetGraphTime(.GDI(intSt).sngTime)
             If intSt = 0 AndAlso .GDI(0).bleNot = False Then 'zen0
-                lng_Y_St = GetGraphData(0, enmKind.kindHumi)
+                lng_Y_St = GetGraphData(0, g_GEI.int_Kind)
             Else
-                lng_Y_St = GetGraphData(.GDI(intSt).sngData, enmKind.kindHumi)
+                lng_Y_St = GetGraphData(.GDI(intSt).sngData, g_GEI.int_Kind)
             End If
             lngXEl = GetGraphTime(.GDI(intEl).sngTime)
             ' When the run ends at the last step and that step is an extension, the end value
@@ -378,7 +378,7 @@ Partial Public Class FrmEdit
             If intEl = .intCnt AndAlso .GDI(.intCnt).bleNot = True Then
                 lng_Y_El = lng_Y_St
             Else
-                lng_Y_El = GetGraphData(.GDI(intEl).sngData, enmKind.kindHumi)
+                lng_Y_El = GetGraphData(.GDI(intEl).sngData, g_GEI.int_Kind)
                 If intSt = 0 AndAlso .GDI(0).bleNot = False Then 'zen0
                     lng_Y_St = lng_Y_El
                 End If
@@ -411,10 +411,10 @@ Partial Public Class FrmEdit
                     End If
                 End If
             Else
-                Dim lngY As Single = GetGraphData(.GDI(intSel).sngData, enmKind.kindHumi)
+                Dim lngY As Single = GetGraphData(.GDI(intSel).sngData, g_GEI.int_Kind)
                 lngXSt = GetGraphTime(.GDI(intSel - 1).sngTime)
                 If .GDI(intSel).bleNot = False Then
-                    lng_Y_St = GetGraphData(.GDI(intSel - 1).sngData, enmKind.kindHumi)
+                    lng_Y_St = GetGraphData(.GDI(intSel - 1).sngData, g_GEI.int_Kind)
                     If EditLIne(lngXSt, lng_Y_St, lngX1, lngY, _
                                  .GDI(intSel).bleIncl, False, line) Then
                         G.DrawLines(objPen, line)
@@ -428,7 +428,7 @@ Partial Public Class FrmEdit
                 ' flags.
                 If intSel < .intCnt Then
                     lngXEl = GetGraphTime(.GDI(intSel + 1).sngTime)
-                    lng_Y_El = GetGraphData(.GDI(intSel + 1).sngData, enmKind.kindHumi)
+                    lng_Y_El = GetGraphData(.GDI(intSel + 1).sngData, g_GEI.int_Kind)
                     If EditLIne(lngX1, lngY, lngXEl, lng_Y_El, .GDI(intSel + 1).bleIncl, _
                                 .GDI(intSel + 1).bleNot, line) Then
                         G.DrawLines(objPen, line)

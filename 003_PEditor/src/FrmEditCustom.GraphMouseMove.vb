@@ -455,17 +455,16 @@ Partial Public Class FrmEditCustom
     Dim ptArray(0) As System.Drawing.Point
 
 
-    ' Every value in this function is converted on the humidity scale, whatever kind is being
-    ' edited.
+    ' Every value in this function is converted on the scale of the kind being edited.
     With g_GD(g_GEI.int_Kind)
 
       GetFromToBol(intSel, intOld, intNew, g_GEI.int_Kind)
       intFromTimeG = GetGraphTime(.GDI(intOld).sngTime)
       If intOld = 0 AndAlso Not .GDI(0).bleNot Then
         'グラフの始まりなら‐１０％の位置までをその色にして必ず描画
-        intFromDataG = GetGraphData(0, enmKind.kindHumi)
+        intFromDataG = GetGraphData(0, g_GEI.int_Kind)
       Else
-        intFromDataG = GetGraphData(.GDI(intOld).sngData, enmKind.kindHumi)
+        intFromDataG = GetGraphData(.GDI(intOld).sngData, g_GEI.int_Kind)
       End If
       intToTimeG = GetGraphTime(.GDI(intNew).sngTime)
       ' If intNew is the last point and has bleNot set, it has no value, so the run stays at the
@@ -473,7 +472,7 @@ Partial Public Class FrmEditCustom
       If intNew = .intCnt AndAlso .GDI(.intCnt).bleNot Then
         intToDataG = intFromDataG
       Else
-        intToDataG = GetGraphData(.GDI(intNew).sngData, enmKind.kindHumi)
+        intToDataG = GetGraphData(.GDI(intNew).sngData, g_GEI.int_Kind)
         ' When the run starts at point 0 and intNew has a value, the start level is replaced by
         ' the target level so the run is flat. The zero level above survives only when intNew is
         ' the last point and has bleNot set.
@@ -516,12 +515,12 @@ Partial Public Class FrmEditCustom
         End If
       Else
         'もとの点がない場合は１つ前の点の縦線を消す
-        intActFrDataG = GetGraphData(.GDI(intSel).sngData, enmKind.kindHumi)
+        intActFrDataG = GetGraphData(.GDI(intSel).sngData, g_GEI.int_Kind)
         ' The selected point currently has bleNot set, so it is drawn at its own value, starting
         ' from the previous point's time.
         intFromTimeG = GetGraphTime(.GDI(intSel - 1).sngTime)
         If Not .GDI(intSel).bleNot Then
-          intFromDataG = GetGraphData(.GDI(intSel - 1).sngData, enmKind.kindHumi)
+          intFromDataG = GetGraphData(.GDI(intSel - 1).sngData, g_GEI.int_Kind)
           If EditLIne(intFromTimeG, intFromDataG, intActToDataG, intActFrDataG, .GDI(intSel).bleIncl, False, ptArray) Then
             G.DrawLines(objPen, ptArray)
           End If
@@ -534,7 +533,7 @@ Partial Public Class FrmEditCustom
         If intSel < .intCnt Then
           'その点に次の点の縦線を消す
           intToTimeG = GetGraphTime(.GDI(intSel + 1).sngTime)
-          intToDataG = GetGraphData(.GDI(intSel + 1).sngData, enmKind.kindHumi)
+          intToDataG = GetGraphData(.GDI(intSel + 1).sngData, g_GEI.int_Kind)
           If EditLIne(intActToDataG, intActFrDataG, intToTimeG, intToDataG, .GDI(intSel + 1).bleIncl, .GDI(intSel + 1).bleNot, ptArray) Then
             G.DrawLines(objPen, ptArray)
           End If
