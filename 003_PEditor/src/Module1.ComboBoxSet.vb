@@ -32,7 +32,7 @@ Partial Public Module Module1
                     ' FindStringExact gives -1 when no item matches exactly, and setting -1 clears
                     ' the selection.
                     objCmb.SelectedIndex = objCmb.FindStringExact(strData)
-                    Return True
+                    Return objCmb.SelectedIndex <> -1
                 End If
             Else
                 ' An empty string or g_strNothing selects the first entry. On an empty list,
@@ -47,7 +47,7 @@ Partial Public Module Module1
         Catch ex As Exception
             MessageBox.Show(ex.Message, "ERROR", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
-        ' False means the selection was left unchanged or setting it threw.
+        ' False also means the selection was left unchanged or setting it threw.
         Return False
     End Function
 End Module
