@@ -562,6 +562,7 @@ Partial Module Mdl_GraphEditTri
                     .bleIncl = bleIncl
                     .bleNot = bleNot
                     .intPressCtrl = 1
+                    .cngRate = 0
                 End With
                 ' Only temperature points trigger AskTime, for the new point and the one after it.
                 If intKind = enmKind.kindTemp Then
@@ -676,6 +677,7 @@ Partial Module Mdl_GraphEditTri
                     .intWind = 0
                     .sngDevMax = 0
                     .sngDevMin = 0
+                    .cngRate = 0
                     .intHeater = 0
                     .intDehu = 0
                     .intSubHu = 0

@@ -355,7 +355,10 @@ Public Class FrmEditTriTests
                     Assert.Equal({"5", "0000:11:00"}, {g_PgmData3.str_Data(2, enmPGDATA.CngRate), g_PgmData3.str_Data(2, enmPGDATA.Time)})
                     ' An edit on the graph, then Back: asked, and Cancel stays on the graph.
                     OpenGraph(frm)
-                    ClickGraph(frm, 6, 600 + 660 + 1800, 45)
+                    ClickGraph(frm, 6, 600 + 660 + 3600, 45)
+                    ' A point added inside that step stays where it is put: it takes no change rate.
+                    ClickGraph(frm, 6, 600 + 660 + 1800, 60)
+                    Assert.Equal({1260F, 3060F, 4860F}, Mdl_GraphEditTri.g_GD(0).GDI.Skip(2).Take(3).Select(Function(p) p.sngTime))
                     Assert.Equal({MsgStrAdjustment(rm.getString("T_GRAPH_DEL_Q"))}, Answering(DialogResult.Cancel, AddressOf frm.cmd_GECancel.PerformClick))
                     Assert.True(frm.grb_GraphEdit.Visible)
                     Assert.Single(Answering(DialogResult.OK, AddressOf frm.cmd_GECancel.PerformClick))
